@@ -42,7 +42,7 @@ Public Class Access
             ReleaseComObject(obj)
             obj = Nothing
             If ControlItem(1) = "db" Then
-                OpenConnections(strFile, ModCommon.ConnType.MainConn)
+                OpenConnections(strFile, ModCommon.ConnType.DATA)
                 ' For the main file, the schema version check decides the result.
                 If CheckDBVer(strFile) Then
                     Return True
@@ -50,7 +50,7 @@ Public Class Access
                     Return False
                 End If
             Else
-                OpenConnections(strFile, ModCommon.ConnType.TempConn)
+                OpenConnections(strFile, ModCommon.ConnType.Template)
             End If
             Return True
         Catch ex As Exception

@@ -25,7 +25,7 @@ Public Class BillManager
                                     " on r.FNoteID=v.FNoteID) left join V_CancelBillState c" & _
                                     " on r.FNoteID=c.FNoteID) left join V_CountsState t" & _
                                     " on r.FNoteID=t.FNoteID)  left join V_PrintState p" & _
-                                    " on r.FNoteID=p.FNoteID ", ConnType.Access, True)
+                                    " on r.FNoteID=p.FNoteID ", ConnType.DATA, True)
             With dgvManager
                 If ddt Is Nothing Then
                     ' ds is always reloaded, even when ddt is given; ddt only replaces what the

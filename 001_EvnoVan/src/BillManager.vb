@@ -27,7 +27,7 @@ Public Class BillManager
                 ' A non-numeric vstate throws here, and the caller gets "0".
                 Sql = Sql & " And BillState=" & CInt(vstate)
             End If
-            ds = SelectRecord(Sql, ConnType.Access, True)
+            ds = SelectRecord(Sql, ConnType.DATA, True)
             If ds Is Nothing Then Return "0"
             If ds.Tables(0).Rows.Count = 0 Then Return "0"
             Return Fun.Nes(ds.Tables(0).Rows(0).Item("CountStates"))
@@ -72,7 +72,7 @@ Public Class BillManager
                                         "0 as 剩余数," & _
                                         "iif(FState=0,'已启用','未启用')as 状态," & _
                                         "FNoteID " & _
-                                        "from S_BillRule ", ConnType.Access, True)
+                                        "from S_BillRule ", ConnType.DATA, True)
 
             If ds.Tables(0).Rows.Count > 0 Then
                 For Index As Integer = 0 To ds.Tables(0).Rows.Count - 1

@@ -64,7 +64,7 @@ Public Class BillManagerFunction
                     If Fun.MainUI.NoteManager.dgvManager.Rows(ints).Selected = True Then
                         ' The loop stops at the first failed delete. Rows deleted before it stay
                         ' deleted and later selected rows are left alone.
-                        If ExecuteQuerys("delete from S_BillRule where ID=" & Fun.MainUI.NoteManager.dgvManager.Rows(ints).Cells(0).Value, ConnType.SqlServer, True) = False Then Exit For
+                        If ExecuteQuerys("delete from S_BillRule where ID=" & Fun.MainUI.NoteManager.dgvManager.Rows(ints).Cells(0).Value, ConnType.DATA, True) = False Then Exit For
                     End If
                 Next
             Else

@@ -68,7 +68,7 @@ Partial Public Class DataBridge1
 
             ' Single quotes in the note ID are doubled so the value stays one SQL string literal.
             ' Rows with FIsDel other than 0 are left out and never print.
-            Dim dsTexts As DataTable = SelectRecord("Select * From S_PartProperty where FIsDel=0 And FNoteID ='" & Replace(Fun.NoteID, "'", "''") & "'", ConnType.Server, True).Tables(0)
+            Dim dsTexts As DataTable = SelectRecord("Select * From S_PartProperty where FIsDel=0 And FNoteID ='" & Replace(Fun.NoteID, "'", "''") & "'", ConnType.Template, True).Tables(0)
 
             Dim MoneyNumber As String
             edit_value = ""
@@ -359,7 +359,7 @@ Partial Public Class DataBridge1
                                         ' Quotes are doubled in both values for the same reason as
                                         ' the layout query.
                                         sqlWhere = "select ID,FNoteID,FGuid,sValue from S_AutoID where FNoteID='" & Replace(Fun.NoteID, "'", "''") & "' and FGuid='" & Replace(.GID, "'", "''") & "' order by ID DESC"
-                                        objDsAuto = SelectRecord(sqlWhere, ConnType.Local, True)
+                                        objDsAuto = SelectRecord(sqlWhere, ConnType.DATA, True)
 
                                         If Not objDsAuto Is Nothing AndAlso objDsAuto.Tables(0).Rows.Count > 0 Then
                                             Dim sMAX As String

@@ -47,7 +47,7 @@ Partial Public Class DataBridge1
             AddHandler mPreViewDoc.PrintPage, AddressOf PreViewDoc_PrintPage
             ' Single quotes in NoteID are doubled so the value stays inside the SQL string
             ' literal.
-            Dim DbDs As DataSet = SelectRecord("select * from S_DataBridge Where FNoteID='" & Replace(NoteID, "'", "''") & "'", ConnType.NoteMain1, True)
+            Dim DbDs As DataSet = SelectRecord("select * from S_DataBridge Where FNoteID='" & Replace(NoteID, "'", "''") & "'", ConnType.DATA, True)
             If DbDs Is Nothing Then Exit Sub
             Dim DbDt As DataTable = DbDs.Tables(0)
             If DbDt.Rows.Count = 0 Then

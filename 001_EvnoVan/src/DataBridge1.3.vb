@@ -338,7 +338,7 @@ Partial Public Class DataBridge1
                                     If .FAutoID = True Then             '自动编号
                                         ' The newest S_AutoID row for this note and field wins (ID
                                         ' DESC). Single quotes are doubled for the SQL literal.
-                                        Dim ds As DataSet = SelectRecord("select ID,FNoteID,FGuid,sValue from S_AutoID where FNoteID='" & Replace(NoteID, "'", "''") & "' and FGuid='" & Replace(.GID, "'", "''") & "' order by ID DESC", AllDate, True)
+                                        Dim ds As DataSet = SelectRecord("select ID,FNoteID,FGuid,sValue from S_AutoID where FNoteID='" & Replace(NoteID, "'", "''") & "' and FGuid='" & Replace(.GID, "'", "''") & "' order by ID DESC", ConnType.DATA, True)
                                         Dim Str As String
                                         If Not ds Is Nothing Then
                                             If ds.Tables(0).Rows.Count > 0 Then

@@ -64,7 +64,7 @@ Partial Public Class DataBridge1
         Try
             ' This runs on every load. Any failure, including when FSource already exists, is
             ' ignored so the form still finishes opening and the cursor is reset.
-            CommonClass.ModCommon.ExecuteQuerys("ALTER TABLE S_BillManager ADD COLUMN FSource  TEXT(20)", CommonClass.ModCommon.ConnType.Access, False)
+            CommonClass.ModCommon.ExecuteQuerys("ALTER TABLE S_BillManager ADD COLUMN FSource  TEXT(20)", CommonClass.ModCommon.ConnType.DATA, False)
         Catch ex As Exception
 
         End Try
@@ -89,7 +89,7 @@ Partial Public Class DataBridge1
             Dim _mStr As String
             ' Single quotes in the note ID are doubled so the value stays inside the SQL string
             ' literal.
-            Dim _msds As System.Data.DataSet = CommonClass.ModCommon.SelectRecord("select * from S_DataBridge Where FNoteID=" & "'" & Replace(CommonClass.Fun.NoteID, "'", "''") & "'", CommonClass.ModCommon.ConnType.Access, True)
+            Dim _msds As System.Data.DataSet = CommonClass.ModCommon.SelectRecord("select * from S_DataBridge Where FNoteID=" & "'" & Replace(CommonClass.Fun.NoteID, "'", "''") & "'", CommonClass.ModCommon.ConnType.DATA, True)
             ' With no result set the form keeps the default type chosen above.
             If _msds Is Nothing Then
                 Exit Sub

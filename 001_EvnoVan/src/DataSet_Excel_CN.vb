@@ -1,4 +1,3 @@
-Imports System.Data.OleDb
 Imports CommonClass
 Public Class DataSet_Excel_CN
 

@@ -67,7 +67,7 @@ Public Class FrmBasicDefAdd
             If mstrAct = "update" Then
                 ' 修改
                 If ExecuteQuerys("Update S_BaseFiled set FieldShowName='" & txtName.Text.Trim.Replace("'", "''") & "' where ID=" & _
-                                 vNes(mfrmBDef.dgvType.Rows(mfrmBDef.dgvType.CurrentCell.RowIndex).Cells(2).Value), ConnType.Access, True) = False Then Exit Sub
+                                 vNes(mfrmBDef.dgvType.Rows(mfrmBDef.dgvType.CurrentCell.RowIndex).Cells(2).Value), ConnType.DATA, True) = False Then Exit Sub
             Else
                 ' 增加
                 Dim dgr As New DataGridViewRow
@@ -81,12 +81,12 @@ Public Class FrmBasicDefAdd
                 Dim rs As DataSet
                 ' A field counts as free when its show name is empty; the first free field of this
                 ' class receives the new name.
-                rs = SelectRecord("Select top 1 FieldName from S_BaseFiled where iif(FieldShowName, FieldShowName,'')='' And ClassID=" & lclassid, ConnType.Access, True)
+                rs = SelectRecord("Select top 1 FieldName from S_BaseFiled where iif(FieldShowName, FieldShowName,'')='' And ClassID=" & lclassid, ConnType.DATA, True)
                 If rs Is Nothing Then Exit Sub
                 ' With no free field left, the add stops silently and the dialog stays open.
                 If rs.Tables(0).Rows.Count <= 0 Then Exit Sub
                 If ExecuteQuerys("Update S_BaseFiled set FieldShowName='" & txtName.Text.Trim.Replace("'", "''") & "' where FieldName='" & Nes(rs.Tables(0).Rows(0).Item("FieldName")) & _
-                                "' And ClassID=" & lclassid, ConnType.Access, True) = False Then Exit Sub
+                                "' And ClassID=" & lclassid, ConnType.DATA, True) = False Then Exit Sub
                 ' The grid row is added only after the database update succeeds.
                 mfrmBDef.dgvType.Rows.Add(dgr)
             End If

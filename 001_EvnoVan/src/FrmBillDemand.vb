@@ -73,7 +73,7 @@ Public Class FrmBillDemand
     ''' <remarks></remarks>
     Private Sub loadSolution()
         Try
-            Dim dt As DataTable = SelectRecord("Select * from S_Solution", ConnType.Main, True).Tables(0)
+            Dim dt As DataTable = SelectRecord("Select * from S_Solution", ConnType.DATA, True).Tables(0)
             If dt Is Nothing Then Exit Sub
             ' Counted before the blank item is inserted, so this is only the number of stored
             ' solutions.
@@ -105,7 +105,7 @@ Public Class FrmBillDemand
     Private Sub loadInfo()
         Try
             ' Lists only templates with FType <> 0 whose caption has no entry in S_BillRule.
-            Dim dt As DataTable = SelectRecord("select * from S_NoteLink where FType <> 0 and  FCaption not in (select FNoteName from S_BillRule)", ConnType.Main, True).Tables(0)
+            Dim dt As DataTable = SelectRecord("select * from S_NoteLink where FType <> 0 and  FCaption not in (select FNoteName from S_BillRule)", ConnType.DATA, True).Tables(0)
             ' With no templates the grid is not set up.
             If dt.Rows.Count = 0 Then Exit Sub
             With cbBillName
@@ -320,7 +320,7 @@ Public Class FrmBillDemand
     Private Function TempDt() As DataTable
         Try
             Dim _sql As String = "Select FName,FGuid from S_PartProperty where FIsDel=0"
-            Dim _dt As DataTable = SelectRecord(_sql, ConnType.Temp, True).Tables(0)
+            Dim _dt As DataTable = SelectRecord(_sql, ConnType.Template, True).Tables(0)
             Return _dt
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
@@ -340,7 +340,7 @@ Public Class FrmBillDemand
             dtTemp.Columns.Add("Name")
             ' Choices come from S_PartProperty in this bill's own template. If that file can't be
             ' opened, the editor gets an empty list.
-            If OpenConnections(ReadLinkIni_NotePath(_FGuid), ConnType.Temp) Then
+            If OpenConnections(ReadLinkIni_NotePath(_FGuid), ConnType.Template) Then
                 Dim dt As DataTable = TempDt()
                 If dt Is Nothing Then Exit Sub
                 For i As Integer = 0 To dt.Rows.Count - 1
@@ -435,7 +435,7 @@ Public Class FrmBillDemand
                     Return False
                 End If
                 _updateCotent = "Insert into S_Solution(SolutionName) values ('" & _name.Replace("'", "''") & "')"
-                If ExecuteQuerys(_updateCotent, ConnType.Main, True) Then
+                If ExecuteQuerys(_updateCotent, ConnType.DATA, True) Then
                     Dim _SID As Integer = GetAutoID()
                     ' The save has to come before loadSolution. Reloading selects the blank item
                     ' and reselecting the new name rebuilds the grid from the database, so grid
@@ -494,12 +494,12 @@ Public Class FrmBillDemand
             ' inserted.
             If SID = "" Then _strSql = "Select * from S_Solution where SolutionID=" & cbChooseSolution.SelectedValue & "" Else _strSql = "Select * from S_Solution where SolutionID=" & SID & ""
 
-            Dim dt As DataTable = SelectRecord(_strSql, ConnType.Main, True).Tables(0)
+            Dim dt As DataTable = SelectRecord(_strSql, ConnType.DATA, True).Tables(0)
             If dt Is Nothing Then Exit Sub
             ' With no stored row for that id, a new solution is inserted under the combo text.
             If dt.Rows.Count = 0 Then
                 '新建一个方案
-                If ExecuteQuerys("Insert into S_Solution(SolutionName) values ('" & cbChooseSolution.Text.Replace("'", "''") & "')", ConnType.Main, True) Then
+                If ExecuteQuerys("Insert into S_Solution(SolutionName) values ('" & cbChooseSolution.Text.Replace("'", "''") & "')", ConnType.DATA, True) Then
                     _SID = GetAutoID()
                 End If
             Else
@@ -525,16 +525,16 @@ Public Class FrmBillDemand
             For i = 1 To dgvInfo.Columns.Count - 1
                 ' The header row text becomes FColumnName.
                 _ColumnGuid = dgvInfo.Rows(0).Cells(i).Value
-                If Not ExecuteQuerys("Insert into S_Solution_Column(SolutionID,FColumnName) values (" & _SID & ",'" & CheckSQL(_ColumnGuid) & "')", ConnType.Main, True) Then Exit Sub
+                If Not ExecuteQuerys("Insert into S_Solution_Column(SolutionID,FColumnName) values (" & _SID & ",'" & CheckSQL(_ColumnGuid) & "')", ConnType.DATA, True) Then Exit Sub
             Next
             _strSql = "Select * from S_Solution_Column where SolutionID=" & _SID & ""
-            dt = SelectRecord(_strSql, ConnType.Main, True).Tables(0)
+            dt = SelectRecord(_strSql, ConnType.DATA, True).Tables(0)
 
             ' Row 0 is the header, so bills start at row 1.
             For i As Integer = 1 To dgvInfo.Rows.Count - 1
                 _NoteGuid = dgvInfo.Rows(i).Cells(0).Tag
                 _NoteName = dgvInfo.Rows(i).Cells(0).Value
-                If Not ExecuteQuerys("Insert into S_Solution_Note(SolutionID,NoteID,NoteName) values (" & _SID & ",'" & _NoteGuid & "','" & _NoteName.Replace("'", "''") & "')", ConnType.Main, True) Then Exit Sub
+                If Not ExecuteQuerys("Insert into S_Solution_Note(SolutionID,NoteID,NoteName) values (" & _SID & ",'" & _NoteGuid & "','" & _NoteName.Replace("'", "''") & "')", ConnType.DATA, True) Then Exit Sub
 
                 ' The loader reads values back by matching FRowID to S_Solution_Note.ID, so this
                 ' id is taken straight after the note insert and before any value insert.
@@ -547,7 +547,7 @@ Public Class FrmBillDemand
                     _ColumnValueID = dgvInfo.Rows(i).Cells(j + 1).Value
                     _ColumnID = dt.Rows(j)("FColumnID")
 
-                    If Not ExecuteQuerys("Insert into S_Solution_ColumnValue(FRowID,FColumnID,FGuidID,FName,SolutionID) values (" & _index & "," & _ColumnID & ",'" & _NoteID & "','" & _ColumnValueID.Replace("'", "''") & "'," & _SID & ")", ConnType.Main, True) Then Exit Sub
+                    If Not ExecuteQuerys("Insert into S_Solution_ColumnValue(FRowID,FColumnID,FGuidID,FName,SolutionID) values (" & _index & "," & _ColumnID & ",'" & _NoteID & "','" & _ColumnValueID.Replace("'", "''") & "'," & _SID & ")", ConnType.DATA, True) Then Exit Sub
                 Next
             Next
             MessageBox.Show("保存方案成功！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -570,7 +570,7 @@ Public Class FrmBillDemand
             Dim _SolutionID As Object = cbChooseSolution.SelectedValue
             If MessageBox.Show("确定要删除该方案吗？", "信息提示", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = Windows.Forms.DialogResult.OK Then
                 Dim _Rowid As Integer = 0
-                Dim dt As DataTable = SelectRecord("Select ID from S_Solution_Note where SolutionID=" & _SolutionID & "", ConnType.Main, True).Tables(0)
+                Dim dt As DataTable = SelectRecord("Select ID from S_Solution_Note where SolutionID=" & _SolutionID & "", ConnType.DATA, True).Tables(0)
 
                 If dt.Rows.Count > 0 Then
                     _Rowid = vNes(dt.Rows(0)("ID"))
@@ -681,7 +681,7 @@ Public Class FrmBillDemand
             dgvInfo.Columns.Clear()
 
             _strSql = "Select * from S_Solution_Column where SolutionID=" & _SolutionID & ""
-            Dim dt As DataTable = SelectRecord(_strSql, ConnType.Main, True).Tables(0)
+            Dim dt As DataTable = SelectRecord(_strSql, ConnType.DATA, True).Tables(0)
             If dt.Rows.Count > 0 Then
                 ' With stored columns, only the bill-name column is created here. The others come
                 ' from the note loop below, so they appear only when the solution has at least one
@@ -691,7 +691,7 @@ Public Class FrmBillDemand
                 initdgv()
             End If
             _strSql = "Select * from S_Solution_Note where SolutionID=" & _SolutionID & ""
-            Dim _dataTable As DataTable = SelectRecord(_strSql, ConnType.Main, True).Tables(0)
+            Dim _dataTable As DataTable = SelectRecord(_strSql, ConnType.DATA, True).Tables(0)
             Dim _dt As DataTable
             For i As Integer = 0 To _dataTable.Rows.Count - 1
                 _index = dgvInfo.Rows.Add()
@@ -711,7 +711,7 @@ Public Class FrmBillDemand
                     _ColumnID = vNes(dt.Rows(j)("FColumnID"))
                     ' One query per cell, so rows times columns round trips.
                     _strSql = "Select * from S_Solution_ColumnValue where FRowID=" & _Rowid & " And FColumnID=" & _ColumnID & ""
-                    _dt = SelectRecord(_strSql, ConnType.Main, True).Tables(0)
+                    _dt = SelectRecord(_strSql, ConnType.DATA, True).Tables(0)
                     ' Leaving here keeps the rows already filled.
                     If _dt Is Nothing Then Exit Sub
                     If _dt.Rows.Count > 0 Then

@@ -33,13 +33,13 @@ Public Class FrmCNAccountInTransitChoose
             Dim sql As String = ""
             Dim dtTmp As DataTable = Nothing
             sql = "Select * from S_CNAcct where FAcctType=1"
-            dtTmp = SelectRecord(sql, ConnType.SQLSERVEROLEDB, True).Tables(0)
+            dtTmp = SelectRecord(sql, ConnType.DATA, True).Tables(0)
             cbAcct.DataSource = dtTmp
             cbAcct.DisplayMember = "FAcctName"
             cbAcct.ValueMember = "FID"
 
             sql = "Select * from S_CNCurrency"
-            dtTmp = SelectRecord(sql, ConnType.SQLSERVEROLEDB, True).Tables(0)
+            dtTmp = SelectRecord(sql, ConnType.DATA, True).Tables(0)
             cbCurrency.DataSource = dtTmp
             cbCurrency.DisplayMember = "FCurrency"
             cbCurrency.ValueMember = "FID"

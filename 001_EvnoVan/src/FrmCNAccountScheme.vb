@@ -157,7 +157,7 @@ Public Class FrmCNAccountScheme
             tDT.Columns.Add("FGuid")
             tDT.Columns.Add("Name")
             ' When the connection does not open, the combo box is bound to an empty list.
-            If OpenConnections(ReadLinkIni_NotePath(_FGuid), ModCommon.ConnType.Note) Then
+            If OpenConnections(ReadLinkIni_NotePath(_FGuid), ModCommon.ConnType.Template) Then
                 dt = TempDt()
                 ' When the query failed, the combo box keeps its previous list and selection.
                 If dt Is Nothing Then Exit Sub
@@ -232,7 +232,7 @@ Public Class FrmCNAccountScheme
             ' property is not found when loading, so its cell stays blank.
             strSQL = "Select FName,FGuid from S_PartProperty where FIsDel=0"
 
-            dt = SelectRecord(strSQL, ModCommon.ConnType.Note, True).Tables(0)
+            dt = SelectRecord(strSQL, ModCommon.ConnType.Template, True).Tables(0)
             Return dt
 
         Catch ex As Exception
@@ -332,14 +332,14 @@ Public Class FrmCNAccountScheme
             ' One scheme per document: old rows are deleted first, then one row is inserted. The
             ' two statements run separately, so if the insert fails the delete has already run and
             ' the failure message is shown.
-            If ExecuteQuerys(strSQL, ModCommon.ConnType.Main, True) = True Then
+            If ExecuteQuerys(strSQL, ModCommon.ConnType.DATA, True) = True Then
 
                 ' The column list order differs from the grid order, so each value must stay
                 ' paired with its column name. FAcctID is written unquoted as a number.
                 strSQL = "Insert into S_CNAccountScheme(FNoteGuid,FDateGuid,FCashierNumGuid,FVoucherNumGuid,FSettlementNumGuid,FSettlementGuid,FCreditMoneyGuid,FDebitMoneyGuid,FSummaryGuid,FDepartMentGuid,FCheckProjectGuid,FBTypeGuid,FPostUserGuid,FAcctID,FOpposite)" _
               & " values ('" & SqlText(mGuid) & "','" & SqlText(Fdate) & "','" & SqlText(FCashierNum) & "','" & SqlText(FVoucherNum) & "','" & SqlText(FSettlementNum) & "','" & SqlText(FSettlement) & "','" & SqlText(FCreditMoney) & "','" & SqlText(FDebitMoney) & "','" & SqlText(FSummary) & "','" & SqlText(FDepartment) & "','" & SqlText(FCheckProject) & "','" & SqlText(FBType) & "','" & SqlText(FPostUser) & "'," & cbAcct.SelectedValue & ",'" & SqlText(FOpposite) & "')"
 
-                If ExecuteQuerys(strSQL, ModCommon.ConnType.Main, True) = True Then
+                If ExecuteQuerys(strSQL, ModCommon.ConnType.DATA, True) = True Then
                     Close()
                     Exit Sub
                 End If
@@ -367,7 +367,7 @@ Public Class FrmCNAccountScheme
             ' empty when the account row is missing.
             strSQL = "Select * from S_CNAccountScheme s left join S_CNAcct a on s.FAcctID=a.FID where FNoteGuid='" & SqlText(mGuid) & "'"
 
-            x_DT = SelectRecord(strSQL, ModCommon.ConnType.Main, True).Tables(0)
+            x_DT = SelectRecord(strSQL, ModCommon.ConnType.DATA, True).Tables(0)
             If Not x_DT Is Nothing AndAlso x_DT.Rows.Count > 0 Then
 
                 AcctName = Nes(x_DT.Rows(0)("FAcctName"))
@@ -478,7 +478,7 @@ Public Class FrmCNAccountScheme
             ' Only accounts with FEnable=1 and FFreeze=1 can be picked.
             strSQL = "Select * from S_CNAcct where FEnable=1 And FFreeze=1"
 
-            x_DT = SelectRecord(strSQL, ModCommon.ConnType.Main, True).Tables(0)
+            x_DT = SelectRecord(strSQL, ModCommon.ConnType.DATA, True).Tables(0)
 
             Me.cbAcct.DataSource = x_DT
             Me.cbAcct.DisplayMember = "FAcctName"
@@ -503,7 +503,7 @@ Public Class FrmCNAccountScheme
             strSQL = "Delete from S_CNAccountScheme where FNoteGuid='" & SqlText(mGuid) & "'"
 
             If MessageBox.Show("是否删除该记账方案?", "信息提示", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = Windows.Forms.DialogResult.OK Then
-                If ExecuteQuerys(strSQL, ModCommon.ConnType.Main, True) = True Then
+                If ExecuteQuerys(strSQL, ModCommon.ConnType.DATA, True) = True Then
                     Close()
                 End If
             End If

@@ -65,7 +65,7 @@ Public Class FrmCNAcct
                     "FBuildBank as 银行信息,FBuildDate as 建账日期," & _
                  "iif(FEnable=0,'暂停','启用') as 状态,iif(FFreeze=0,'冻结','活动')as 是否冻结 " & _
                  "from S_CNAcct a  left join S_CNCurrency c on a.FCurrencyID=c.FID"
-            _dt = SelectRecord(_Sql, ModCommon.ConnType.Access, True).Tables(0)
+            _dt = SelectRecord(_Sql, ModCommon.ConnType.DATA, True).Tables(0)
             dgvInfo.DataSource = _dt
             ' D3 pads the numeric ID to three digits, so FID 7 shows as "007". The displayed text
             ' changes but the cell value stays numeric, which CInt relies on.
@@ -208,7 +208,7 @@ Public Class FrmCNAcct
             Dim _Sql As String = ""
             _Sql = "Update S_CNAcct Set FFreeze=" & _freeze & " where FID=" & _fid & ""
             ' Any exception is swallowed as False without logging, so the user sees no message.
-            If ExecuteQuerys(_Sql, ModCommon.ConnType.Access, True) Then
+            If ExecuteQuerys(_Sql, ModCommon.ConnType.DATA, True) Then
                 Return True
             Else
                 Return False
@@ -229,7 +229,7 @@ Public Class FrmCNAcct
             ' Only enabling is gated. Pausing (0) always goes straight to the update.
             If _Act = 1 Then
                 _Sql = "Select FAcctType from S_CNAcct where FID=" & _fid & ""
-                _dt = SelectRecord(_Sql, ModCommon.ConnType.Access, True).Tables(0)
+                _dt = SelectRecord(_Sql, ModCommon.ConnType.DATA, True).Tables(0)
                 If _dt Is Nothing Then Return False
                 If _dt.Rows.Count <= 0 Then Return False
                 ' A bank account (FAcctType 1) can be enabled only when CheckMoney confirms the
@@ -242,7 +242,7 @@ Public Class FrmCNAcct
 
             _Sql = "Update S_CNAcct Set FEnable=" & _Act & " where FID=" & _fid & ""
 
-            If ExecuteQuerys(_Sql, ModCommon.ConnType.Access, True) Then
+            If ExecuteQuerys(_Sql, ModCommon.ConnType.DATA, True) Then
                 Return True
             Else
                 Return False
@@ -310,7 +310,7 @@ Public Class FrmCNAcct
             Dim _Sql As String = ""
             Dim _dt As DataTable = Nothing
             _Sql = "Select FEnable from S_CNAcct where FID=" & _fid & ""
-            _dt = SelectRecord(_Sql, ModCommon.ConnType.Access, True).Tables(0)
+            _dt = SelectRecord(_Sql, ModCommon.ConnType.DATA, True).Tables(0)
             ' If the account row is missing, Rows(0) throws and the account is reported as not
             ' enabled.
             Return Not bNes(CInt(_dt.Rows(0).Item("FEnable")))
@@ -324,7 +324,7 @@ Public Class FrmCNAcct
             Dim _Sql As String = ""
             Dim _dt As DataTable = Nothing
             _Sql = "Select FFreeze from S_CNAcct where FID=" & _fid & ""
-            _dt = SelectRecord(_Sql, ModCommon.ConnType.Access, True).Tables(0)
+            _dt = SelectRecord(_Sql, ModCommon.ConnType.DATA, True).Tables(0)
             ' A missing row or any error reports the account as frozen, so delete refuses it.
             If _dt Is Nothing Then Return True
             If _dt.Rows.Count <= 0 Then Return True
@@ -399,17 +399,17 @@ Public Class FrmCNAcct
 
             ' TOP 1 is enough, since the query only tests whether any row exists.
             _Sql = "Select top 1 * from S_CNJournal where FAcctID=" & _AcctID & ""
-            _dt = SelectRecord(_Sql, ModCommon.ConnType.Access, True).Tables(0)
+            _dt = SelectRecord(_Sql, ModCommon.ConnType.DATA, True).Tables(0)
             If _dt IsNot Nothing AndAlso _dt.Rows.Count > 0 Then
                 Return True
             End If
             _Sql = "Select top 1 * from S_CNBankStateMent where FAcctID=" & _AcctID & ""
-            _dt = SelectRecord(_Sql, ModCommon.ConnType.Access, True).Tables(0)
+            _dt = SelectRecord(_Sql, ModCommon.ConnType.DATA, True).Tables(0)
             If _dt IsNot Nothing AndAlso _dt.Rows.Count > 0 Then
                 Return True
             End If
             _Sql = "Select top 1 * from S_CNCashCount where FAcctID=" & _AcctID & ""
-            _dt = SelectRecord(_Sql, ModCommon.ConnType.Access, True).Tables(0)
+            _dt = SelectRecord(_Sql, ModCommon.ConnType.DATA, True).Tables(0)
             If _dt IsNot Nothing AndAlso _dt.Rows.Count > 0 Then
                 Return True
             End If

@@ -49,7 +49,7 @@ Partial Public Class FrmCNAcctCashReportChoose
             Dim tDt As DataTable = Nothing
 
             tSql = "Select FID,FAcctName as 账户名称 from S_CNAcct where FEnable=1"
-            tDt = ModCommon.SelectRecord(tSql, ModCommon.ConnType.SqlServer, True).Tables(0)
+            tDt = ModCommon.SelectRecord(tSql, ModCommon.ConnType.DATA, True).Tables(0)
 
             If tDt Is Nothing Then Exit Sub
 

@@ -81,7 +81,7 @@ Public Class FrmCNAcctEdit
             If mUpdate = False Then
                 ' Only a new account is checked for an existing row with the same trimmed name and
                 ' currency; an update skips this check.
-                rsTmp = SelectRecord("select top 1 * from S_CNAcct where FAcctName='" & ModCommon.CheckSQL(FAcctName) & "' And FCurrencyID=" & FCurrencyID, ModCommon.ConnType.OleDb, True)
+                rsTmp = SelectRecord("select top 1 * from S_CNAcct where FAcctName='" & ModCommon.CheckSQL(FAcctName) & "' And FCurrencyID=" & FCurrencyID, ModCommon.ConnType.DATA, True)
                 If rsTmp.Tables(0).Rows.Count > 0 Then
                     MessageBox.Show("存在相同的账户。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
@@ -118,14 +118,14 @@ Public Class FrmCNAcctEdit
             strSQL = "Select * from S_CNCurrency"
             ' The currency list has to be bound before the stored FCurrencyID is selected further
             ' down.
-            rsTmp = SelectRecord(strSQL, ModCommon.ConnType.OleDb, True).Tables(0)
+            rsTmp = SelectRecord(strSQL, ModCommon.ConnType.DATA, True).Tables(0)
             cbType.DataSource = rsTmp
             cbType.DisplayMember = "FCurrency"
             cbType.ValueMember = "FID"
             If mUpdate Then
                 Me.Text = "出纳账户 - 修改"
                 strSQL = "Select * from S_CNAcct where FID=" & mFID & ""
-                rsTmp = SelectRecord(strSQL, ModCommon.ConnType.OleDb, True).Tables(0)
+                rsTmp = SelectRecord(strSQL, ModCommon.ConnType.DATA, True).Tables(0)
                 ' If no row has this FID, the fields stay empty and editable; saving then updates
                 ' nothing, so the dialog never returns OK.
                 If rsTmp Is Nothing Then Exit Sub

@@ -14,11 +14,11 @@ Public Class FrmCNBankDepositAuto
             ' The settings table is kept to one row: all rows are deleted before the single
             ' insert, so Load only reads row 0.
             strSql = "Delete from S_CNBankAutoCheck"
-            If ModCommon.ExecuteQuerys(strSql, ModCommon.ConnType.SqlServer, True) Then
+            If ModCommon.ExecuteQuerys(strSql, ModCommon.ConnType.DATA, True) Then
                 strSql = "Insert into S_CNBankAutoCheck(FDate,FSummary,FClearingForm,FSettlement) values (" & (sNes(cbDate.Checked)) & "," & (sNes(cbSummary.Checked)) & "," & (sNes(cbBankSettlement.Checked)) & "," & (sNes(cbSettleNum.Checked)) & ")"
                 ' DialogResult becomes OK only when both the delete and the insert report success;
                 ' the form closes either way, so callers must check DialogResult.
-                If ModCommon.ExecuteQuerys(strSql, ModCommon.ConnType.SqlServer, True) Then
+                If ModCommon.ExecuteQuerys(strSql, ModCommon.ConnType.DATA, True) Then
                     Me.DialogResult = Windows.Forms.DialogResult.OK
                 End If
             End If
@@ -35,7 +35,7 @@ Public Class FrmCNBankDepositAuto
             Dim strsql As String = ""
             Dim dt As DataTable = Nothing
             strsql = "Select * from S_CNBankAutoCheck"
-            dt = ModCommon.SelectRecord(strsql, ModCommon.ConnType.SqlServer, True).Tables(0)
+            dt = ModCommon.SelectRecord(strsql, ModCommon.ConnType.DATA, True).Tables(0)
             If Not dt Is Nothing Then
                 ' With no saved row the check boxes keep their designer state, which is unchecked.
                 If dt.Rows.Count > 0 Then

@@ -33,7 +33,7 @@ Public Class FrmCNBankInfo
             Dim strSql As String = "Select FID,FCompany as 公司名称,FBank as 开户银行," & _
                 "FBankAcct as 银行账号,FProvince as 省,FCity as 市 from S_CNBankInfo "
 
-            Dim dt As DataTable = ModCommon.SelectRecord(strSql, ModCommon.ConnType.SqlServer, True).Tables(0)
+            Dim dt As DataTable = ModCommon.SelectRecord(strSql, ModCommon.ConnType.DATA, True).Tables(0)
             dgvBankInfo.DataSource = dt
             dgvBankInfo.Columns("FID").Visible = False
         Catch ex As Exception
@@ -90,7 +90,7 @@ Public Class FrmCNBankInfo
     Private Sub DeleteRows(ByVal _fid As Integer)
         Try
             Dim strSql As String = "Delete from S_CNBankInfo where FID=" & _fid & ""
-            ModCommon.ExecuteQuerys(strSql, ModCommon.ConnType.SqlServer, True)
+            ModCommon.ExecuteQuerys(strSql, ModCommon.ConnType.DATA, True)
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "CN00120", "", "")

@@ -40,7 +40,7 @@ Public Class FrmCNBankInfoEdit
                 ' Only runs when the account differs from the loaded one, so saving an edited
                 ' record with its own account unchanged doesn't match itself as a duplicate.
                 stquery = "Select * from S_CNBankInfo where FBankAcct='" & CheckSQL(mFBankAcct) & "'"
-                TBM = SelectRecord(stquery, ConnType.Main, True).Tables(0)
+                TBM = SelectRecord(stquery, ConnType.DATA, True).Tables(0)
                 ' With no result table the save stops without any message.
                 If TBM Is Nothing Then Return
                 If TBM.Rows.Count > 0 Then
@@ -55,7 +55,7 @@ Public Class FrmCNBankInfoEdit
                 stquery = "Insert into S_CNBankInfo(FBank,FCompany,FBankAcct,FProvince,FCity) values ('" & CheckSQL(mFBank) & "','" & CheckSQL(mFCompany) & "','" & CheckSQL(mFBankAcct) & "','" & CheckSQL(mFProvince) & "','" & CheckSQL(mFCity) & "')"
             End If
 
-            If ExecuteQuerys(stquery, ConnType.Main, True) = True Then
+            If ExecuteQuerys(stquery, ConnType.DATA, True) = True Then
                 ' Fields are cleared so the next entry starts blank when the form stays open.
                 txtAcctNum.Text = ""
                 txtBank.Text = ""
@@ -82,7 +82,7 @@ Public Class FrmCNBankInfoEdit
                 TBM = Nothing
 
                 stqueue = "Select * from S_CNBankInfo where FID=" & mBankID & ""
-                TBM = SelectRecord(stqueue, ConnType.Main, True).Tables(0)
+                TBM = SelectRecord(stqueue, ConnType.DATA, True).Tables(0)
                 If TBM Is Nothing Then Return
                 ' With no matching row the fields stay blank and the original account stays "", so
                 ' saving runs the full duplicate check.

@@ -85,7 +85,7 @@ Public Class FrmCNBankStateMent
             dtBankStateMent.Columns.Add("结账")
             '查询余额方向
             sSql = "Select Fyhdzd from S_CNDBSet"
-            dt = CommonClass.ModCommon.SelectRecord(sSql, CommonClass.ModCommon.ConnType.OleDb, True).Tables(0)
+            dt = CommonClass.ModCommon.SelectRecord(sSql, CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
             ' If any query returns no table, the method exits before binding, and the grid keeps
             ' whatever it showed before.
             If dt Is Nothing Then Exit Sub
@@ -98,14 +98,14 @@ Public Class FrmCNBankStateMent
             End If
             '查询期初余额
             sSql = "Select FBankBalance from S_CNAcct where FID=" & Me.mFAcctID & ""
-            dt = CommonClass.ModCommon.SelectRecord(sSql, CommonClass.ModCommon.ConnType.OleDb, True).Tables(0)
+            dt = CommonClass.ModCommon.SelectRecord(sSql, CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
             If dt Is Nothing Then Exit Sub
             If dt.Rows.Count > 0 Then
                 mFBalance = Fun.vNes(dt.Rows(0)("FBankBalance"))
             End If
             '查询期初之前的累计发生数据
             sSql = "Select FDate,Sum(FDebitMoney) as allDbMoney,Sum(FCreditMoney) as allCdMoney from S_CNBankStateMent where FAcctID=" & Me.mFAcctID & " And FDate<#" & Fun.Nes(Me.mFbgDate.ToString("yyyy-MM-dd")) & "# Group by FDate order by FDate asc"
-            dt = CommonClass.ModCommon.SelectRecord(sSql, CommonClass.ModCommon.ConnType.OleDb, True).Tables(0)
+            dt = CommonClass.ModCommon.SelectRecord(sSql, CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
             If dt Is Nothing Then Exit Sub
             Dim allDbMoney As Double
             Dim allCdMoney As Double
@@ -159,7 +159,7 @@ Public Class FrmCNBankStateMent
                 dtBankStateMent.Rows.Add(nowRow)
             End If
             sSql = "Select * from S_CNBankStateMent where FAcctID=" & Me.mFAcctID & " And FDate>=#" & Fun.Nes(Me.mFbgDate.ToString("yyyy-MM-dd")) & "# And FDate<=#" & Fun.Nes(Me.mFedDate.ToString("yyyy-MM-dd")) & "#  Order By FDate"
-            dt = CommonClass.ModCommon.SelectRecord(sSql, CommonClass.ModCommon.ConnType.OleDb, True).Tables(0)
+            dt = CommonClass.ModCommon.SelectRecord(sSql, CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
             If dt Is Nothing Then Exit Sub
             Dim tBalance As Double = 0
             '计算期初金额
@@ -364,7 +364,7 @@ Public Class FrmCNBankStateMent
             Dim sSql As String = ""
             Dim dt As DataTable = Nothing
             sSql = "Select IsPost from S_CNBankStateMent where FID=" & _mFID & ""
-            dt = CommonClass.ModCommon.SelectRecord(sSql, CommonClass.ModCommon.ConnType.OleDb, True).Tables(0)
+            dt = CommonClass.ModCommon.SelectRecord(sSql, CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
             If dt Is Nothing Then Return False
             If dt.Rows.Count <= 0 Then Return False
             ' On a missing row or a failed lookup this returns False, so the caller goes ahead
@@ -383,7 +383,7 @@ Public Class FrmCNBankStateMent
             Dim sSql As String = ""
             Dim dt As DataTable = Nothing
             sSql = "Select FIdentify from S_CNBankStateMent where FID=" & _mFID & ""
-            dt = CommonClass.ModCommon.SelectRecord(sSql, CommonClass.ModCommon.ConnType.OleDb, True).Tables(0)
+            dt = CommonClass.ModCommon.SelectRecord(sSql, CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
             If dt Is Nothing Then Return False
             If dt.Rows.Count <= 0 Then Return False
             ' Same fallback as GetIsPost: a missing row or an exception returns False.

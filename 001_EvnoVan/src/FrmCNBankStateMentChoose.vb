@@ -54,7 +54,7 @@ Public Class FrmCNBankStateMentChoose
             Dim sql As String = ""
             Dim dt As DataTable = Nothing
             sql = "Select * from S_CNAcct where FAcctType=1 And FEnable=1"
-            dt = SelectRecord(sql, ConnType.SqlServer, True).Tables(0)
+            dt = SelectRecord(sql, ConnType.DATA, True).Tables(0)
             cbAcct.DataSource = dt
             cbAcct.DisplayMember = "FAcctName"
             cbAcct.ValueMember = "FID"
@@ -67,7 +67,7 @@ Public Class FrmCNBankStateMentChoose
 
     Private Sub cbAcct_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbAcct.SelectedIndexChanged
         Try
-            Dim _Ds As DataSet = SelectRecord("Select c.FCurrency from S_CNCurrency c left join S_CNAcct a on a.FCurrencyID=c.FID where a.FID=" & CStr(Fun.vNes(cbAcct.SelectedValue)), ConnType.SqlServer, True)
+            Dim _Ds As DataSet = SelectRecord("Select c.FCurrency from S_CNCurrency c left join S_CNAcct a on a.FCurrencyID=c.FID where a.FID=" & CStr(Fun.vNes(cbAcct.SelectedValue)), ConnType.DATA, True)
             ' A missing result set leaves the currency and date limits from the previous account
             ' unchanged.
             If _Ds Is Nothing Then Exit Sub

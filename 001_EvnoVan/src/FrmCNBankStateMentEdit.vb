@@ -116,7 +116,7 @@ Public Class FrmCNBankStateMentEdit
 
             ' The caller is refreshed and DialogResult set only when the statement succeeds. On
             ' failure the dialog stays open with its input.
-            If ExecuteQuerys(mSql, ConnType.Access, True) Then
+            If ExecuteQuerys(mSql, ConnType.DATA, True) Then
                 If Not mFrmCNInitOutStandAccount Is Nothing Then
                     mFrmCNInitOutStandAccount.loadInitInfo()
                 End If
@@ -215,7 +215,7 @@ Public Class FrmCNBankStateMentEdit
             If FEdit Then
 
                 mSql = "Select * from S_CNBankStateMent where FID=" & mFID & ""
-                mDs = SelectRecord(mSql, ConnType.Access, True).Tables(0)
+                mDs = SelectRecord(mSql, ConnType.DATA, True).Tables(0)
 
                 ' Edit mode with no matching data leaves the defaults set above.
                 If mDs Is Nothing Then

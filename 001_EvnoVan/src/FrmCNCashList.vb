@@ -118,7 +118,7 @@ Public Class FrmCNCashList
                 End If
             End If
 
-            dtData = ModCommon.SelectRecord(strSql, ModCommon.ConnType.OleDb, True).Tables(0)
+            dtData = ModCommon.SelectRecord(strSql, ModCommon.ConnType.DATA, True).Tables(0)
 
             dgvInfo.DataSource = dtData
 
@@ -237,7 +237,7 @@ Public Class FrmCNCashList
             Dim dt As DataTable = Nothing
 
             sql = "Select FIsPost from S_CNCashCount where FID=" & _mFID & ""
-            dt = ModCommon.SelectRecord(sql, ModCommon.ConnType.OleDb, True).Tables(0)
+            dt = ModCommon.SelectRecord(sql, ModCommon.ConnType.DATA, True).Tables(0)
             If dt Is Nothing Then Return False
             If dt.Rows.Count <= 0 Then Return False
             Return Not Fun.bNes(CInt(dt.Rows(0)("FIsPost")))

@@ -55,7 +55,7 @@ Public Class FrmCNChooseJournalAcct
                 Dim strSQL As String = ""
                 Dim tab As DataTable = Nothing
                 strSQL = "Select * from S_CNAcct where FAcctType=" & mAType & " And FEnable=1"
-                tab = SelectRecord(strSQL, ConnType.Main, True).Tables(0)
+                tab = SelectRecord(strSQL, ConnType.DATA, True).Tables(0)
                 cbAcct.DataSource = tab
                 cbAcct.DisplayMember = "FAcctName"
                 cbAcct.ValueMember = "FID"
@@ -85,7 +85,7 @@ Public Class FrmCNChooseJournalAcct
             Dim strSQL As String = ""
             Dim tab As DataTable = Nothing
             strSQL = "Select * from S_CNAcct a left join S_CNCurrency c on a.FCurrencyID=c.FID where a.FID=" & vNes(cbAcct.SelectedValue) & ""
-            tab = SelectRecord(strSQL, ConnType.Main, True).Tables(0)
+            tab = SelectRecord(strSQL, ConnType.DATA, True).Tables(0)
             If Not tab Is Nothing Then
                 If tab.Rows.Count > 0 Then
                     txtCuy.Text = Nes(tab.Rows(0)("FCurrency"))

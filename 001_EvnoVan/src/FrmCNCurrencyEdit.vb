@@ -61,7 +61,7 @@ Public Class FrmCNCurrencyEdit
             ' "" and mName is never empty here, so the check always runs.
             If _mCurrencyName <> mName Then
                 mStrSQL = "Select * from S_CNCurrency where FCurrency='" & CheckSQL(mName) & "'"
-                BalRt = SelectRecord(mStrSQL, ConnType.SqlServer, True).Tables(0)
+                BalRt = SelectRecord(mStrSQL, ConnType.DATA, True).Tables(0)
                 If Not BalRt Is Nothing Then
                     If BalRt.Rows.Count > 0 Then
                         MessageBox.Show("存在相同的币别名称,请重新输入。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -76,7 +76,7 @@ Public Class FrmCNCurrencyEdit
             Else
                 mStrSQL = "Insert into S_CNCurrency(FCurrency,FExchange,FChSign,FEnSign) values ('" & CheckSQL(mName) & "'," & mExchange & ",'" & CheckSQL(mChSign) & "','" & CheckSQL(mEnSign) & "')"
             End If
-            If ExecuteQuerys(mStrSQL, ConnType.SqlServer, True) Then
+            If ExecuteQuerys(mStrSQL, ConnType.DATA, True) Then
                 ' Setting DialogResult closes the modal dialog. If the statement reports failure,
                 ' the dialog stays open with the input kept.
                 Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -100,7 +100,7 @@ Public Class FrmCNCurrencyEdit
             If _mUpdate Then
                 Dim mStrSQL As String = "Select * from S_CNCurrency where FID=" & mFID & ""
                 Dim mData As System.Data.DataTable = Nothing
-                mData = SelectRecord(mStrSQL, ConnType.SqlServer, True).Tables(0)
+                mData = SelectRecord(mStrSQL, ConnType.DATA, True).Tables(0)
                 If mData Is Nothing Then Return
                 If mData.Rows.Count <= 0 Then Return
 

@@ -30,7 +30,7 @@ Public Class FrmCNDBSet
             Dim strSQL As String = ""
             ' The table is rewritten in full: every row is deleted, then one new row is inserted.
             strSQL = "Delete from S_CNDBSet"
-            If ExecuteQuerys(strSQL, ConnType.SqlServer, True) Then
+            If ExecuteQuerys(strSQL, ConnType.DATA, True) Then
                 ' The combo index (0 or 1) is stored as is. loadInfo maps 0 back to index 0 and
                 ' any other value to index 1.
                 _Fcnbhlx = cbcnbh.SelectedIndex
@@ -57,7 +57,7 @@ Public Class FrmCNDBSet
                 _Fcnbhlx & "," & _Fcnpzlx & "," & _Fyhdzd & "," & _Fzhtsjz & "," & _
                 _Fwldwlx & "," & _Fpzh & "," & _Fcnbh & "," & _Fjsfs & "," & _Fjsh & "," & _Fzy & "," & _
                 _Fbm & "," & _Ffkr & "," & _Fwldw & "," & _Fhsxm & "," & _FcnbhAuto & ")"
-                If Not ExecuteQuerys(strSQL, ConnType.SqlServer, True) Then
+                If Not ExecuteQuerys(strSQL, ConnType.DATA, True) Then
                     MessageBox.Show("系统设置失败。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ' Returning here skips loadDBSet and leaves the dialog open so the user can
                     ' retry.
@@ -81,7 +81,7 @@ Public Class FrmCNDBSet
             Dim strSQL As String = ""
             Dim dsDBSet As DataTable = Nothing
             strSQL = "Select * from S_CNDBSet"
-            dsDBSet = SelectRecord(strSQL, ConnType.SqlServer, True).Tables(0)
+            dsDBSet = SelectRecord(strSQL, ConnType.DATA, True).Tables(0)
             If Not dsDBSet Is Nothing Then
                 ' Only the first row is read. With no rows, every field keeps its current value.
                 If dsDBSet.Rows.Count > 0 Then

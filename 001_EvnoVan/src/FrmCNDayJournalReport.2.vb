@@ -201,7 +201,7 @@ Public Class FrmCNDayJournalReport
             End If
 
             sql = "Select FAcctName,FCurrency,FAcctType,FDayBalance,FBankBalance,FDayDbAccumulate,FDayCbAccumulate,FExchange from S_CNAcct a left join S_CNCurrency c on a.FCurrencyID=c.FID where a.FID=" & FAcctID & ""
-            dt = CommonClass.ModCommon.SelectRecord(sql, CommonClass.ModCommon.ConnType.Access, True).Tables(0)
+            dt = CommonClass.ModCommon.SelectRecord(sql, CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
             If dt IsNot Nothing AndAlso dt.Rows.Count > 0 Then
                 EndBBalance = vNes(dt.Rows(0)("FDayBalance"))
                 EndYBalance_EV = vNes(dt.Rows(0)("FDayDbAccumulate"))
@@ -211,7 +211,7 @@ Public Class FrmCNDayJournalReport
             sql = "Select AddDate,Sum(DebitMoney) as allDbMoney," & _
                   "Sum(CreditMoney) as allCdMoney from S_CNJournal where FAcctID=" & FAcctID & _
                   " And JouranalType=" & JourType & " And AddDate<#" & Nes(_begFCreateDate.ToString("yyyy-MM-dd")) & "# Group by AddDate order by AddDate asc"
-            dt = CommonClass.ModCommon.SelectRecord(sql, CommonClass.ModCommon.ConnType.Access, True).Tables(0)
+            dt = CommonClass.ModCommon.SelectRecord(sql, CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
             ' A failed query exits without touching the grid, so the previous report stays
             ' visible.
             If dt Is Nothing Then Exit Sub
@@ -237,7 +237,7 @@ Public Class FrmCNDayJournalReport
                 Call FirstRow(dgt, IsDebit, CurdayDbMoney, CurdayCbMoney, EndBBalance, True, EndFExchange)
             End If
             sql = "Select FID,FIdentify,IsPost,AddDate as 日期,CashierNum as 出纳编号,Opposite as 对方科目,VoucherNum as 凭证号,Settlement as 结算方式,SettlementNum as 结算号,Summary as 摘要,DebitMoney as 借方金额,CreditMoney as 贷方金额,Exchange as 汇率,DepartMent as 部门,Personnel as 职员,CheckProject as 核算项目,BType as 往来单位,PostUser as 过账人,BulidUser as 制单人 from S_CNJournal where JouranalType=" & JourType & " And FAcctID=" & FAcctID & " order by AddDate"
-            dt = CommonClass.ModCommon.SelectRecord(sql, CommonClass.ModCommon.ConnType.Access, True).Tables(0)
+            dt = CommonClass.ModCommon.SelectRecord(sql, CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
             If dt Is Nothing Then Exit Sub
             '当期发生额
             For i As Integer = 0 To dt.Rows.Count - 1

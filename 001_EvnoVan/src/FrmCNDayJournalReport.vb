@@ -153,7 +153,7 @@ Public Class FrmCNDayJournalReport
             End If
             ''
             queryString = "Select FAcctName,FCurrency,FAcctType,FDayBalance,FBankBalance,FDayDbAccumulate,FDayCbAccumulate,FExchange from S_CNAcct a left join S_CNCurrency c on a.FCurrencyID=c.FID where a.FID=" & FAcctID & ""
-            resultData = CommonClass.ModCommon.SelectRecord(queryString, CommonClass.ModCommon.ConnType.Access, True).Tables(0)
+            resultData = CommonClass.ModCommon.SelectRecord(queryString, CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
 
             If Not resultData Is Nothing AndAlso resultData.Rows.Count > 0 Then
                 acctBalance = Fun.vNes(resultData.Rows(0).Item("FDayBalance"))
@@ -165,7 +165,7 @@ Public Class FrmCNDayJournalReport
 
             '取开始日期之前的借贷发生额，作为期初余额或上期结转
             queryString = "Select AddDate,Sum(DebitMoney) as allDbMoney,Sum(CreditMoney) as allCdMoney from S_CNJournal where FAcctID=" & FAcctID & " And JouranalType=" & JourType & " And AddDate<#" & Fun.Nes(dateBeg.ToString("yyyy-MM-dd")) & "# Group by AddDate order by AddDate asc"
-            resultData = CommonClass.ModCommon.SelectRecord(queryString, CommonClass.ModCommon.ConnType.Access, True).Tables(0)
+            resultData = CommonClass.ModCommon.SelectRecord(queryString, CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
 
 
             ' When the query yields no table, the grid keeps whatever report it showed before.
@@ -202,7 +202,7 @@ Public Class FrmCNDayJournalReport
 
             '==============取指定科目的所有日记账
             queryString = "Select FID,FIdentify,IsPost,AddDate as 日期,CashierNum as 出纳编号,Opposite as 对方科目,VoucherNum as 凭证号,Settlement as 结算方式,SettlementNum as 结算号,Summary as 摘要,DebitMoney as 借方金额,CreditMoney as 贷方金额,Exchange as 汇率,DepartMent as 部门,Personnel as 职员,CheckProject as 核算项目,BType as 往来单位,PostUser as 过账人,BulidUser as 制单人 from S_CNJournal where JouranalType=" & JourType & " And FAcctID=" & FAcctID & " order by AddDate"
-            resultData = CommonClass.ModCommon.SelectRecord(queryString, CommonClass.ModCommon.ConnType.Access, True).Tables(0)
+            resultData = CommonClass.ModCommon.SelectRecord(queryString, CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
 
             If resultData Is Nothing Then Exit Sub
 

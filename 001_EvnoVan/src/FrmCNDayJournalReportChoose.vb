@@ -47,7 +47,7 @@ Public Class FrmCNDayJournalReportChoose
 
                 ' mAType is matched to FAcctType, and only enabled accounts are listed.
                 filter = "Select * from S_CNAcct where FAcctType=" & mAType & " And FEnable=1"
-                dt = SelectRecord(filter, ConnType.SqlServer, True).Tables(0)
+                dt = SelectRecord(filter, ConnType.DATA, True).Tables(0)
 
                 cbAcct.DataSource = dt
                 cbAcct.DisplayMember = "FAcctName"
@@ -96,7 +96,7 @@ Public Class FrmCNDayJournalReportChoose
 
     Private Sub cbAcct_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbAcct.SelectedIndexChanged
         Try
-            Dim ds As DataSet = SelectRecord("Select c.FCurrency from S_CNCurrency c left join S_CNAcct a on a.FCurrencyID=c.FID where a.FID=" & vNes(cbAcct.SelectedValue), ConnType.SqlServer, True)
+            Dim ds As DataSet = SelectRecord("Select c.FCurrency from S_CNCurrency c left join S_CNAcct a on a.FCurrencyID=c.FID where a.FID=" & vNes(cbAcct.SelectedValue), ConnType.DATA, True)
             If ds Is Nothing Then Return
             ' With no currency row, txtCuy keeps the previous account's text.
             If ds.Tables(0).Rows.Count > 0 Then

@@ -52,7 +52,7 @@ Public Class FrmCNDepartment
             Me.lbDepartment.DataSource = Nothing
             Dim dt As DataTable
             Dim ssql As String = "Select * from S_CNDepartment"
-            dt = SelectRecord(ssql, ConnType.SqlServer, True).Tables(0)
+            dt = SelectRecord(ssql, ConnType.DATA, True).Tables(0)
             If dt Is Nothing Then Exit Sub
             Me.lbDepartment.DataSource = dt
             Me.lbDepartment.DisplayMember = "FDepartMent"
@@ -74,7 +74,7 @@ Public Class FrmCNDepartment
                 Exit Sub
             End If
             ssql = "Insert into S_CNDepartment(FDepartMent) values ('" & CheckSQL(sname) & "')"
-            If ExecuteQuerys(ssql, ConnType.SqlServer, True) Then
+            If ExecuteQuerys(ssql, ConnType.DATA, True) Then
                 Call loadDep()
                 Me.txtName.Text = ""
             End If
@@ -87,7 +87,7 @@ Public Class FrmCNDepartment
     Private Function ExistName(ByVal _sname As String) As Boolean
         Dim dt As DataTable
         Try
-            dt = SelectRecord("Select * from S_CNDepartment where FDepartMent='" & CheckSQL(_sname) & "'", ConnType.SqlServer, True).Tables(0)
+            dt = SelectRecord("Select * from S_CNDepartment where FDepartMent='" & CheckSQL(_sname) & "'", ConnType.DATA, True).Tables(0)
             If dt Is Nothing Then
                 Return False
             ElseIf dt.Rows.Count > 0 Then
@@ -108,7 +108,7 @@ Public Class FrmCNDepartment
     Private Sub btnDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDel.Click
         Try
             If Me.lbDepartment.SelectedValue Is Nothing Then Exit Sub
-            Dim ds As DataSet = SelectRecord("select * from S_CNPersonal Where FDepartID=" & Me.lbDepartment.SelectedValue & "", ConnType.SqlServer, True)
+            Dim ds As DataSet = SelectRecord("select * from S_CNPersonal Where FDepartID=" & Me.lbDepartment.SelectedValue & "", ConnType.DATA, True)
             If ds Is Nothing Then
                 Exit Sub
             End If
@@ -117,7 +117,7 @@ Public Class FrmCNDepartment
                 Exit Sub
             End If
             Dim ssql As String = "Delete from S_CNDepartment where FID=" & Me.lbDepartment.SelectedValue & ""
-            If ExecuteQuerys(ssql, ConnType.SqlServer, True) Then
+            If ExecuteQuerys(ssql, ConnType.DATA, True) Then
                 Call loadDep()
                 Me.txtName.Text = ""
             End If
@@ -137,7 +137,7 @@ Public Class FrmCNDepartment
                 Exit Sub
             End If
             If Me.lbDepartment.SelectedValue Is Nothing Then Exit Sub
-            If ExecuteQuerys("Update S_CNDepartment set FDepartMent='" & CheckSQL(sname) & "' where FID=" & sID & "", ConnType.SqlServer, True) Then
+            If ExecuteQuerys("Update S_CNDepartment set FDepartMent='" & CheckSQL(sname) & "' where FID=" & sID & "", ConnType.DATA, True) Then
                 Call loadDep()
                 Me.lbDepartment.SelectedIndex = Me.lbDepartment.FindString(Me.txtName.Text.Trim)
             End If

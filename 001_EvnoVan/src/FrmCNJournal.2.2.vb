@@ -130,7 +130,7 @@ Partial Public Class FrmCNJournal
             strSql = "Delete from S_DisPlay where NoteID='" & _jourType & "'"
             strSqls = New Collection
             strSqls.Add(strSql)
-            If ExecuteQuerys(strSql, ConnType.specifyConn, True) Then
+            If ExecuteQuerys(strSql, ConnType.DATA, True) Then
                 ' The loop starts at 1, so column 0 is never stored.
                 For i As Integer = 1 To dgvInfo.Columns.Count - 1
                     strSqls.Add("Insert into S_DisPlay(NoteID,ColumnName,DisPlayIndex,IsDisPlay,ColumnWidth) values ('" & _jourType & "','" & dgvInfo.Columns(i).Name & "'," & dgvInfo.Columns(i).DisplayIndex & "," & sNes(dgvInfo.Columns(i).Visible) & ",'" & dgvInfo.Columns(i).Width & "')")
@@ -155,7 +155,7 @@ Partial Public Class FrmCNJournal
             ' other columns.
             Dim strSql As String = "Select * from S_DisPlay where NoteID='" & _jourType & "' order by DisPlayIndex"
             Dim _dt As DataTable
-            _dt = SelectRecord(strSql, ConnType.specifyConn, True).Tables(0)
+            _dt = SelectRecord(strSql, ConnType.DATA, True).Tables(0)
             ' With zero rows the current layout is left unchanged.
             If _dt Is Nothing Then Exit Sub
             For i As Integer = 0 To _dt.Rows.Count - 1

@@ -128,7 +128,7 @@ Partial Public Class FrmCNJournal
             ' If the account row is missing, the opening balance, stored accumulations and rate
             ' all stay 0 and the currency is empty.
             sql = "Select FAcctName,FCurrency,FAcctType,FDayBalance,FBankBalance,FDayDbAccumulate,FDayCbAccumulate,FExchange from S_CNAcct a" & " left join S_CNCurrency c on a.FCurrencyID=c.FID where a.FID=" & acctID & ""
-            mDt = SelectRecord(sql, ConnType.SqlServer, True).Tables(0)
+            mDt = SelectRecord(sql, ConnType.DATA, True).Tables(0)
             If Not mDt Is Nothing AndAlso mDt.Rows.Count > 0 Then
                 fcurrency = Nes(mDt.Rows(0)("FCurrency"))
                 Dim drAddInfo As String
@@ -163,7 +163,7 @@ Partial Public Class FrmCNJournal
             "JouranalType=" & JourType & " And FAcctID=" & acctID & "" & _
             " Group by AddDate order by AddDate asc"
 
-            mDt = SelectRecord(sql, ConnType.SqlServer, True).Tables(0)
+            mDt = SelectRecord(sql, ConnType.DATA, True).Tables(0)
             If mDt Is Nothing Then Exit Sub
             If mDt.Rows.Count > 0 Then
                 FfDate = Nes(mDt.Rows(0)("AddDate"))
@@ -196,7 +196,7 @@ Partial Public Class FrmCNJournal
             "Summary as 摘要,DebitMoney as 借方金额,CreditMoney as 贷方金额,Exchange as 汇率,DepartMent as 部门," & _
             "Personnel as 职员,CheckProject as 核算项目,BType as 往来单位,PostUser as 过账人,BulidUser as 制单人," & _
             "FFjzs as 附件张数  from S_CNJournal where JouranalType=" & JourType & " And FAcctID=" & acctID & " order by AddDate,CashierNum"
-            mDt = SelectRecord(sql, ConnType.SqlServer, True).Tables(0)
+            mDt = SelectRecord(sql, ConnType.DATA, True).Tables(0)
             If mDt Is Nothing Then Exit Sub
             ' The query returns every date. Rows outside the range are skipped here, so earlier
             ' movements are not added twice to the running balance.

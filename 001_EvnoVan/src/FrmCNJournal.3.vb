@@ -36,7 +36,7 @@ Partial Public Class FrmCNJournal
             Dim _sql As String = ""
             _dt = Nothing
             _sql = "Select IsPost from S_CNJournal where FID=" & _mFID & ""
-            _dt = SelectRecord(_sql, ConnType.NTERP, True).Tables(0)
+            _dt = SelectRecord(_sql, ConnType.DATA, True).Tables(0)
             If _dt Is Nothing Then Return False
             If _dt.Rows.Count <= 0 Then Return False
             ' A missing table or row gives False. Any exception also gives False, so callers
@@ -54,7 +54,7 @@ Partial Public Class FrmCNJournal
             Dim _sql As String = ""
             _dt = Nothing
             _sql = "Select FIdentify from S_CNJournal where FID=" & _mFID & ""
-            _dt = SelectRecord(_sql, ConnType.NTERP, True).Tables(0)
+            _dt = SelectRecord(_sql, ConnType.DATA, True).Tables(0)
             If _dt Is Nothing Then Return False
             If _dt.Rows.Count <= 0 Then Return False
             Return Not bNes(CInt(_dt.Rows(0)("FIdentify")))
@@ -459,13 +459,13 @@ Partial Public Class FrmCNJournal
             Dim _sql As String = "Select * from S_NoteLink where FGuid='" & Replace(Me.mNoteID, "'", "''") & "'"
             Dim _dt As DataTable = Nothing
             Dim _fileName As String = ""
-            _dt = SelectRecord(_sql, ConnType.NTERP, True).Tables(0)
+            _dt = SelectRecord(_sql, ConnType.DATA, True).Tables(0)
             If Not _dt Is Nothing AndAlso _dt.Rows.Count > 0 Then
                 ' A stored "MainPath\" prefix is swapped for the current MainPath. With no row, an
                 ' empty file name is passed to OpenConnections.
                 _fileName = Replace(Nes(_dt.Rows(0)("FFileName")), "MainPath\", MainPath)
             End If
-            Return OpenConnections(_fileName, ConnType.IniFile)
+            Return OpenConnections(_fileName, ConnType.Template)
         Catch ex As Exception
             CommonClass.ModCommon.WriteErrorLogs(ex.ToString)
             Return False
@@ -484,7 +484,7 @@ Partial Public Class FrmCNJournal
             ' Only the first row for this journal type is used. If there is none, mNoteID and
             ' Fun.NoteID keep their earlier values.
             _sql = "Select * from S_CNConnectSysBill where FType=" & Me.JourType & ""
-            _dt = SelectRecord(_sql, ConnType.NTERP, True).Tables(0)
+            _dt = SelectRecord(_sql, ConnType.DATA, True).Tables(0)
             If _dt.Rows.Count > 0 Then
                 Me.mNoteID = Nes(_dt.Rows(0)("FNoteID"))
                 ' Fun.NoteID is kept equal to mNoteID for code outside this form.
@@ -501,7 +501,7 @@ Partial Public Class FrmCNJournal
             Dim dtTemp As DataTable
             Dim dsTemp As DataSet
             ''获取基础信息里的背景图片信息
-            dsTemp = SelectRecord("Select * From S_Base", ConnType.IniFile, True)
+            dsTemp = SelectRecord("Select * From S_Base", ConnType.Template, True)
             ' A missing data set or base row leaves the earlier background settings in place.
             If dsTemp Is Nothing Then Exit Sub
             ''加载基础信息

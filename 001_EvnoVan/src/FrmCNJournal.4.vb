@@ -167,7 +167,7 @@ Partial Public Class FrmCNJournal
             Insert_tb = Nothing
             tb = Nothing
             mSql = "Select * from S_CNConnectSys"
-            Insert_tb = SelectRecord(mSql, ConnType.Sys, True).Tables(0)
+            Insert_tb = SelectRecord(mSql, ConnType.DATA, True).Tables(0)
             If Not Insert_tb Is Nothing AndAlso Insert_tb.Rows.Count > 0 Then
                 ' FType selects the connection path: 0 is the mini version, every other value is
                 ' the SQL Server path.
@@ -190,7 +190,7 @@ Partial Public Class FrmCNJournal
                 Insert_tb = CommonRecords(Me.mType).Tables(0)
                 If Not Insert_tb Is Nothing Then
                     mSql = "Select * from S_CNJournal"
-                    tb = SelectRecord(mSql, ConnType.Sys, True).Tables(0)
+                    tb = SelectRecord(mSql, ConnType.DATA, True).Tables(0)
                     For i = 0 To Insert_tb.Rows.Count - 1
                         mDate = Convert.ToDateTime(Insert_tb.Rows(i)!日期)
                         ' Entries dated before the first day of the close month are skipped.
@@ -335,9 +335,9 @@ out:
             Dim _sqlconn As SqlClient.SqlConnection
             Dim _sqlCmd As SqlClient.SqlCommand
             Dim _ds As New DataSet
-            Dim _oleDa As OleDb.OleDbDataAdapter
-            Dim _oleConn As OleDb.OleDbConnection
-            Dim _oleCmd As OleDb.OleDbCommand
+            Dim _oleDa As OleDbDataAdapter
+            Dim _oleConn As OleDbConnection
+            Dim _oleCmd As OleDbCommand
             ' A query is only built for JourType 0. Every other journal type gets no query and
             ' returns Nothing.
             Select Case _type
@@ -366,7 +366,7 @@ out:
                 Case eDataBaseType.KisBiaozhunMini '迷你版
                     _connString = GetConnectString()
                     If _connString = "" Then Return Nothing
-                    _oleConn = New OleDb.OleDbConnection
+                    _oleConn = New OleDbConnection
                     Try
                         _oleConn.ConnectionString = _connString
                         _oleConn.Open()
@@ -379,11 +379,11 @@ out:
                         _oleConn.ConnectionString = _connString
                         _oleConn.Open()
                     End Try
-                    _oleCmd = New OleDb.OleDbCommand
+                    _oleCmd = New OleDbCommand
                     _oleCmd.Connection = _oleConn
                     _oleCmd.CommandText = cmdtext
                     _oleCmd.CommandType = CommandType.Text
-                    _oleDa = New OleDb.OleDbDataAdapter(_oleCmd)
+                    _oleDa = New OleDbDataAdapter(_oleCmd)
                     ' The connection is closed only after Fill succeeds; on an exception, control
                     ' goes straight to the outer Catch.
                     _oleDa.Fill(_ds)
@@ -447,7 +447,7 @@ out:
             Dim mSql As String = ""
             Dim tb As DataTable = Nothing
             mSql = "Select * from S_CNConnectSysBill where FType=" & JourType & ""
-            tb = SelectRecord(mSql, ConnType.Sys, True).Tables(0)
+            tb = SelectRecord(mSql, ConnType.DATA, True).Tables(0)
             If Not tb Is Nothing Then
                 If tb.Rows.Count > 0 Then
                     mNoteGuid = Nes(tb.Rows(0)("FNoteID"))
@@ -463,9 +463,9 @@ out:
                 ' Deleting and then inserting keeps a single template row per FType. If the insert
                 ' fails, the previous link is already removed.
                 mSql = "Delete from S_CNConnectSysBill where FType=" & JourType & ""
-                If ExecuteQuerys(mSql, ConnType.Sys, True) Then
+                If ExecuteQuerys(mSql, ConnType.DATA, True) Then
                     mSql = "Insert into S_CNConnectSysBill(FNoteID,FType) values ('" & frm.NoteGuid & "'," & JourType & ")"
-                    If ExecuteQuerys(mSql, ConnType.Sys, True) Then
+                    If ExecuteQuerys(mSql, ConnType.DATA, True) Then
                         ' Field mapping opens right after a template is saved, because it reads
                         ' the row just inserted.
                         tsField_Click(sender, e)
@@ -484,7 +484,7 @@ out:
             Dim mSql As String = ""
             Dim tb As DataTable = Nothing
             mSql = "Select * from S_CNConnectSysBill where FType=" & JourType & ""
-            tb = SelectRecord(mSql, ConnType.Sys, True).Tables(0)
+            tb = SelectRecord(mSql, ConnType.DATA, True).Tables(0)
             If tb Is Nothing Then Exit Sub
             ' Field mapping needs a stored template row with a non-empty FNoteID. If tb is
             ' Nothing, the handler exits without a message.
@@ -518,14 +518,14 @@ out:
             mSql = ""
             tb = Nothing
             mSql = "Select * from S_CNConnectSysBill where FType=" & JourType & ""
-            tb = SelectRecord(mSql, ConnType.Sys, True).Tables(0)
+            tb = SelectRecord(mSql, ConnType.DATA, True).Tables(0)
             If Not tb Is Nothing Then
                 If tb.Rows.Count > 0 Then
                     mNoteGuid = Nes(tb.Rows(0)("FNoteID"))
                 End If
             End If
             mSql = "Select * from S_NoteLink where FGuid='" & mNoteGuid & "'"
-            tb = SelectRecord(mSql, ConnType.Sys, True).Tables(0)
+            tb = SelectRecord(mSql, ConnType.DATA, True).Tables(0)
             If Not tb Is Nothing Then
                 If tb.Rows.Count > 0 Then
                     mNoteName = tb.Rows(0)("FCaption")
@@ -544,7 +544,7 @@ out:
                         Dim lID As Integer = CType(dgvInfo.Rows(mRowIndex).Cells("FID").Value, Integer)
                         ' If the note file cannot be opened, the handler returns without opening
                         ' the editor.
-                        If Not OpenConnections(mFilePath, ConnType.Note) Then Return
+                        If Not OpenConnections(mFilePath, ConnType.Template) Then Return
 
                         Dim mClientBill As New FrmEdit(0, "", False, "", "", Nothing, -1, "", "")
                         mClientBill.NoteName = mNoteName

@@ -148,7 +148,7 @@ Partial Public Class FrmCNJournal
             ' The delete runs on its own first, and the inserts run only if it succeeds. Comdlist
             ' also begins with the same delete, so the batch clears the rows again before
             ' inserting.
-            If ExecuteQuerys(lstrComd, ConnType.yufeisuan, True) = True Then
+            If ExecuteQuerys(lstrComd, ConnType.DATA, True) = True Then
                 Dim jjj As Integer
                 ' Starts at 1, so column 0 is never saved, and setGridStyle likewise leaves it
                 ' editable.
@@ -172,7 +172,7 @@ Partial Public Class FrmCNJournal
         Dim ldt As DataTable
         Try
             lstrSelect = "Select * from S_DisPlay where NoteID='" & _jourType & "' order by DisPlayIndex"
-            ldt = SelectRecord(lstrSelect, ConnType.yufeisuan, True).Tables(0)
+            ldt = SelectRecord(lstrSelect, ConnType.DATA, True).Tables(0)
             If ldt Is Nothing Then Exit Sub
             Dim lk As Integer
             For lk = 0 To ldt.Rows.Count - 1

@@ -57,7 +57,7 @@ Public Class FrmCNJournalConnectField
             _FBTypeGuid = Fun.Nes(dgvInfo.Rows(11).Cells(1).Tag)
             _FPostUserGuid = Fun.Nes(dgvInfo.Rows(12).Cells(1).Tag)
             sql = "Select FID from S_CNConnectSysBill where FNoteID='" & SqlStr(Me.mGuid) & "'"
-            dt = SelectRecord(sql, ConnType.Main, True).Tables(0)
+            dt = SelectRecord(sql, ConnType.DATA, True).Tables(0)
             If Not dt Is Nothing AndAlso dt.Rows.Count > 0 Then
                 _scount = Fun.vNes(dt.Rows(0).Item("FID"))
             End If
@@ -67,7 +67,7 @@ Public Class FrmCNJournalConnectField
                 sql = "Delete from S_CNConnectSysField where FNoteGuid='" & SqlStr(Me.mGuid) & "'"
                 ' Delete and insert are separate calls, so if the insert fails after the delete
                 ' succeeded the template is left with no link row.
-                If ExecuteQuerys(sql, ConnType.Main, True) Then '删除已当前模板guid的所有关联Sql
+                If ExecuteQuerys(sql, ConnType.DATA, True) Then '删除已当前模板guid的所有关联Sql
                     sql = "Insert into S_CNConnectSysField(FNoteGuid,FDateGuid,FCashierNumGuid,FVoucherNumGuid,FSettlementNumGuid,FSettlementGuid,FCreditMoneyGuid,FDebitMoneyGuid,FSummaryGuid,FDepartMentGuid,FCheckProjectGuid,FBTypeGuid,FPostUserGuid,FOppositeGuid,FConnectID) values ('" & SqlStr(Me.mGuid) & "','" & SqlStr(_FDateGuid) & "','" & _
 SqlStr(_FCashierNumGuid) & "','" & SqlStr(_FVoucherNumGuid) & "','" & _
 SqlStr(_FSettlementNumGuid) & "','" & SqlStr(_FSettlementGuid) & "','" & _
@@ -76,7 +76,7 @@ SqlStr(_FSummaryGuid) & "','" & SqlStr(_FDepartMentGuid) & "','" & _
 SqlStr(_FCheckProjectGuid) & "','" & SqlStr(_FBTypeGuid) & "','" & _
 SqlStr(_FPostUserGuid) & "','" & SqlStr(_FOppositeGuid) & "'," & _
 _scount & ")"
-                    If ExecuteQuerys(sql, ConnType.Main, True) Then
+                    If ExecuteQuerys(sql, ConnType.DATA, True) Then
                         Me.Close()
                         Exit Sub
                     End If
@@ -199,7 +199,7 @@ _scount & ")"
             Dim dt As New DataTable
             dt.Columns.Add("FGuid")
             dt.Columns.Add("Name")
-            If OpenConnections(Fun.ReadLinkIni_NotePath(_FGuid), ConnType.Note) Then
+            If OpenConnections(Fun.ReadLinkIni_NotePath(_FGuid), ConnType.Template) Then
                 tmpDT = TempDt()
                 ' On a failed query the combo keeps its previous list.
                 If tmpDT Is Nothing Then
@@ -274,7 +274,7 @@ _scount & ")"
     Private Function TempDt() As DataTable
         Try
             Dim sql As String = "Select FName,FGuid from S_PartProperty where FIsDel=0"
-            Dim dt As DataTable = SelectRecord(sql, ConnType.Note, True).Tables(0)
+            Dim dt As DataTable = SelectRecord(sql, ConnType.Template, True).Tables(0)
             Return dt
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
@@ -289,7 +289,7 @@ _scount & ")"
             dt = Nothing
             ' Only the first returned row is used; with no saved links all cells stay blank.
             sql = "Select * from S_CNConnectSysField s left join S_CNConnectSysBill a on s.FNoteGuid=a.FNoteID where FNoteGuid='" & SqlStr(Me.mGuid) & "'"
-            dt = SelectRecord(sql, ConnType.Main, True).Tables(0)
+            dt = SelectRecord(sql, ConnType.DATA, True).Tables(0)
             If Not dt Is Nothing AndAlso dt.Rows.Count > 0 Then
                 ' A saved GUID no longer present in the field list leaves that cell blank, so the
                 ' next save stores an empty link for it.

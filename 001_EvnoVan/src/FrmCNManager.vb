@@ -23,7 +23,7 @@ Public Class FrmCNManager
             dt = Nothing
             ' mFAcctID is 0 unless the caller sets it before showing the form.
             strSQL = "Select * from S_CNCashierManager where FAcctID=" & mFAcctID & ""
-            dt = SelectRecord(strSQL, ConnType.Main, True).Tables(0)
+            dt = SelectRecord(strSQL, ConnType.DATA, True).Tables(0)
             ' With no row for the account, every box keeps its designer default of unchecked.
             If dt Is Nothing Then Exit Sub
             If dt.Rows.Count > 0 Then
@@ -58,11 +58,11 @@ Public Class FrmCNManager
             ' inserted. If the insert fails after the delete, the account has no row and loads as
             ' all unchecked.
             strSQL = "Delete from S_CNCashierManager where FAcctID=" & mFAcctID & ""
-            If ExecuteQuerys(strSQL, ConnType.Main, True) = True Then
+            If ExecuteQuerys(strSQL, ConnType.DATA, True) = True Then
                 ' The value order must match the column list, since the values are placed by
                 ' position.
                 strSQL = "Insert into S_CNCashierManager(FAcctID,FDayNoteAdd,FDayNoteEdit,FDayNoteDel,FDayNoteCheck,FPrint,FCash,FBankStatement,FMonthClose,FUnMonthClose,FCashReport,FDayNoteReport,FAccountNotReach,FBalanceReport) values (" & mFAcctID & "," & iNes(Not cbDayNoteAdd.Checked) & "," & iNes(Not cbDayNoteEdit.Checked) & "," & iNes(Not cbDayNoteDel.Checked) & "," & iNes(Not cbDayNoteCheck.Checked) & "," & iNes(Not cbPrint.Checked) & "," & iNes(Not cbCash.Checked) & "," & iNes(Not cbBankStatement.Checked) & "," & iNes(Not cbClose.Checked) & "," & iNes(Not cbUnclose.Checked) & "," & iNes(Not cbCashReport.Checked) & "," & iNes(Not cbDayNoteReport.Checked) & "," & iNes(Not cbAccountNotReach.Checked) & "," & iNes(Not cbBalanceReport.Checked) & ")"
-                If ExecuteQuerys(strSQL, ConnType.Main, True) = True Then
+                If ExecuteQuerys(strSQL, ConnType.DATA, True) = True Then
                     ' Setting DialogResult closes the modal dialog. Exit Sub skips the failure
                     ' message.
                     Me.DialogResult = Windows.Forms.DialogResult.OK

@@ -52,7 +52,7 @@ Public Class FrmCNPersonal
                         ' The hidden column "部门编号" holds S_CNPersonal.FID, the employee's own key,
                         ' not a department key.
                         mSql = "Delete from S_CNPersonal where FID=" & CInt(dgvInfo.Rows(i).Cells("部门编号").Value) & ""
-                        If ExecuteQuerys(mSql, ConnType.SqlServer, True) = True Then
+                        If ExecuteQuerys(mSql, ConnType.DATA, True) = True Then
                             loadInfo()
                             ' loadInfo rebinds the grid, so the loop must stop rather than keep
                             ' indexing the new rows.
@@ -95,7 +95,7 @@ Public Class FrmCNPersonal
             ' The left join keeps employees with no matching department, showing an empty
             ' department.
             Dim mSql As String = "Select p.FID as 部门编号,FPerNum as 职员编号,FPerName as 职员名称,FDepartMent as 部门,FRemark as 备注 from S_CNPersonal p left join S_CNDepartment d on p.FDepartID=d.FID"
-            Dim dt As DataTable = SelectRecord(mSql, ConnType.SqlServer, True).Tables(0)
+            Dim dt As DataTable = SelectRecord(mSql, ConnType.DATA, True).Tables(0)
             dgvInfo.DataSource = dt
             dgvInfo.Columns("部门编号").Visible = False
             ' Widths are set by position, so they follow the column order of the query above.

@@ -48,7 +48,7 @@ Public Class FrmCNProperty
             Dim strSQL As String = ""
             Dim dt As DataTable = Nothing
             strSQL = "Select * from S_DisPlay where NoteID='" & _jourType & "'"
-            dt = SelectRecord(strSQL, ConnType.OleDb, True).Tables(0)
+            dt = SelectRecord(strSQL, ConnType.DATA, True).Tables(0)
             If dt Is Nothing Then
                 Exit Sub
             End If

@@ -23,7 +23,7 @@ Public Class FrmCNReconciliationChoose
             ' Only enabled accounts of type 1 are listed.
             strTemp = "Select * from S_CNAcct where FAcctType=1 And FEnable=1"
 
-            dtResultTemp = ModCommon.SelectRecord(strTemp, ModCommon.ConnType.Main, True).Tables(0)
+            dtResultTemp = ModCommon.SelectRecord(strTemp, ModCommon.ConnType.DATA, True).Tables(0)
 
             ' DataSource is set before ValueMember, so selection events raised here may not see
             ' account IDs yet.
@@ -39,7 +39,7 @@ Public Class FrmCNReconciliationChoose
 
     Private Sub cbAcct_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbAcct.SelectedIndexChanged
         Try
-            Dim dtResult As DataSet = ModCommon.SelectRecord("Select c.FCurrency from S_CNCurrency c left join S_CNAcct a on a.FCurrencyID=c.FID where a.FID=" & Fun.vNes(cbAcct.SelectedValue), ModCommon.ConnType.Main, True)
+            Dim dtResult As DataSet = ModCommon.SelectRecord("Select c.FCurrency from S_CNCurrency c left join S_CNAcct a on a.FCurrencyID=c.FID where a.FID=" & Fun.vNes(cbAcct.SelectedValue), ModCommon.ConnType.DATA, True)
             If IsNothing(dtResult) = True Then Exit Sub
             If dtResult.Tables(0).Rows.Count > 0 Then
                 txtCuy.Text = Fun.Nes(dtResult.Tables(0).Rows(0).Item("FCurrency"))

@@ -49,7 +49,7 @@ Public Class FrmCNSettlementEdit
             ' Any existing row with this exact name blocks the save, whether adding or renaming.
             strTemp = "Select * from S_CNSettlement where FSettlement='" & CheckSQL(txtName.Text.Trim) & "'"
 
-            dtResultTemp = ModCommon.SelectRecord(strTemp, ModCommon.ConnType.Main, True).Tables(0)
+            dtResultTemp = ModCommon.SelectRecord(strTemp, ModCommon.ConnType.DATA, True).Tables(0)
 
             If IsNothing(dtResultTemp) = True Then Exit Sub
 
@@ -67,7 +67,7 @@ Public Class FrmCNSettlementEdit
             End If
 
             ' The form stays open when the write fails, so the user can retry.
-            If ModCommon.ExecuteQuerys(strTemp, ModCommon.ConnType.Main, True) = True Then
+            If ModCommon.ExecuteQuerys(strTemp, ModCommon.ConnType.DATA, True) = True Then
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             End If
 
@@ -87,7 +87,7 @@ Public Class FrmCNSettlementEdit
 
                 strTemp = "Select * from S_CNSettlement where FID=" & mFID & ""
 
-                dtResultTemp = ModCommon.SelectRecord(strTemp, ModCommon.ConnType.Main, True).Tables(0)
+                dtResultTemp = ModCommon.SelectRecord(strTemp, ModCommon.ConnType.DATA, True).Tables(0)
 
                 If IsNothing(dtResultTemp) = True Then Exit Sub
 

@@ -12,7 +12,7 @@ Public Class FrmConsignor
         Try
             ' Column order here is relied on elsewhere: ID must stay first, and the search reads
             ' name, company and address by positions 1, 2 and 8.
-            ds = ModCommon.SelectRecord("select ID,UserName as 寄件人,UserCompany as 单位名称,UserTel as 电话,UserMoblie as 手机,Province as 省,City as 市,District as 区,UserAddress as 寄件地址 from S_Consignor", ModCommon.ConnType.EvnoVan, True)
+            ds = ModCommon.SelectRecord("select ID,UserName as 寄件人,UserCompany as 单位名称,UserTel as 电话,UserMoblie as 手机,Province as 省,City as 市,District as 区,UserAddress as 寄件地址 from S_Consignor", ModCommon.ConnType.DATA, True)
             dgvInfo.DataSource = ds.Tables(0)
             ' ID is hidden but still read from Cells(0) by delete and edit, so it must stay in the
             ' grid.
@@ -42,7 +42,7 @@ Public Class FrmConsignor
                 For s As Integer = 0 To dgvInfo.Rows.Count - 1
                     If dgvInfo.Rows(s).Selected = True Then
                         sId = dgvInfo.Rows(s).Cells(0).Value
-                        If Not ModCommon.ExecuteQuerys("delete from S_Consignor where ID=" & sId & "", ModCommon.ConnType.EvnoVan, False) Then
+                        If Not ModCommon.ExecuteQuerys("delete from S_Consignor where ID=" & sId & "", ModCommon.ConnType.DATA, False) Then
                             System.Windows.Forms.MessageBox.Show("删除寄件人信息失败。", "信息提示", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
                             Save_Logs(LogMsgType.BaseDelConsignor, eStatusType.Failure)
                             Exit For

@@ -91,7 +91,7 @@ Partial Public Class FrmEdit
 
             vsql = "Insert into S_Info(FNoteID) values ('" & NoteID & "') "
 
-            If Not ExecuteQuerys(vsql, ConnType.Data, True) Then Return False
+            If Not ExecuteQuerys(vsql, ConnType.DATA, True) Then Return False
 
             vInfoID = GetAutoID()
 
@@ -280,7 +280,7 @@ Partial Public Class FrmEdit
                     update = CheckSQL(update)
 
                     If plShowManager.Visible = True Then
-                        dsMac = SelectRecord("select InfoID from S_BillManager where FNoteNum='" & CheckSQL(cbxBillNum.Text.Trim) & "' and FNoteID='" & NoteID & "'", ConnType.Data, True)
+                        dsMac = SelectRecord("select InfoID from S_BillManager where FNoteNum='" & CheckSQL(cbxBillNum.Text.Trim) & "' and FNoteID='" & NoteID & "'", ConnType.DATA, True)
                         InfoID = vNes(dsMac.Tables(0).Rows(0)!InfoID)
                         If cbxBillNum.Enabled = True Then
                             vsql = "insert into S_Data (InfoID,FNoteID,FGuid,DataType,FName,FContext,TypeName,FIsShow,FIntContext) values ('" & InfoID & "','" & NoteID & "','" & CheckSQL(vContext) & "'," & vDriData & ",'" & CheckSQL(mFID) & "','" & update & "','" & strField & "'," & vnum & "," & valVal & ")"
@@ -303,7 +303,7 @@ Partial Public Class FrmEdit
                     End If
 
 
-                    If Not ExecuteQuerys(vsql, ConnType.Data, True) Then Return False
+                    If Not ExecuteQuerys(vsql, ConnType.DATA, True) Then Return False
 
                     Newcol.Add(vContext & ";" & update & ";" & valVal & ";" & vDriData & ";" & vFZ, , Nothing, Nothing)
 
@@ -359,11 +359,11 @@ Partial Public Class FrmEdit
                         vContext = " 1=1 "
                     End If
                     If strField.Trim = "" = False And strId.Trim = "" = False Or update.Trim = "" = False Then
-                        vrs = SelectRecord("Select * from " & arrTable(j) & " where " & vContext & "", ConnType.Data, True).Tables(0)
+                        vrs = SelectRecord("Select * from " & arrTable(j) & " where " & vContext & "", ConnType.DATA, True).Tables(0)
                         If vrs.Rows.Count > 0 Then
-                            ExecuteQuerys("Update " & arrTable(j) & " set " & update.Trim & " where " & vContext, ConnType.Data, True)
+                            ExecuteQuerys("Update " & arrTable(j) & " set " & update.Trim & " where " & vContext, ConnType.DATA, True)
                         Else
-                            ExecuteQuerys("Insert into " & arrTable(j) & "(" & strField & ") values (" & strId.Trim & ")", ConnType.Data, True)
+                            ExecuteQuerys("Insert into " & arrTable(j) & "(" & strField & ") values (" & strId.Trim & ")", ConnType.DATA, True)
                         End If
 
 
@@ -372,7 +372,7 @@ Partial Public Class FrmEdit
                 Next
             End If
 
-            Dim dtManager As DataTable = SelectRecord("Select * From S_BillManager Where FNoteID='" & NoteID & "' And InfoID=" & InfoID, ConnType.Data, True).Tables(0)
+            Dim dtManager As DataTable = SelectRecord("Select * From S_BillManager Where FNoteID='" & NoteID & "' And InfoID=" & InfoID, ConnType.DATA, True).Tables(0)
             If dtManager Is Nothing Then Return False
             If dtManager.Rows.Count = 0 Then
                 vsql = "Insert Into S_BillManager(FNoteID,InfoID,FDate,BillState,FWho,FWhoNewBill,FJournalID,FRJE,FRDate) Values ('" & NoteID & "'," & InfoID & ",'" & Now.ToString("yyyy-MM-dd") & "',0,'" & mUserName & "','" & mUserName & "'," & mJournalID & "," & vcruData & ",'" & vDate & "')"
@@ -404,11 +404,11 @@ Partial Public Class FrmEdit
                 End If
             End If
 
-            If Not ExecuteQuerys(vsql, ConnType.Data, True) Then Return False
+            If Not ExecuteQuerys(vsql, ConnType.DATA, True) Then Return False
 
             vsql = "Delete from S_NoteName where FNoteID='" & NoteID & "'"
-            If ExecuteQuerys(vsql, ConnType.Data, True) Then vsql = "Insert Into S_NoteName (FNoteID,FNoteName) Values ('" & NoteID & "','" & CheckSQL(NoteName) & "')"
-            If Not ExecuteQuerys(vsql, ConnType.Data, True) Then Return False
+            If ExecuteQuerys(vsql, ConnType.DATA, True) Then vsql = "Insert Into S_NoteName (FNoteID,FNoteName) Values ('" & NoteID & "','" & CheckSQL(NoteName) & "')"
+            If Not ExecuteQuerys(vsql, ConnType.DATA, True) Then Return False
 
             If Newcol.Count > 0 Then SaveJournal(Fun.NoteID, Newcol, Me.InfoID)
 
@@ -423,7 +423,7 @@ Partial Public Class FrmEdit
         Try
             Dim dt As DataTable
             Dim ds As DataSet
-            ds = SelectRecord("select * from S_PayPassword ", ConnType.Char, True)
+            ds = SelectRecord("select * from S_PayPassword ", ConnType.DATA, True)
 
             If ds Is Nothing Then
                 Return Nothing
@@ -444,7 +444,7 @@ Partial Public Class FrmEdit
         Try
             Dim dt As DataTable
             Dim ds As DataSet
-            ds = SelectRecord("select * from S_CobMachine", ConnType.Data, True)
+            ds = SelectRecord("select * from S_CobMachine", ConnType.DATA, True)
 
             If ds Is Nothing Then
                 Return ""

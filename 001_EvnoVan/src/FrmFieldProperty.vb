@@ -83,11 +83,11 @@ Public Class FrmFieldProperty
             ' the filter.
             If Me.BillID = "" Then
                 ' If the connection fails, the grid is never bound and stays empty.
-                If OpenConnections(ReadLinkIni_NotePath(NoteID), ConnType.OleDb) = False Then Exit Sub
-                dt = SelectRecord("Select FName From S_PartProperty where FIsDel=0 And FNoteID ='" & Replace(NoteID, "'", "''") & "'", ConnType.OleDb).Tables(0)
+                If OpenConnections(ReadLinkIni_NotePath(NoteID), ConnType.Template) = False Then Exit Sub
+                dt = SelectRecord("Select FName From S_PartProperty where FIsDel=0 And FNoteID ='" & Replace(NoteID, "'", "''") & "'", ConnType.Template).Tables(0)
             Else
-                If OpenConnections(ReadLinkIni_NotePath(Me.BillID), ConnType.OleDb) = False Then Exit Sub
-                dt = SelectRecord("Select FName From S_PartProperty where FIsDel=0 And FNoteID ='" & Replace(Me.BillID, "'", "''") & "'", ConnType.OleDb).Tables(0)
+                If OpenConnections(ReadLinkIni_NotePath(Me.BillID), ConnType.Template) = False Then Exit Sub
+                dt = SelectRecord("Select FName From S_PartProperty where FIsDel=0 And FNoteID ='" & Replace(Me.BillID, "'", "''") & "'", ConnType.Template).Tables(0)
             End If
             ' The columns are added on every call, so this must run only once per form instance.
             dgt.Columns.Add("字段名称")

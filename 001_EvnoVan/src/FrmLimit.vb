@@ -51,7 +51,7 @@ Public Class FrmLimit
             sLimit = sLimit.Remove(sLimit.Length - 1)
             ' The dialog closes only when the update reports success; otherwise it stays open with
             ' the choices intact.
-            If ModCommon.ExecuteQuerys("Update S_Role Set FRoleLimit='" & ModCommon.CheckSQL(sLimit) & "' where FID=" & sFID & "", ModCommon.ConnType.Default, True) Then
+            If ModCommon.ExecuteQuerys("Update S_Role Set FRoleLimit='" & ModCommon.CheckSQL(sLimit) & "' where FID=" & sFID & "", ModCommon.ConnType.DATA, True) Then
                 Me.Close()
             End If
         Catch ex As Exception
@@ -135,7 +135,7 @@ Public Class FrmLimit
             Dim strSql As String
             Dim strMen As String = ""
             strSql = "Select * from S_Role where FID=" & sFID & ""
-            dt = SelectRecord(strSql, ModCommon.ConnType.Default, True).Tables(0)
+            dt = SelectRecord(strSql, ModCommon.ConnType.DATA, True).Tables(0)
             Dim mem() As String
             If Not dt Is Nothing Then
                 If dt.Rows.Count > 0 Then

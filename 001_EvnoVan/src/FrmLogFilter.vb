@@ -30,7 +30,7 @@ Public Class FrmLogFilter
             Me.cbxStatus.SelectedIndex = 0
             Me.cbxStatus.SelectedIndex = 0
 
-            Dim tmpDs As DataSet = ModCommon.SelectRecord("select * from S_Users", ModCommon.ConnType.cdnType_Admin, True)
+            Dim tmpDs As DataSet = ModCommon.SelectRecord("select * from S_Users", ModCommon.ConnType.DATA, True)
             ' With no result, the user list holds only the placeholder entry.
             If tmpDs Is Nothing Then Exit Sub
             Dim tmptable As DataTable = tmpDs.Tables(0)

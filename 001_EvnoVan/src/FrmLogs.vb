@@ -9,7 +9,7 @@ Public Class FrmLogs
             ' Keeps only entries whose ID lies within 6000 of the highest ID: with a maximum ID of
             ' 10000, IDs up to 4000 are deleted. On an empty S_Log the subquery yields NULL and
             ' nothing is deleted.
-            ExecuteQuerys("Delete From S_Log Where ID<=(Select Max(ID)-6000 From S_Log)", ConnType.Evnovan, False)
+            ExecuteQuerys("Delete From S_Log Where ID<=(Select Max(ID)-6000 From S_Log)", ConnType.DATA, False)
             LoadLogInfo(Nothing)
             Cursor = Cursors.Default
         Catch ex As Exception
@@ -22,7 +22,7 @@ Public Class FrmLogs
             Dim ds As DataSet
             ' FStatus 0 shows as success; any other value shows as failure.
             sSql = "Select Format(FDate,'yyyy-MM-dd HH:mm:ss') as 日期,FUser as 用户名称,FAction as 操作,IIF(FStatus=0,'操作成功','操作失败') as 状态,FComputer as 计算机名称,FSystem as 操作系统 From S_Log Order By FDate Desc"
-            ds = SelectRecord(sSql, ConnType.Evnovan, True)
+            ds = SelectRecord(sSql, ConnType.DATA, True)
             If ds Is Nothing Then
                 Exit Sub
             End If

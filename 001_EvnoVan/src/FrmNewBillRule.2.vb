@@ -10,7 +10,7 @@ Public Class FrmNewBillRule
     Private Sub loadInfo()
         Try
             Dim _dt As DataTable = SelectRecord("select * from S_NoteLink where FType <> 0 and " & _
-                                                " FCaption not in (select FNoteName from S_BillRule)", ConnType.Access, True).Tables(0)
+                                                " FCaption not in (select FNoteName from S_BillRule)", ConnType.DATA, True).Tables(0)
             ' With no free template the combo stays unbound, and btnOk stops on the empty name.
             If _dt.Rows.Count = 0 Then Exit Sub
             With cbBillName
@@ -30,11 +30,11 @@ Public Class FrmNewBillRule
 
     Private Sub loadLimit(ByVal fguid As String, ByVal _FilePath As String)
         Try
-            If Not OpenConnections(_FilePath, ConnType.Kingdee) Then Exit Sub
+            If Not OpenConnections(_FilePath, ConnType.Template) Then Exit Sub
             ' Only undeleted Edit or DropDown properties of this template are offered as fields.
             Dim _strSQL As String = "Select FGuid,FName From S_PartProperty where FIsDel=0 And (FType='Edit'" & _
                 " or FType='DropDown') And FNoteID ='" & Replace(fguid, "'", "''") & "'"
-            Dim _dt As DataTable = SelectRecord(_strSQL, ConnType.Kingdee, True).Tables(0)
+            Dim _dt As DataTable = SelectRecord(_strSQL, ConnType.Template, True).Tables(0)
             With cbField
                 .DisplayMember = "FName"
                 .ValueMember = "FGuid"
@@ -97,7 +97,7 @@ Public Class FrmNewBillRule
 
             ' The list above filters by caption, while this check goes by template ID, so one ID
             ' never gets a second rule.
-            Dim _dt As DataTable = SelectRecord("select * from S_BillRule Where FNoteID='" & Replace(_noteID, "'", "''") & "'", ConnType.Access, True).Tables(0)
+            Dim _dt As DataTable = SelectRecord("select * from S_BillRule Where FNoteID='" & Replace(_noteID, "'", "''") & "'", ConnType.DATA, True).Tables(0)
             If _dt Is Nothing Then Exit Sub
             If _dt.Rows.Count > 0 Then
                 MessageBox.Show("该模板已有票据规则，请选择另一模板。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Stop)
@@ -112,7 +112,7 @@ Public Class FrmNewBillRule
                 _strSQL = "Insert into S_BillRule(FNoteID,FNoteName,FNoteFiledID,FNoteFiled,FNoteLimitMoney,FUserID,FUser,FState)" & _
                      " values ('" & Replace(_noteID, "'", "''") & "','" & Replace(_noteName, "'", "''") & "','','',"
                 _strSQL = _strSQL & _LimitMoney & "," & Fun.mUserID & ",'" & Replace(Fun.mUserName, "'", "''") & "'," & _IsUsing & ")"
-                If Not ExecuteQuerys(_strSQL, ConnType.Access, True) Then
+                If Not ExecuteQuerys(_strSQL, ConnType.DATA, True) Then
                     MessageBox.Show("创建票据规则出错。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
@@ -120,7 +120,7 @@ Public Class FrmNewBillRule
                 _strSQL = "Insert into S_BillRule(FNoteID,FNoteName,FNoteFiledID,FNoteFiled,FNoteLimitMoney,FUserID,FUser,FState)" & _
                      " values ('" & Replace(_noteID, "'", "''") & "','" & Replace(_noteName, "'", "''") & "','" & Replace(_FieldID, "'", "''") & "','" & Replace(_FieldName, "'", "''") & "',"
                 _strSQL = _strSQL & _LimitMoney & "," & Fun.mUserID & ",'" & Replace(Fun.mUserName, "'", "''") & "'," & _IsUsing & ")"
-                If Not ExecuteQuerys(_strSQL, ConnType.Access, True) Then
+                If Not ExecuteQuerys(_strSQL, ConnType.DATA, True) Then
                     MessageBox.Show("创建票据规则出错。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If

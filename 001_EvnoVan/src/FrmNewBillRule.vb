@@ -12,7 +12,7 @@ Public Class FrmNewBillRule
         Dim dt_Bill As DataTable
         Try
             dt_Bill = SelectRecord("select * from S_NoteLink where FType <> 0", _
-                                        ConnType.Sqlite, True).Tables(0)
+                                        ConnType.DATA, True).Tables(0)
             ' With no templates the combo stays unbound, its Text stays empty, and btnOk stops
             ' with the "no template" message.
             If dt_Bill.Rows.Count = 0 Then Exit Sub
@@ -36,11 +36,11 @@ Public Class FrmNewBillRule
         Dim dt_data As DataTable
         Dim sql As String
         Try
-            If Not OpenConnections(_FilePath, ConnType.Access) Then Exit Sub
+            If Not OpenConnections(_FilePath, ConnType.Template) Then Exit Sub
             sql = "Select FGuid,FName From S_PartProperty where FIsDel=0 And FType='Edit'" & _
                   "or FType='DropDown' And FNoteID ='" & SqlText(fguid) & "'"
 
-            dt_data = SelectRecord(sql, ConnType.Access, True).Tables(0)
+            dt_data = SelectRecord(sql, ConnType.Template, True).Tables(0)
             cbField.DisplayMember = "FName"
             cbField.ValueMember = "FGuid"
             cbField.DataSource = dt_data
@@ -129,7 +129,7 @@ Public Class FrmNewBillRule
 
             ' Rule names must be unique. Any existing row with this name stops the save.
             _dt = SelectRecord("select top 1 * from S_BillRule Where FBillName='" & SqlText(_BillName) & "'", _
-                                        ConnType.Sqlite, True).Tables(0)
+                                        ConnType.DATA, True).Tables(0)
             If _dt Is Nothing Then Exit Sub
             If _dt.Rows.Count > 0 Then
                 MessageBox.Show("已存在该票据规则名称。", _
@@ -156,7 +156,7 @@ Public Class FrmNewBillRule
                             "'" & SqlText(_nname) & "'," & _
                             "'',''," & _num & _
                             "," & mUserID & ",'" & SqlText(mUserName) & "'," & _
-                            _Type & ",'" & SqlText(_BillName) & "')", ConnType.Sqlite, True) = False Then
+                            _Type & ",'" & SqlText(_BillName) & "')", ConnType.DATA, True) = False Then
                     MessageBox.Show("创建票据规则出错。", _
                     "信息提示", _
                     MessageBoxButtons.OK, _
@@ -169,7 +169,7 @@ Public Class FrmNewBillRule
                             SqlText(_nname) & "','" & SqlText(_fguid) & "','" & _
                             SqlText(_FieldName) & "'," & _num & _
                             "," & mUserID & ",'" & SqlText(mUserName) & "'," & _
-                            _Type & ",'" & SqlText(_BillName) & "')", ConnType.Sqlite, True) = False Then
+                            _Type & ",'" & SqlText(_BillName) & "')", ConnType.DATA, True) = False Then
                     MessageBox.Show("创建票据规则出错。", _
                     "信息提示", _
                     MessageBoxButtons.OK, _

@@ -26,21 +26,21 @@ Public Class FrmNewConsignee
                 Exit Sub
             End If
             Dim dsTmp As DataSet
-            dsTmp = SelectRecord("select * from S_Consignee where UserName='" & CheckSQL(txtName.Text.Trim) & "' And UserMoblie='" & CheckSQL(txtMoblie.Text.Trim) & "' And UserTel='" & CheckSQL(txtTel.Text.Trim) & "' And UserAddress='" & CheckSQL(txtAddress.Text.Trim) & "' And UserCompany='" & CheckSQL(txtCompany.Text.Trim) & "' And Province='" & CheckSQL(txtProvince.Text.Trim) & "' And City='" & CheckSQL(txtCity.Text.Trim) & "' And District='" & CheckSQL(txtDistrict.Text.Trim) & "'", ModCommon.ConnType.SqlServer, True)
+            dsTmp = SelectRecord("select * from S_Consignee where UserName='" & CheckSQL(txtName.Text.Trim) & "' And UserMoblie='" & CheckSQL(txtMoblie.Text.Trim) & "' And UserTel='" & CheckSQL(txtTel.Text.Trim) & "' And UserAddress='" & CheckSQL(txtAddress.Text.Trim) & "' And UserCompany='" & CheckSQL(txtCompany.Text.Trim) & "' And Province='" & CheckSQL(txtProvince.Text.Trim) & "' And City='" & CheckSQL(txtCity.Text.Trim) & "' And District='" & CheckSQL(txtDistrict.Text.Trim) & "'", ModCommon.ConnType.DATA, True)
             If dsTmp Is Nothing Then Exit Sub
             If dsTmp.Tables(0).Rows.Count > 0 Then
                 MessageBox.Show("存在相同的收件人信息。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
             If ptype = "add" Then
-                If ExecuteQuerys("insert into S_Consignee(UserName,UserMoblie,UserTel,UserAddress,UserCompany,Province,City,District) values ('" & CheckSQL(txtName.Text.Trim) & "','" & CheckSQL(txtMoblie.Text.Trim) & "','" & CheckSQL(txtTel.Text.Trim) & "','" & CheckSQL(txtAddress.Text.Trim) & "','" & CheckSQL(txtCompany.Text.Trim) & "','" & CheckSQL(txtProvince.Text.Trim) & "','" & CheckSQL(txtCity.Text.Trim) & "','" & CheckSQL(txtDistrict.Text.Trim) & "')", ModCommon.ConnType.SqlServer, False) = False Then
+                If ExecuteQuerys("insert into S_Consignee(UserName,UserMoblie,UserTel,UserAddress,UserCompany,Province,City,District) values ('" & CheckSQL(txtName.Text.Trim) & "','" & CheckSQL(txtMoblie.Text.Trim) & "','" & CheckSQL(txtTel.Text.Trim) & "','" & CheckSQL(txtAddress.Text.Trim) & "','" & CheckSQL(txtCompany.Text.Trim) & "','" & CheckSQL(txtProvince.Text.Trim) & "','" & CheckSQL(txtCity.Text.Trim) & "','" & CheckSQL(txtDistrict.Text.Trim) & "')", ModCommon.ConnType.DATA, False) = False Then
                     MessageBox.Show("添加收件人信息失败。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Fun.Save_Logs(Fun.LogMsgType.BaseAddConsignee, Fun.eStatusType.Failure)
                 Else
                     Fun.Save_Logs(Fun.LogMsgType.BaseAddConsignee, Fun.eStatusType.Success)
                 End If
             ElseIf ptype = "update" Then
-                If ExecuteQuerys("update S_Consignee set UserName='" & CheckSQL(txtName.Text.Trim) & "',UserMoblie='" & CheckSQL(txtMoblie.Text.Trim) & "',UserTel='" & CheckSQL(txtTel.Text.Trim) & "',UserAddress='" & CheckSQL(txtAddress.Text.Trim) & "',UserCompany='" & CheckSQL(txtCompany.Text.Trim) & "',Province='" & CheckSQL(txtProvince.Text.Trim) & "',City='" & CheckSQL(txtCity.Text.Trim.Trim) & "',District='" & CheckSQL(txtDistrict.Text.Trim) & "' where ID=" & selectID & "", ModCommon.ConnType.SqlServer, False) = False Then
+                If ExecuteQuerys("update S_Consignee set UserName='" & CheckSQL(txtName.Text.Trim) & "',UserMoblie='" & CheckSQL(txtMoblie.Text.Trim) & "',UserTel='" & CheckSQL(txtTel.Text.Trim) & "',UserAddress='" & CheckSQL(txtAddress.Text.Trim) & "',UserCompany='" & CheckSQL(txtCompany.Text.Trim) & "',Province='" & CheckSQL(txtProvince.Text.Trim) & "',City='" & CheckSQL(txtCity.Text.Trim.Trim) & "',District='" & CheckSQL(txtDistrict.Text.Trim) & "' where ID=" & selectID & "", ModCommon.ConnType.DATA, False) = False Then
                     MessageBox.Show("修改收件人信息失败。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Fun.Save_Logs(Fun.LogMsgType.BaseModConsignee, Fun.eStatusType.Failure)
                 Else

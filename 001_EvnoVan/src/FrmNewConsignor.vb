@@ -28,7 +28,7 @@ Public Class FrmNewConsignor
                 Return
             End If
 
-            Dim mDataSet As DataSet = SelectRecord("select * from S_Consignor where UserName='" & CheckSQL(txtName.Text.Trim()) & "' And UserMoblie='" & CheckSQL(txtMoblie.Text.Trim()) & "' And UserTel='" & CheckSQL(txtTel.Text.Trim()) & "' And UserAddress='" & CheckSQL(txtAddress.Text.Trim()) & "' And UserCompany='" & CheckSQL(txtCompany.Text.Trim()) & "' And Province='" & CheckSQL(txtProvince.Text.Trim()) & "' And City='" & CheckSQL(txtCity.Text.Trim()) & "' And District='" & CheckSQL(txtDistrict.Text.Trim()) & "'", ConnType.Base, True)
+            Dim mDataSet As DataSet = SelectRecord("select * from S_Consignor where UserName='" & CheckSQL(txtName.Text.Trim()) & "' And UserMoblie='" & CheckSQL(txtMoblie.Text.Trim()) & "' And UserTel='" & CheckSQL(txtTel.Text.Trim()) & "' And UserAddress='" & CheckSQL(txtAddress.Text.Trim()) & "' And UserCompany='" & CheckSQL(txtCompany.Text.Trim()) & "' And Province='" & CheckSQL(txtProvince.Text.Trim()) & "' And City='" & CheckSQL(txtCity.Text.Trim()) & "' And District='" & CheckSQL(txtDistrict.Text.Trim()) & "'", ConnType.DATA, True)
 
             If mDataSet Is Nothing Then Return
             If Not mDataSet.Tables(0).Rows.Count <= 0 Then
@@ -38,7 +38,7 @@ Public Class FrmNewConsignor
 
             If ptype = "add" Then
 
-                If Not ExecuteQuerys("insert into S_Consignor(UserName,UserMoblie,UserTel,UserAddress,UserCompany,Province,City,District) values ('" & CheckSQL(txtName.Text.Trim()) & "','" & CheckSQL(txtMoblie.Text.Trim()) & "','" & CheckSQL(txtTel.Text.Trim()) & "','" & CheckSQL(txtAddress.Text.Trim()) & "','" & CheckSQL(txtCompany.Text.Trim()) & "','" & CheckSQL(txtProvince.Text.Trim()) & "','" & CheckSQL(txtCity.Text.Trim()) & "','" & CheckSQL(txtDistrict.Text.Trim()) & "')", ConnType.Base, False) Then
+                If Not ExecuteQuerys("insert into S_Consignor(UserName,UserMoblie,UserTel,UserAddress,UserCompany,Province,City,District) values ('" & CheckSQL(txtName.Text.Trim()) & "','" & CheckSQL(txtMoblie.Text.Trim()) & "','" & CheckSQL(txtTel.Text.Trim()) & "','" & CheckSQL(txtAddress.Text.Trim()) & "','" & CheckSQL(txtCompany.Text.Trim()) & "','" & CheckSQL(txtProvince.Text.Trim()) & "','" & CheckSQL(txtCity.Text.Trim()) & "','" & CheckSQL(txtDistrict.Text.Trim()) & "')", ConnType.DATA, False) Then
                     MessageBox.Show("添加寄件人信息失败。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Save_Logs(LogMsgType.BaseAddConsignor, eStatusType.Failure)
                     Return
@@ -47,7 +47,7 @@ Public Class FrmNewConsignor
             ElseIf ptype = "update" Then
 
 
-                If Not ExecuteQuerys("update S_Consignor set UserName='" & CheckSQL(txtName.Text.Trim()) & "',UserMoblie='" & CheckSQL(txtMoblie.Text.Trim()) & "',UserTel='" & CheckSQL(txtTel.Text.Trim()) & "',UserAddress='" & CheckSQL(txtAddress.Text.Trim()) & "',UserCompany='" & CheckSQL(txtCompany.Text.Trim()) & "',Province='" & CheckSQL(txtProvince.Text.Trim()) & "',City='" & CheckSQL(txtCity.Text.Trim().Trim()) & "',District='" & CheckSQL(txtDistrict.Text.Trim()) & "' where ID=" & selectID & "", ConnType.Base, False) Then
+                If Not ExecuteQuerys("update S_Consignor set UserName='" & CheckSQL(txtName.Text.Trim()) & "',UserMoblie='" & CheckSQL(txtMoblie.Text.Trim()) & "',UserTel='" & CheckSQL(txtTel.Text.Trim()) & "',UserAddress='" & CheckSQL(txtAddress.Text.Trim()) & "',UserCompany='" & CheckSQL(txtCompany.Text.Trim()) & "',Province='" & CheckSQL(txtProvince.Text.Trim()) & "',City='" & CheckSQL(txtCity.Text.Trim().Trim()) & "',District='" & CheckSQL(txtDistrict.Text.Trim()) & "' where ID=" & selectID & "", ConnType.DATA, False) Then
                     MessageBox.Show("修改寄件人信息失败。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Save_Logs(LogMsgType.BaseModConsignor, eStatusType.Failure)
                     Return

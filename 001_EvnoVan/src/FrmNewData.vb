@@ -56,7 +56,7 @@ Public Class FrmNewData
     Private Sub LoadInfo()
 
         Try
-            _nddt = CommonClass.ModCommon.SelectRecord("Select * from S_BaseFiled where ClassID=" & mClsID & " And iif(FieldShowName, FieldShowName,'')<>'' Order By FieldID", CommonClass.ModCommon.ConnType.NOLine, True).Tables(0)
+            _nddt = CommonClass.ModCommon.SelectRecord("Select * from S_BaseFiled where ClassID=" & mClsID & " And iif(FieldShowName, FieldShowName,'')<>'' Order By FieldID", CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
             If _nddt Is Nothing Then Exit Sub
             _Count = _nddt.Rows.Count
 
@@ -74,7 +74,7 @@ Public Class FrmNewData
                 If mFID = 0 Then
                     drr.Cells(2).Value = ""
                 Else
-                    lsttmp = CommonClass.ModCommon.SelectRecord("Select " & Fun.Nes(_nddt.Rows(i).Item("FieldName")) & " from " & mTName & "  where ID=" & mFID, CommonClass.ModCommon.ConnType.NOLine, True).Tables(0)
+                    lsttmp = CommonClass.ModCommon.SelectRecord("Select " & Fun.Nes(_nddt.Rows(i).Item("FieldName")) & " from " & mTName & "  where ID=" & mFID, CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
                     If lsttmp Is Nothing Then Exit Sub
                     If lsttmp.Rows.Count > 0 Then
                         drr.Cells(2).Value = Fun.Nes(lsttmp.Rows(0).Item(0))
@@ -117,7 +117,7 @@ Public Class FrmNewData
             ' When editing, the record itself is excluded so it does not count as its own
             ' duplicate.
             If mFID <> 0 Then strSql &= " And ID<>" & mFID
-            lsttmp = CommonClass.ModCommon.SelectRecord(strSql, CommonClass.ModCommon.ConnType.NOLine, True).Tables(0)
+            lsttmp = CommonClass.ModCommon.SelectRecord(strSql, CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
             If lsttmp Is Nothing Then Exit Sub
             If lsttmp.Rows.Count > 0 Then
                 MessageBox.Show("存在相同的记录。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -50,7 +50,7 @@ Public Class FrmNewSummary
 
             ' The duplicate check runs before both add and update, so an update that keeps the
             ' same trimmed text is also rejected as a duplicate.
-            Dim cbds As DataSet = SelectRecord("Select Context From S_Summary Where Context='" & CheckSQL(txtName.Text.Trim) & "'", ConnType.Main, True)
+            Dim cbds As DataSet = SelectRecord("Select Context From S_Summary Where Context='" & CheckSQL(txtName.Text.Trim) & "'", ConnType.DATA, True)
             ' A Nothing result ends the click without a message and leaves the dialog open.
             If cbds Is Nothing Then
                 Exit Sub
@@ -62,13 +62,13 @@ Public Class FrmNewSummary
             ' The state match is exact and case-sensitive. Any other state, or "update" with ID 0,
             ' saves nothing, yet the list still refreshes and the dialog closes.
             If billStaus = "add" Then
-                If Not ExecuteQuerys("insert into S_Summary (Context) values ('" & CheckSQL(txtName.Text.Trim) & "')", ConnType.Main, False) Then
+                If Not ExecuteQuerys("insert into S_Summary (Context) values ('" & CheckSQL(txtName.Text.Trim) & "')", ConnType.DATA, False) Then
                     MessageBox.Show("添加常用摘要失败。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Save_Logs(LogMsgType.BaseAddSummary, eStatusType.Failure)
                 End If
                 Save_Logs(LogMsgType.BaseAddSummary, eStatusType.Success)
             ElseIf billStaus = "update" And sID <> 0 Then
-                If Not ExecuteQuerys("update S_Summary set Context='" & CheckSQL(txtName.Text.Trim) & "' where ID=" & sID & "", ConnType.Main, False) Then
+                If Not ExecuteQuerys("update S_Summary set Context='" & CheckSQL(txtName.Text.Trim) & "' where ID=" & sID & "", ConnType.DATA, False) Then
                     MessageBox.Show("修改常用摘要失败。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Save_Logs(LogMsgType.BaseModSummary, eStatusType.Failure)
                 End If

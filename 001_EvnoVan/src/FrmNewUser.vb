@@ -180,7 +180,7 @@ Public Class FrmNewUser
             End If
             Dim strPWD As String = mdlBase64.Encode(Me.txtUserPwd.Text, mdlBase64.SelectEncryptKey(Fun.PwdStr))
             If sUpdate = "" Then
-                ds = SelectRecord("select * from S_Users where ucase(UserName)='" & CheckSQL(Me.txtUserName.Text.Trim.ToUpper) & "'", ConnType.Other, True)
+                ds = SelectRecord("select * from S_Users where ucase(UserName)='" & CheckSQL(Me.txtUserName.Text.Trim.ToUpper) & "'", ConnType.DATA, True)
                 If ds Is Nothing Then Exit Sub
                 If ds.Tables(0).Rows.Count > 0 Then
                     MessageBox.Show("该用户名已存在，请重新输入。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -195,7 +195,7 @@ Public Class FrmNewUser
                                         strName & "'," & bIsManager & "," & NoteN & "," & NoteU & "," & NoteD & "," & _
                                         RuleN & "," & RuleU & "," & RuleD & "," & RuleF & "," & BillN & "," & BillD & _
                                         "," & BillU & "," & BillC & "," & BillP & "," & BillO & "," & BillA & ")"
-                If ExecuteQuerys(mystrSQl, ConnType.Other, False) = True Then
+                If ExecuteQuerys(mystrSQl, ConnType.DATA, False) = True Then
                     MessageBox.Show("添加用户成功！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Fun.Save_Logs(Fun.LogMsgType.AddUser, Fun.eStatusType.Success)
                 Else
@@ -225,7 +225,7 @@ Public Class FrmNewUser
                                             "ShowOwnBill=" & BillO & "," & _
                                             "AddBill=" & BillA & " " & _
                                             "where ID=" & uID & ""
-                If ExecuteQuerys(mystrSQl, ConnType.Other, False) = True Then
+                If ExecuteQuerys(mystrSQl, ConnType.DATA, False) = True Then
                     MessageBox.Show("修改用户成功！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Fun.Save_Logs(Fun.LogMsgType.ModUser, Fun.eStatusType.Success)
                 Else
@@ -268,7 +268,7 @@ Public Class FrmNewUser
                     If _frmUserM.dgvUsers.Rows(i).Selected = True Then
                         seletI = i
                         uID = _frmUserM.dgvUsers.Rows(i).Cells(0).Value
-                        ds = SelectRecord("select * from S_Users where ID=" & _frmUserM.dgvUsers.Rows(i).Cells(0).Value, ConnType.Other, True)
+                        ds = SelectRecord("select * from S_Users where ID=" & _frmUserM.dgvUsers.Rows(i).Cells(0).Value, ConnType.DATA, True)
                     End If
                 Next
                 If ds Is Nothing Then Exit Sub

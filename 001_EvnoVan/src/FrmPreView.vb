@@ -360,16 +360,16 @@ Public Class FrmPreView
                     ' With mID = 0, the owner's highest InfoID is marked. The final update then
                     ' also runs with InfoID=0.
                     If mID = 0 Then
-                        ExecuteQuerys("update S_BillManager set BillState=1 where BillState=0 And InfoID=" & CStr(mFrmEdit.getMaxInfoID(False)) & " and FNoteID='" & Replace(mNoteID, "'", "''") & "'", ConnType.SqlServer, True)
+                        ExecuteQuerys("update S_BillManager set BillState=1 where BillState=0 And InfoID=" & CStr(mFrmEdit.getMaxInfoID(False)) & " and FNoteID='" & Replace(mNoteID, "'", "''") & "'", ConnType.DATA, True)
                     End If
                 End If
             ElseIf Me.mFrmRelate IsNot Nothing Then
                 If mID = 0 Then
-                    ExecuteQuerys("update S_BillManager set BillState=1 where BillState=0 And InfoID=" & CStr(mFrmRelate.getMaxInfoID()) & " and FNoteID='" & Replace(mNoteID, "'", "''") & "'", ConnType.SqlServer, True)
+                    ExecuteQuerys("update S_BillManager set BillState=1 where BillState=0 And InfoID=" & CStr(mFrmRelate.getMaxInfoID()) & " and FNoteID='" & Replace(mNoteID, "'", "''") & "'", ConnType.DATA, True)
                 End If
             End If
 
-            ExecuteQuerys("update S_BillManager set BillState=1 where BillState=0 And InfoID=" & CStr(mID) & " and FNoteID='" & Replace(mNoteID, "'", "''") & "'", ConnType.SqlServer, True)
+            ExecuteQuerys("update S_BillManager set BillState=1 where BillState=0 And InfoID=" & CStr(mID) & " and FNoteID='" & Replace(mNoteID, "'", "''") & "'", ConnType.DATA, True)
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
         End Try

@@ -57,7 +57,7 @@ Public Class FrmRelateBridgeMap
         Try
             ' An empty ID means the current note.
             If _NoteID = "" Then _NoteID = Fun.NoteID
-            Dim ds = SelectRecord("select FGuid,FFileName,FCaption from S_NoteLink where FGuid='" + SqlText(_NoteID) + "'", ConnType.Main, True)
+            Dim ds = SelectRecord("select FGuid,FFileName,FCaption from S_NoteLink where FGuid='" + SqlText(_NoteID) + "'", ConnType.DATA, True)
             If ds Is Nothing Then Exit Sub
             Dim strpath = ""
             ' If the note is not found, the existing connection stays in place.
@@ -67,7 +67,7 @@ Public Class FrmRelateBridgeMap
                 ' path.
                 strpath = Replace(strpath, "MainPath\", Fun._dbPath())
                 CloseTempConnections()
-                OpenConnections(strpath, ConnType.Temp)
+                OpenConnections(strpath, ConnType.Template)
             End If
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
@@ -83,7 +83,7 @@ Public Class FrmRelateBridgeMap
             Next
             ' When a saved mapping row matches a source field, its target is shown. With no saved
             ' rows at all, each target defaults to the field of the same name.
-            Dim ds = SelectRecord("select * from S_RelateBridge_Mapping Where FNoteID='" + SqlText(Fun.NoteID) + "'", ConnType.Main, True)
+            Dim ds = SelectRecord("select * from S_RelateBridge_Mapping Where FNoteID='" + SqlText(Fun.NoteID) + "'", ConnType.DATA, True)
             If ds Is Nothing Then Exit Sub
             Dim dt = ds.Tables(0)
             Dim dts As DataTable

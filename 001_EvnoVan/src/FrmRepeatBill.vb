@@ -25,7 +25,7 @@ Public Class FrmRepeatBill
             Dim dr() As DataRow '定义datarow
             '加载属性
             sqlstr = "Select FGuid,FName,FType From S_PartProperty where FIsDel=0 And FNoteID ='" & Fun.NoteID & "'"
-            tb = SelectRecord(sqlstr, ConnType.Local, True).Tables(0) '获取指定源 
+            tb = SelectRecord(sqlstr, ConnType.Template, True).Tables(0) '获取指定源 
             If tb IsNot Nothing Then
                 dr = tb.Select("FType='Date'")
                 Dim tbNew As DataTable = Fun.getDrReturnDt(dr, tb) '将datarow的数据存入新的datatable
@@ -53,7 +53,7 @@ Public Class FrmRepeatBill
 
             strSql = "Select * from S_Repeat where FNoteID='" & tNoteID & "'"
 
-            tb = SelectRecord(strSql, ConnType.Server, True).Tables(0)
+            tb = SelectRecord(strSql, ConnType.DATA, True).Tables(0)
             If tb IsNot Nothing Then
                 If tb.Rows.Count > 0 Then
                     dtpBegin.Value = Convert.ToDateTime(Fun.Nes(tb.Rows(0).Item("FBegDate")))
@@ -72,9 +72,9 @@ Public Class FrmRepeatBill
         Try
             Dim strSql As String
             strSql = "Delete from S_Repeat where FNoteID='" & tNoteID & "'"
-            If ExecuteQuerys(strSql, ConnType.Server, True) Then
+            If ExecuteQuerys(strSql, ConnType.DATA, True) Then
                 strSql = "Insert into S_Repeat(FBegDate,FEndDate,FMoney,FNoteID,FDateGuid,FMoneyGuid) values ('" & dtpBegin.Value & "','" & dtpEnd.Value & "' ," & Fun.vNes(txtNum.Text.Trim) & ",'" & tNoteID & "','" & cbDate.SelectedValue & "','" & cbMoney.SelectedValue & "')"
-                If ExecuteQuerys(strSql, ConnType.Server, True) Then
+                If ExecuteQuerys(strSql, ConnType.DATA, True) Then
                     Me.DialogResult = Windows.Forms.DialogResult.OK
                     Exit Sub
                 End If

@@ -40,7 +40,7 @@ Public Class FrmRole
     ''' </summary>
     Public Sub InitInfo()
         Try
-            Dim dt As DataTable = ModCommon.SelectRecord("Select FRoleName as 角色名称,FInfo as 说明,FID from S_Role", ModCommon.ConnType.GongFang, True).Tables(0)
+            Dim dt As DataTable = ModCommon.SelectRecord("Select FRoleName as 角色名称,FInfo as 说明,FID from S_Role", ModCommon.ConnType.DATA, True).Tables(0)
             If dt Is Nothing Then Exit Sub
             dgvInfo.DataSource = dt
             dgvInfo.Columns(0).Width = 120
@@ -102,7 +102,7 @@ Public Class FrmRole
             For i = 0 To Me.dgvInfo.Rows.Count - 1
                 If dgvInfo.Rows(i).Selected = True Then
                     If MessageBox.Show("您确定要删除此角色吗？", "信息提示", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = Windows.Forms.DialogResult.OK Then
-                        If ModCommon.ExecuteQuerys("Delete from S_Role where FID=" & CInt(Me.dgvInfo.Rows(i).Cells(2).Value) & "", ModCommon.ConnType.GongFang, True) Then
+                        If ModCommon.ExecuteQuerys("Delete from S_Role where FID=" & CInt(Me.dgvInfo.Rows(i).Cells(2).Value) & "", ModCommon.ConnType.DATA, True) Then
                             ' The loop must stop here because the reload replaced the rows being
                             ' iterated.
                             Call InitInfo()

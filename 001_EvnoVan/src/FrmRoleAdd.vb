@@ -53,7 +53,7 @@ Public Class FrmRoleAdd
             End If
 
             ' On failure the dialog stays open with the typed values, so the user can retry.
-            If ModCommon.ExecuteQuerys(sSql, ModCommon.ConnType.GongFang, True) = False Then Exit Sub
+            If ModCommon.ExecuteQuerys(sSql, ModCommon.ConnType.DATA, True) = False Then Exit Sub
             ' FmRole is optional. Without it, the role list is not refreshed.
             If Not Me.FmRole Is Nothing Then
                 Me.FmRole.InitInfo()
@@ -68,7 +68,7 @@ Public Class FrmRoleAdd
     Private Sub FrmRoleAdd_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' Also runs in add mode, with FID 0. The boxes stay blank when no row matches.
-            Dim dt As DataTable = ModCommon.SelectRecord("Select FRoleName,FInfo from S_Role where FID=" & FID & "", ModCommon.ConnType.GongFang, True).Tables(0)
+            Dim dt As DataTable = ModCommon.SelectRecord("Select FRoleName,FInfo from S_Role where FID=" & FID & "", ModCommon.ConnType.DATA, True).Tables(0)
             If Not dt Is Nothing Then
                 If dt.Rows.Count > 0 Then
                     txtRoleName.Text = dt.Rows(0)("FRoleName").ToString

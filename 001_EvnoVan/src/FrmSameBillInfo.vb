@@ -33,7 +33,7 @@ Public Class FrmSameBillInfo
             Dim mFMoneyGuid As String = ""
 
             sql = "Select * from S_Repeat where FNoteID='" & Replace(mFNoteID, "'", "''") & "'"
-            dtSame = ModCommon.SelectRecord(sql, ModCommon.ConnType.Local, True).Tables(0)
+            dtSame = ModCommon.SelectRecord(sql, ModCommon.ConnType.DATA, True).Tables(0)
             ' With no saved duplicate check for this note, the grid is left unchanged.
             If dtSame Is Nothing Then
                 Cursor = Cursors.Default
@@ -57,7 +57,7 @@ Public Class FrmSameBillInfo
                 CStr(mFMoney) & "  And FRDate>=#" & FBegDate.ToString("yyyy-MM-dd") & _
                 "# and FRDate<=#" & FEndDate.ToString("yyyy-MM-dd") & "#"
 
-            dtSame = ModCommon.SelectRecord(sql, ModCommon.ConnType.Local, True).Tables(0)
+            dtSame = ModCommon.SelectRecord(sql, ModCommon.ConnType.DATA, True).Tables(0)
             If dtSame IsNot Nothing Then
                 For i As Integer = 0 To dtSame.Rows.Count - 1
                     intInfoID = CInt(Fun.vNes(dtSame.Rows(i).Item("InfoID")))
@@ -124,7 +124,7 @@ Public Class FrmSameBillInfo
             sql &= " And d.InfoID=" & _nInfoID & ""
             sql &= " order by d.InfoID"
 
-            ds = ModCommon.SelectRecord(sql, ModCommon.ConnType.Local, True)
+            ds = ModCommon.SelectRecord(sql, ModCommon.ConnType.DATA, True)
 
             dt = ds.Tables(0)
             Return dt
@@ -154,12 +154,12 @@ Public Class FrmSameBillInfo
 
             ' This runs once per bill, so the Central connection is opened and the property list
             ' read again for every bill.
-            If ModCommon.OpenConnections(Fun.ReadLinkIni_NotePath(Fun.NoteID), ModCommon.ConnType.Central) = False Then
+            If ModCommon.OpenConnections(Fun.ReadLinkIni_NotePath(Fun.NoteID), ModCommon.ConnType.Template) = False Then
                 Return Nothing
             End If
 
             ' The property list is keyed by Fun.NoteID, not mFNoteID.
-            dtProp = ModCommon.SelectRecord("Select FGuid,FDataType,FName From S_PartProperty where FIsDel=0 And FNoteID ='" & Replace(Fun.NoteID, "'", "''") & "'", ModCommon.ConnType.Central, True).Tables(0)
+            dtProp = ModCommon.SelectRecord("Select FGuid,FDataType,FName From S_PartProperty where FIsDel=0 And FNoteID ='" & Replace(Fun.NoteID, "'", "''") & "'", ModCommon.ConnType.Template, True).Tables(0)
 
             If dtProp Is Nothing Then
                 Return Nothing

@@ -19,7 +19,7 @@ Public Class FrmShowBillCount
             Next
 
             If sShowBillDemand.SoluctionID > 0 Then
-                Dim dt As DataTable = CommonClass.ModCommon.SelectRecord("Select S_FiledCountName from S_Solution where SolutionID=" & sShowBillDemand.SoluctionID & "", ConnType.S_Note, True).Tables(0)
+                Dim dt As DataTable = CommonClass.ModCommon.SelectRecord("Select S_FiledCountName from S_Solution where SolutionID=" & sShowBillDemand.SoluctionID & "", ConnType.DATA, True).Tables(0)
                 If dt.Rows.Count > 0 Then
                     ' The saved value is a comma-joined list of column names. Names not in the
                     ' list are skipped, and matching is exact and case-sensitive.
@@ -79,7 +79,7 @@ Public Class FrmShowBillCount
                     ' The choice is saved only for a saved query (SoluctionID > 0). If the save
                     ' fails, the dialog stays open and no sums are shown.
                     If sShowBillDemand.SoluctionID > 0 Then
-                        If Not CommonClass.ModCommon.ExecuteQuerys("Update S_Solution Set S_FiledCountName='" & CheckSQL(strValue) & "' where SolutionID=" & sShowBillDemand.SoluctionID & "", ConnType.S_Note, True) Then
+                        If Not CommonClass.ModCommon.ExecuteQuerys("Update S_Solution Set S_FiledCountName='" & CheckSQL(strValue) & "' where SolutionID=" & sShowBillDemand.SoluctionID & "", ConnType.DATA, True) Then
                             MessageBox.Show("保存统计字段失败。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Me.Cursor = Cursors.Default
                             Exit Sub

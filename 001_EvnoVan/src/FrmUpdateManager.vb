@@ -54,9 +54,9 @@ Public Class FrmUpdateManager
         Try
             Dim db_Path As String = ReadLinkIni_NotePath(noteId)
             ' If the connection fails, the combo keeps its previous or empty list.
-            If Not OpenConnections(db_Path, ConnType.Access) Then Return
+            If Not OpenConnections(db_Path, ConnType.Template) Then Return
             Dim dt As DataTable
-            dt = SelectRecord("Select FGuid,FName From S_PartProperty where FIsDel=0 And (FType='Edit' or FType='DropDown') And FNoteID ='" & Replace(noteId, "'", "''") & "'", ConnType.Access, True).Tables(0)
+            dt = SelectRecord("Select FGuid,FName From S_PartProperty where FIsDel=0 And (FType='Edit' or FType='DropDown') And FNoteID ='" & Replace(noteId, "'", "''") & "'", ConnType.Template, True).Tables(0)
             Me.cbField.DisplayMember = "FName"
             Me.cbField.ValueMember = "FGuid"
             Me.cbField.DataSource = dt
@@ -89,7 +89,7 @@ Public Class FrmUpdateManager
                 ColumnName = Me.cbField.Text
             End If
             ' Val yields 0 for empty or non-numeric text, so a blank amount is saved as 0.
-            If ExecuteQuerys("update S_BillRule set FNoteLimitMoney=" & Val(txtNum.Text.Trim) & " , FUser='" & Replace(txtUser.Text.Trim, "'", "''") & "',FState=" & Flag & ",FNoteFiledID='" & Replace(ColumnID, "'", "''") & "',FNoteFiled='" & Replace(ColumnName, "'", "''") & "' where ID=" & RuleID & " ", ConnType.SqlServer, True) = False Then
+            If ExecuteQuerys("update S_BillRule set FNoteLimitMoney=" & Val(txtNum.Text.Trim) & " , FUser='" & Replace(txtUser.Text.Trim, "'", "''") & "',FState=" & Flag & ",FNoteFiledID='" & Replace(ColumnID, "'", "''") & "',FNoteFiled='" & Replace(ColumnName, "'", "''") & "' where ID=" & RuleID & " ", ConnType.DATA, True) = False Then
                 Save_Logs(Fun.LogMsgType.ModRule, eStatusType.Failure)
                 Exit Sub
             Else

@@ -18,7 +18,7 @@ Public Class FrmUserManager
     Public Sub loadInfo(Optional ByVal i As Integer = -1)
         Try
             '加载用户信息
-            ds = SelectRecord("select ID as 用户编号,UserName as 用户名,Description as 权限描述 from S_Users  where ID<>" & mUserID & " ", ConnType.OleDb, True)
+            ds = SelectRecord("select ID as 用户编号,UserName as 用户名,Description as 权限描述 from S_Users  where ID<>" & mUserID & " ", ConnType.DATA, True)
             dgvUsers.DataSource = ds.Tables(0)
             ' Column 0 holds the ID that delete, template and cashier actions read; it is hidden,
             ' not removed.
@@ -72,7 +72,7 @@ Public Class FrmUserManager
                     If MessageBox.Show("确定要删除所选用户吗？", "信息提示", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                         Exit Sub
                     Else
-                        If ExecuteQuerys("Delete from S_Users where ID=" & dgvUsers.Rows(i).Cells(0).Value & "", ConnType.OleDb, False) = False Then
+                        If ExecuteQuerys("Delete from S_Users where ID=" & dgvUsers.Rows(i).Cells(0).Value & "", ConnType.DATA, False) = False Then
                             MessageBox.Show("删除用户出错！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             Call Save_Logs(LogMsgType.DelUer, eStatusType.Failure)
                             Exit For

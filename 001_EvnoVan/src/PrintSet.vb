@@ -62,7 +62,7 @@ Public Class PrintSet
                 ' Database settings seed the local file only when it has neither a shared offset
                 ' nor a row for this template.
                 If dt.Rows.Count <= 0 And _pdrs.Length <= 0 Then
-                    Dim dtPrintSet As DataTable = SelectRecord("Select * From S_PrinterSet Where FNoteID='" & Replace(mNoteID, "'", "''") & "'", ConnType.Client, True).Tables(0)
+                    Dim dtPrintSet As DataTable = SelectRecord("Select * From S_PrinterSet Where FNoteID='" & Replace(mNoteID, "'", "''") & "'", ConnType.Template, True).Tables(0)
                     If dtPrintSet IsNot Nothing AndAlso dtPrintSet.Rows.Count > 0 Then
                         WritePrintCofig(mNoteID & "," & Nes(dtPrintSet.Rows(0)("FPrinterName")) & "," & vNes(dtPrintSet.Rows(0)("FAdjustX")) & "," & vNes(dtPrintSet.Rows(0)("FAdjustY")) & "," & Nes(dtPrintSet.Rows(0)("FPaperName")) & "," & vNes(dtPrintSet.Rows(0)("FWidth")) & "," & vNes(dtPrintSet.Rows(0)("FHeight")) & "," & vNes(dtPrintSet.Rows(0)("FCopies")) & "," & vNes(dtPrintSet.Rows(0)("FOrient")), "PrintSet")
                         _pdrs = mds.Tables("Printset").Select("FNoteID='" & mNoteID & "'")

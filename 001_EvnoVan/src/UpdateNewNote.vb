@@ -258,7 +258,7 @@ errNote:
                 deleteOldName(_name)
             End If
 
-            LinkTabel = ModCommon.SelectRecord("select * from S_NoteLink", ModCommon.ConnType.Main, True).Tables(0)
+            LinkTabel = ModCommon.SelectRecord("select * from S_NoteLink", ModCommon.ConnType.DATA, True).Tables(0)
             '在dslink 中有新下载模板这样一个根节点
             Dim drs As DataRow() = LinkTabel.Select("FCaption='新下载模板' And FType=0")
             If drs.Length = 0 Then
@@ -280,7 +280,7 @@ errNote:
             Dim foldrs() As DataRow = LinkTabel.Select("FType =-1 And FCaption='" & word.Replace("'", "''") & "'")
             If foldrs.Length = 0 Then Exit Sub
             sql = "Delete from S_NoteLink where FType=-1 And FCaption='" & word.Replace("'", "''") & "'"
-            ModCommon.ExecuteQuerys(sql, ModCommon.ConnType.Main, True)
+            ModCommon.ExecuteQuerys(sql, ModCommon.ConnType.DATA, True)
         Catch ex As Exception
             ModCommon.WriteErrorLogs(ex.ToString)
             ModCommon.MsgShow(ex, "87011", "", "")
@@ -289,7 +289,7 @@ errNote:
     Private Sub reLoadInfo()
         Try
             If dsLink Is Nothing Then Exit Sub
-            LinkTabel = ModCommon.SelectRecord("select * from S_NoteLink", ModCommon.ConnType.Main, True).Tables(0)
+            LinkTabel = ModCommon.SelectRecord("select * from S_NoteLink", ModCommon.ConnType.DATA, True).Tables(0)
             MainUI.NoteSelect.ReLoad(LinkTabel.DataSet)
             MainUI.NoteSelect.LoadNotes("HXYZEYMLNHANbfebfbff0a0a0f41AADa")
             MainUI.NoteType.LoadNoteInfo(LinkTabel.DataSet)
@@ -318,10 +318,10 @@ errNote:
             If drs.Length = 0 Then
                 '插入叶子节点
                 sqlstr = "Insert into S_NoteLink(FGuid,FFileName,FCaption,FParent,FType,FOrderID,FImage) values ('" & _NewFGuid & "','MainPath\files\新下载模板\" & FName.Replace("'", "''") & "','" & FCation.Replace("'", "''") & "','" & newNoteFParent & "',-1," & FOrderID & ",1)"
-                ModCommon.ExecuteQuerys(sqlstr, ModCommon.ConnType.Main, True)
+                ModCommon.ExecuteQuerys(sqlstr, ModCommon.ConnType.DATA, True)
             End If
             '进行置文件配置
-            If Not ModCommon.OpenConnections(_dbPath() & "files\新下载模板\" & FName, ModCommon.ConnType.Temp) Then Exit Sub
+            If Not ModCommon.OpenConnections(_dbPath() & "files\新下载模板\" & FName, ModCommon.ConnType.Template) Then Exit Sub
 
             updateNoteID(_NewFGuid)
         Catch ex As Exception
@@ -351,7 +351,7 @@ errNote:
             '插入"新下载模板"节点
             FType = 0
             sqlstr = "Insert into S_NoteLink(FGuid,FCaption,FType,FOrderID) values ('" & FSelfParent & "','新下载模板'," & FType & "," & FOrderID0 & ")"
-            ModCommon.ExecuteQuerys(sqlstr, ModCommon.ConnType.Main, True)
+            ModCommon.ExecuteQuerys(sqlstr, ModCommon.ConnType.DATA, True)
             '插入叶子节点
             drs = LinkTabel.Select("FType=-1 And FParent='" & FSelfParent & "'", "FOrderID")
             If drs.Length = 0 Then
@@ -360,9 +360,9 @@ errNote:
                 NewXID = drs(drs.Length - 1)("FOrderID") + 1
             End If
             sqlstr = "Insert into S_NoteLink(FGuid,FFileName,FCaption,FParent,FType,FOrderID,FImage) values ('" & _NewFGuid & "','MainPath\files\新下载模板\" & FName.Replace("'", "''") & "','" & FName0.Replace("'", "''") & "','" & FSelfParent & "',-1," & NewXID & ",1)"
-            ModCommon.ExecuteQuerys(sqlstr, ModCommon.ConnType.Main, True)
+            ModCommon.ExecuteQuerys(sqlstr, ModCommon.ConnType.DATA, True)
             '进行文件配置
-            If Not ModCommon.OpenConnections(_dbPath() & "files\新下载模板\" & FName, ModCommon.ConnType.Temp) Then Exit Sub
+            If Not ModCommon.OpenConnections(_dbPath() & "files\新下载模板\" & FName, ModCommon.ConnType.Template) Then Exit Sub
             If Not updateNoteID(_NewFGuid) Then Exit Sub
         Catch ex As Exception
             ModCommon.WriteErrorLogs(ex.ToString)

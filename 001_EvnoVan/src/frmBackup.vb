@@ -188,7 +188,7 @@ Public Class frmBackup
                         If CloseDataConnections() = True Then
                             If Out_Data(Trim(Me.txtPath.Text), FilePath) = True Then
                                 MessageBox.Show("数据恢复成功！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                OpenConnections(FilePath, ConnType.AccessConn)
+                                OpenConnections(FilePath, ConnType.DATA)
                             End If
                         End If
                 End Select

@@ -56,7 +56,7 @@ Partial Public Class frmDemand
             sSQL = "Select * From S_Base"
             Dim ds As System.Data.DataSet
             Dim dt As System.Data.DataTable
-            ds = SelectRecord(sSQL, ConnType.SqlServer, True)
+            ds = SelectRecord(sSQL, ConnType.Template, True)
             If ds Is Nothing Then Exit Sub
             dt = ds.Tables(0)
             If dt.Rows.Count <= 0 Then Exit Sub
@@ -142,7 +142,7 @@ Partial Public Class frmDemand
             Dim colName As String = ""
             Dim visible As Integer = -1
             Dim strColLoc As String = "Select * from S_DisPlay where NoteID='" & Replace(BillID, "'", "''") & "' order by DisPlayIndex"
-            Dim temdt As System.Data.DataTable = SelectRecord(strColLoc, ConnType.Access, True).Tables(0)
+            Dim temdt As System.Data.DataTable = SelectRecord(strColLoc, ConnType.DATA, True).Tables(0)
             If temdt Is Nothing Then Exit Sub
             Dim i As Integer
             For i = 0 To temdt.Rows.Count - 1
@@ -189,7 +189,7 @@ Partial Public Class frmDemand
             End If
             strSelect = strSelect & " order by d.InfoID"
 
-            ds = SelectRecord(strSelect, ConnType.Access, True)
+            ds = SelectRecord(strSelect, ConnType.DATA, True)
             dt = ds.Tables(0)
 
             Return dt

@@ -97,12 +97,12 @@ Partial Public Class frmDemand
             Dim dts As DataTable = Nothing
             ' With no BillID, the note's own NoteID selects the database and field definitions.
             If (BillID = "") Then
-                If Not OpenConnections(ReadLinkIni_NotePath(NoteID), ConnType.NoteRs) Then Return Nothing
+                If Not OpenConnections(ReadLinkIni_NotePath(NoteID), ConnType.Template) Then Return Nothing
                 ' Single quotes are doubled so the ID stays inside the SQL string literal.
-                dts = SelectRecord("Select distinct FGuid,FDataType,FName From S_PartProperty where FIsDel=0 And FNoteID ='" & Replace(NoteID, "'", "''") & "'", ConnType.NoteRs, True).Tables(0)
+                dts = SelectRecord("Select distinct FGuid,FDataType,FName From S_PartProperty where FIsDel=0 And FNoteID ='" & Replace(NoteID, "'", "''") & "'", ConnType.Template, True).Tables(0)
             Else
-                If Not OpenConnections(ReadLinkIni_NotePath(BillID), ConnType.NoteRs) Then Return Nothing
-                dts = SelectRecord("Select distinct FGuid,FDataType,FName From S_PartProperty where FIsDel=0 And FNoteID ='" & Replace(BillID, "'", "''") & "'", ConnType.NoteRs, True).Tables(0)
+                If Not OpenConnections(ReadLinkIni_NotePath(BillID), ConnType.Template) Then Return Nothing
+                dts = SelectRecord("Select distinct FGuid,FDataType,FName From S_PartProperty where FIsDel=0 And FNoteID ='" & Replace(BillID, "'", "''") & "'", ConnType.Template, True).Tables(0)
             End If
 
             If dts Is Nothing Then Return Nothing
@@ -260,7 +260,7 @@ Partial Public Class frmDemand
                 Dim dt1 As Data.DataTable = ds.Copy()
                 Dim ss As Double = 0
                 If dt1.Rows.Count > 0 Then
-                    dt = SelectRecord(SqlStr, ConnType.Rs, True).Tables(0)
+                    dt = SelectRecord(SqlStr, ConnType.DATA, True).Tables(0)
                     For k As Integer = 0 To dt.Rows.Count - 1
                         fName = Nes(dt.Rows(k)("ColumnName"))
                         ss = vNes(dt.Rows(k)("DisPlayIndex"))

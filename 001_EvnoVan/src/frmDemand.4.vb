@@ -253,7 +253,7 @@ Partial Public Class frmDemand
                 ' Only the first selected row is opened; Exit For stops the loop after its dialog
                 ' closes.
                 If dgHead.Rows(i).Selected = True Then
-                    If Not OpenConnections(ReadLinkIni_NotePath(BillID), ConnType.Temp) Then Exit Sub
+                    If Not OpenConnections(ReadLinkIni_NotePath(BillID), ConnType.Template) Then Exit Sub
                     Dim qsf As New FrmEdit(CInt(dgHead.Rows(i).Cells(1).Value), BillID, bool, BillName, CStr(dgHead.Rows(i).Cells(4).Value), Me, i, "", CStr(dgHead.Rows(i).Cells(5).Value))
                     If dgHead.Rows(i).Cells(5).Value.ToString.Trim = BillCancel Then
                         qsf.BCancel = True
@@ -315,7 +315,7 @@ Partial Public Class frmDemand
                 If dgHead.Rows(i).Cells(0).EditedFormattedValue.ToString.Trim = "True" Then
                     ' The connection is opened for each ticked row. If it fails the sub exits,
                     ' rows already deleted stay deleted, and dataT is not trimmed.
-                    If Not OpenConnections(ReadLinkIni_NotePath(BillID), ConnType.Temp) Then Exit Sub
+                    If Not OpenConnections(ReadLinkIni_NotePath(BillID), ConnType.Template) Then Exit Sub
                     Dim s As New Collection
                     ' Single quotes are doubled so the bill ID cannot end the SQL string literal.
                     Dim noteId As String = Microsoft.VisualBasic.Strings.Replace(BillID, "'", "''")
@@ -570,7 +570,7 @@ Partial Public Class frmDemand
 
     Private Sub tsNewNote_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsNewNote.Click
         Try
-            If Not OpenConnections(ReadLinkIni_NotePath(BillID), ConnType.Temp) Then Exit Sub
+            If Not OpenConnections(ReadLinkIni_NotePath(BillID), ConnType.Template) Then Exit Sub
             ' Unlike viewing, no grid row or list form is passed (0, Nothing, -1), so the new bill
             ' is tied to no row.
             Dim editForm As New FrmEdit(0, "", False, "", "", Nothing, -1, "", "")

@@ -164,7 +164,7 @@ Public Class FrmDesign
             ' Temporary connections are closed before the Access file at FFilePath is opened.
             ' FFilePath must therefore be set before the form is shown.
             CloseTempConnections()
-            OpenConnections(FFilePath, ConnType.Access)
+            OpenConnections(FFilePath, ConnType.Template)
 
             With Me.DocumentSpace1
                 .LoadControls()
@@ -268,7 +268,7 @@ Public Class FrmDesign
                 ' Declining to save undoes pending deletions: parts of this note marked FIsDel=-1
                 ' go back to 0. Single quotes in the note ID are doubled to keep the SQL literal
                 ' intact.
-                ExecuteQuerys("Update S_PartProperty Set FIsDel=0 Where FNoteID='" & Replace(Fun.NoteID, "'", "''") & "' And FIsDel=-1", ConnType.Access, True)
+                ExecuteQuerys("Update S_PartProperty Set FIsDel=0 Where FNoteID='" & Replace(Fun.NoteID, "'", "''") & "' And FIsDel=-1", ConnType.Template, True)
             End If
         End If
         ' Execution continues after Close, so the flag reset, print reopen and Dispose below still

@@ -21,7 +21,7 @@ Partial Public Class FrmEdit
         Try
             '设置窗体大小
             ' 修复问题图号0000219：无法打印，是软件没有及时更新basewidth的值，导致打印出来的模板大小不对。
-            Dim tdtbase As DataTable = CommonClass.ModCommon.SelectRecord("Select * From S_Base", ConnType.Connection, True).Tables(0)
+            Dim tdtbase As DataTable = CommonClass.ModCommon.SelectRecord("Select * From S_Base", ConnType.Template, True).Tables(0)
             If tdtbase Is Nothing = True Then
                 Exit Sub
             End If
@@ -151,12 +151,12 @@ Partial Public Class FrmEdit
             ' An empty BillID loads the template fields for NoteID. Otherwise the fields saved
             ' under BillID are loaded.
             If BillID = "" Then
-                tdtParts = CommonClass.ModCommon.SelectRecord("Select * From S_PartProperty where FIsDel=0 And FNoteID ='" & SqlQuote(NoteID) & "'", CommonClass.ModCommon.ConnType.Connection, True)
+                tdtParts = CommonClass.ModCommon.SelectRecord("Select * From S_PartProperty where FIsDel=0 And FNoteID ='" & SqlQuote(NoteID) & "'", CommonClass.ModCommon.ConnType.Template, True)
                 ' The tab-order table only holds the input field types, sorted by FTab.
-                tds = CommonClass.ModCommon.SelectRecord("Select FGuid,FType,FTab From S_PartProperty where FIsDel=0 And FNoteID='" & SqlQuote(NoteID) & "' And FType in ('Edit','DropDown','Currency','Split') Order By FTab", CommonClass.ModCommon.ConnType.Connection, True)
+                tds = CommonClass.ModCommon.SelectRecord("Select FGuid,FType,FTab From S_PartProperty where FIsDel=0 And FNoteID='" & SqlQuote(NoteID) & "' And FType in ('Edit','DropDown','Currency','Split') Order By FTab", CommonClass.ModCommon.ConnType.Template, True)
             Else
-                tdtParts = CommonClass.ModCommon.SelectRecord("Select * From S_PartProperty where FIsDel=0 And FNoteID ='" & SqlQuote(BillID) & "'", CommonClass.ModCommon.ConnType.Connection, True)
-                tds = CommonClass.ModCommon.SelectRecord("Select FGuid,FType,FTab From S_PartProperty where FIsDel=0 And FNoteID='" & SqlQuote(BillID) & "' And FType in ('Edit','DropDown','Currency','Split') Order By FTab", CommonClass.ModCommon.ConnType.Connection, True)
+                tdtParts = CommonClass.ModCommon.SelectRecord("Select * From S_PartProperty where FIsDel=0 And FNoteID ='" & SqlQuote(BillID) & "'", CommonClass.ModCommon.ConnType.Template, True)
+                tds = CommonClass.ModCommon.SelectRecord("Select FGuid,FType,FTab From S_PartProperty where FIsDel=0 And FNoteID='" & SqlQuote(BillID) & "' And FType in ('Edit','DropDown','Currency','Split') Order By FTab", CommonClass.ModCommon.ConnType.Template, True)
             End If
             ' tds is read below without its own check, so both queries are expected to succeed
             ' together.

@@ -24,7 +24,7 @@ Public Class FrmFilter
         Try
             DateFrom.Value = Now()
             DateTo.Value = Now()
-            Dim dt As DataTable = SelectRecord("select distinct DataType,FName from S_Data where FIsShow=0 And FNoteID='" & bill & "'", ConnType.Evnovan, True).Tables(0)
+            Dim dt As DataTable = SelectRecord("select distinct DataType,FName from S_Data where FIsShow=0 And FNoteID='" & bill & "'", ConnType.DATA, True).Tables(0)
             If dt Is Nothing Then Exit Sub
             Dim drText() As DataRow = dt.Select("DataType=0")
             Dim sTemp As String = ""
@@ -375,7 +375,7 @@ Public Class FrmFilter
                 sQuery += " And d.FNoteID='" & bill & "'"
             End If
             sQuery += " order by d.InfoID"
-            Dim _ds As DataSet = SelectRecord(sQuery, ConnType.Evnovan, True)
+            Dim _ds As DataSet = SelectRecord(sQuery, ConnType.DATA, True)
             If _ds Is Nothing Then Return ""
             If _ds.Tables(0).Rows.Count = 0 Then
                 Return ""
@@ -460,7 +460,7 @@ Public Class FrmFilter
                 sQuery += " And d.FNoteID='" & bill & "'"
             End If
             sQuery += " order by d.InfoID"
-            ds = SelectRecord(sQuery, ConnType.Evnovan, True)
+            ds = SelectRecord(sQuery, ConnType.DATA, True)
             dt = ds.Tables(0)
             If dt Is Nothing = False AndAlso _frm Is Nothing = False Then
                 _frm.BillID = bill
@@ -497,9 +497,9 @@ Public Class FrmFilter
         IsNew = _mIsNew
         nNoteName = _mNoteName
         If BillID = "" Then
-            ds = SelectRecord("Select * From S_PartProperty where FIsDel=0 And FNoteID ='" & NoteID & "'", ConnType.Meta, True)
+            ds = SelectRecord("Select * From S_PartProperty where FIsDel=0 And FNoteID ='" & NoteID & "'", ConnType.Template, True)
         Else
-            ds = SelectRecord("Select * From S_PartProperty where FIsDel=0 And FNoteID ='" & BillID & "'", ConnType.Meta, True)
+            ds = SelectRecord("Select * From S_PartProperty where FIsDel=0 And FNoteID ='" & BillID & "'", ConnType.Template, True)
         End If
         If ds Is Nothing Then Exit Sub
         If _frm Is Nothing Then _frm = New frmDemand(ds.Tables(0), nNoteName)

@@ -172,7 +172,7 @@ StartConfig:        MessageBox.Show("缺少必要的文件，请重新安装金�
         Try '**************更新DBVER**********************
             If Not CheckDBVer(txtDataBasePath.Text.Trim()) Then
                 LoaddbPaths()
-                OpenConnections(txtDataBasePath.Text.Trim(), ConnType.Jet)
+                OpenConnections(txtDataBasePath.Text.Trim(), ConnType.DATA)
                 LoadUsers()
                 Return False
             Else
@@ -290,19 +290,19 @@ StartConfig:        MessageBox.Show("缺少必要的文件，请重新安装金�
             diaOpenFile.FileName = txtDataBasePath.Text   '存放文件相对路径.
             If diaOpenFile.ShowDialog() = DialogResult.Cancel Then Exit Sub
             txtDataBasePath.Text = diaOpenFile.FileName
-            If Not OpenConnections(txtDataBasePath.Text.Trim(), ConnType.Jet) Then   '判断打开的数据库是否正确,连接数据库，如果错误则跳回默认数据库
+            If Not OpenConnections(txtDataBasePath.Text.Trim(), ConnType.DATA) Then   '判断打开的数据库是否正确,连接数据库，如果错误则跳回默认数据库
                 MessageBox.Show("""" & txtDataBasePath.Text.Trim() & """" & "不是一个金蝶万能票据数据文件，或者文件存在错误。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 LoaddbPaths()
-                OpenConnections(txtDataBasePath.Text.Trim(), ConnType.Jet)
+                OpenConnections(txtDataBasePath.Text.Trim(), ConnType.DATA)
                 LoadUsers()
                 Exit Sub
             End If
             Dim vds As DataSet
-            vds = SelectRecord("select * from S_Version", ConnType.Jet, False)
+            vds = SelectRecord("select * from S_Version", ConnType.DATA, False)
             If vds Is Nothing Then
                 MessageBox.Show("""" & txtDataBasePath.Text.Trim() & """" & "不是一个金蝶万能票据数据文件，或者文件存在错误。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 LoaddbPaths()
-                OpenConnections(txtDataBasePath.Text.Trim, ConnType.Jet)
+                OpenConnections(txtDataBasePath.Text.Trim, ConnType.DATA)
                 LoadUsers()
                 Exit Sub
             End If

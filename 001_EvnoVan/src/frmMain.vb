@@ -187,7 +187,7 @@ Partial Public Class frmMain
                 Dim FilePath As String = OpenFileDialog.FileName
                 ' The template file is opened as the design connection before the designer is
                 ' shown. If that fails, nothing opens.
-                If Not OpenConnections(FilePath, ConnType.DesignConn) Then Exit Sub
+                If Not OpenConnections(FilePath, ConnType.Template) Then Exit Sub
                 LoadFrmDesign(OpenFileDialog.FileName, System.IO.Path.GetFileNameWithoutExtension(OpenFileDialog.FileName))
 
             End If
@@ -215,7 +215,7 @@ Partial Public Class frmMain
     '票据设计
     Private Sub NoteDesign(ByVal _FilePath As String, ByVal _Name As String)
         Try
-            If Not OpenConnections(_FilePath, ConnType.DesignConn) Then Exit Sub
+            If Not OpenConnections(_FilePath, ConnType.Template) Then Exit Sub
             ' NoteID is shared state. It is set from the link ini by template name, after the
             ' connection opens and before the designer reads it.
             NoteID = ReadLinkIni_GID(_Name)
@@ -314,7 +314,7 @@ Partial Public Class frmMain
             DesignsPath = DirectoriesCommon.FullName & "\常用票据\" & aFrmNewBill.txtNoteName.Text.Trim & ".EvnoVan"
             '复制新建的票据库，然后打开连接
             FileCopy(DirectoriesINI.FullName & "\" & "ini.db", DesignsPath)
-            If Not OpenConnections(DesignsPath, ConnType.DesignConn) Then Exit Sub
+            If Not OpenConnections(DesignsPath, ConnType.Template) Then Exit Sub
 
             '获取图片
             If Not FrmDesigns.DocumentSpace1.designer1.BackgroundImage Is Nothing Then
@@ -332,7 +332,7 @@ Partial Public Class frmMain
             _strSQL = _strSQL & "'" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "'," & _IsSystem & "," & _ImgID & "," & _aType & "," & _IsPBackImg & ")"
             ' If the insert fails, the link ini, the note list and the designer are all left
             ' untouched.
-            If Not ExecuteQuerys(_strSQL, ConnType.DesignConn, True) Then Exit Sub
+            If Not ExecuteQuerys(_strSQL, ConnType.Template, True) Then Exit Sub
             '添加保存配置
             WriteLinkIni(NoteID, _NoteName, _aType)
             MainUI.NoteSelect.ReLoad(dsLinkIni())
@@ -360,7 +360,7 @@ Partial Public Class frmMain
 
     Public Sub NotePrint(ByVal _FilePath As String, ByVal _Name As String)
         Try
-            If Not OpenConnections(_FilePath, ConnType.DesignConn) Then Exit Sub
+            If Not OpenConnections(_FilePath, ConnType.Template) Then Exit Sub
             NoteID = ReadLinkIni_GID(_Name)
             '创建并加载票据
             Dim _FrmEdit As New FrmEdit(0, "", False, "", "", Nothing, -1, "", "")
@@ -384,7 +384,7 @@ Partial Public Class frmMain
 
     Private Sub DataBridge(ByVal _FilePath As String, ByVal _Name As String)
         Try
-            If Not OpenConnections(_FilePath, ConnType.DesignConn) Then Exit Sub
+            If Not OpenConnections(_FilePath, ConnType.Template) Then Exit Sub
             NoteID = ReadLinkIni_GID(_Name)
             Dim aDataBridge As New DataBridge1
             aDataBridge.NoteName = _Name
@@ -398,7 +398,7 @@ Partial Public Class frmMain
     '票据查询
     Private Sub NoteQuerys(ByVal _FilePath As String, ByVal _Name As String)
         Try
-            If Not OpenConnections(_FilePath, ConnType.DesignConn) Then Exit Sub
+            If Not OpenConnections(_FilePath, ConnType.Template) Then Exit Sub
             NoteID = ReadLinkIni_GID(_Name)
             '创建查询工具
             _frmFilter = New FrmFilter(Nothing, NoteID, True, _Name)
@@ -612,7 +612,7 @@ Partial Public Class frmMain
                 If DbRestore.FileName <> Databasesave.FileName Then
                     System.IO.File.Copy(DbRestore.FileName, Databasesave.FileName, True)
                 End If
-                OpenConnections(Databasesave.FileName, ConnType.DataConn)
+                OpenConnections(Databasesave.FileName, ConnType.DATA)
                 MessageBox.Show("数据恢复完成。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception

@@ -234,7 +234,7 @@ Public Class frmMainUI
                     Sqls = Fun.BillSQL.Split(";")
                     If Sqls.Length > 0 Then
                         For i = 0 To Sqls.Length - 1
-                            ExecuteQuerys(Sqls(i), ConnType.Temps, False)
+                            ExecuteQuerys(Sqls(i), ConnType.Template, False)
                         Next
                     End If
                 End If
@@ -246,26 +246,26 @@ Public Class frmMainUI
                 FileTmp = Nothing
                 ' FParent must be read before the delete, because the row is gone afterwards
                 ' and the list is reopened at that parent node.
-                Dim dt As DataSet = SelectRecord("select * from S_NoteLink where FGuid='" & strGuid & "'", ConnType.VoucherConn, True)
+                Dim dt As DataSet = SelectRecord("select * from S_NoteLink where FGuid='" & strGuid & "'", ConnType.DATA, True)
                 Dim pnode As String = dt.Tables(0).Rows(0).Item("FParent")
                 strSql = "Delete from S_NoteLink where FGuid='" & strGuid & "'"
-                ExecuteQuerys(strSql, ConnType.VoucherConn, True)
-                dt = SelectRecord("select * from S_NoteLink", ConnType.VoucherConn, True)
+                ExecuteQuerys(strSql, ConnType.DATA, True)
+                dt = SelectRecord("select * from S_NoteLink", ConnType.DATA, True)
                 Fun.MainUI.NoteSelect.ReLoad(dt)
                 Fun.MainUI.NoteSelect.LoadNotes(pnode)
                 Exit Sub
             End If
             cols = New Collection
-            FGuids = SelectRecord("select distinct FGuid from S_Data where FNoteID='" & strGuid & "'", ConnType.VoucherConn, True).Tables(0)
+            FGuids = SelectRecord("select distinct FGuid from S_Data where FNoteID='" & strGuid & "'", ConnType.DATA, True).Tables(0)
             ' The template must be opened on the Temps connection before S_PartProperty and
             ' S_Base can be read from it. If the open fails, no event is raised.
-            If OpenConnections(Notepath, ConnType.Temps) = False Then Exit Sub
-            dtb = SelectRecord("select FGuid from S_PartProperty where FIsDel=0", ConnType.Temps, True).Tables(0)
+            If OpenConnections(Notepath, ConnType.Template) = False Then Exit Sub
+            dtb = SelectRecord("select FGuid from S_PartProperty where FIsDel=0", ConnType.Template, True).Tables(0)
             ' The id rewrite runs only when every part guid that S_Data records for this note
             ' is a live part (FIsDel=0) in the template. A note with no S_Data rows therefore
             ' never gets its id rewritten.
             If CompartDataTable(FGuids, dtb) Then
-                FGuids = SelectRecord("select FNoteID from S_Base", ConnType.Temps, True).Tables(0)
+                FGuids = SelectRecord("select FNoteID from S_Base", ConnType.Template, True).Tables(0)
                 ' When the template's own FNoteID differs from the selected link guid, FNoteID
                 ' is set to that guid in S_Base, S_Img and S_PartProperty, so the file carries
                 ' the id it is listed under.

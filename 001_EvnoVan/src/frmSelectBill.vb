@@ -48,17 +48,17 @@ Public Class frmSelectBill
             Else
                 sqlStr = "select FGuid,FCaption,FParent,FType,FOrderID,FImage,U.FState from S_NoteLink L,S_UserNote U Where L.FGuid=U.NoteID And U.UserID=" & Fun.mUserID
             End If
-            LinkTabel = CommonClass.ModCommon.SelectRecord(sqlStr, CommonClass.ModCommon.ConnType.GoalConnection, True).Tables(0)
+            LinkTabel = CommonClass.ModCommon.SelectRecord(sqlStr, CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
             If LinkTabel Is Nothing Then Exit Sub
             Dim str As String
             ' _strTable is filled only when exactly one of RoleId and UserId is set. Otherwise it
             ' stays Nothing and LoadBills keeps each node's FState tick.
             If Me.RoleId > -1 And Me.UserId <= -1 Then
                 str = "Select NoteID from S_RoleNote where RoleID=" & Me.RoleId & ""
-                _strTable = CommonClass.ModCommon.SelectRecord(str, CommonClass.ModCommon.ConnType.GoalConnection, True).Tables(0)
+                _strTable = CommonClass.ModCommon.SelectRecord(str, CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
             ElseIf Me.RoleId <= -1 And Me.UserId > -1 Then
                 str = "Select NoteID from S_UserNote where UserID=" & Me.UserId & ""
-                _strTable = CommonClass.ModCommon.SelectRecord(str, CommonClass.ModCommon.ConnType.GoalConnection, True).Tables(0)
+                _strTable = CommonClass.ModCommon.SelectRecord(str, CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
             End If
             LoadInfo()
         Catch ex As Exception
@@ -330,13 +330,13 @@ Public Class frmSelectBill
                 node.Checked = nodeChecked
                 If mIsNoteState = True Then
                     If mIsManager = True Or mIsManager = 1 Then
-                        CommonClass.ModCommon.ExecuteQuerys("Update S_NoteLink set FState='" & sNes(node.Checked) & "' where  FGuid='" & SqlValue(node.Tag) & "'", CommonClass.ModCommon.ConnType.GoalConnection, True)
-                        CommonClass.ModCommon.ExecuteQuerys("Update S_NoteLink set FState='" & sNes(node.Checked) & "' where  FParent='" & SqlValue(node.Tag) & "'", CommonClass.ModCommon.ConnType.GoalConnection, True)
+                        CommonClass.ModCommon.ExecuteQuerys("Update S_NoteLink set FState='" & sNes(node.Checked) & "' where  FGuid='" & SqlValue(node.Tag) & "'", CommonClass.ModCommon.ConnType.DATA, True)
+                        CommonClass.ModCommon.ExecuteQuerys("Update S_NoteLink set FState='" & sNes(node.Checked) & "' where  FParent='" & SqlValue(node.Tag) & "'", CommonClass.ModCommon.ConnType.DATA, True)
                     ElseIf CheckUserNote() = False Then
-                        CommonClass.ModCommon.ExecuteQuerys("Update S_NoteLink set FState='" & sNes(node.Checked) & "' where  FGuid='" & SqlValue(node.Tag) & "'", CommonClass.ModCommon.ConnType.GoalConnection, True)
-                        CommonClass.ModCommon.ExecuteQuerys("Update S_NoteLink set FState='" & sNes(node.Checked) & "' where  FParent='" & SqlValue(node.Tag) & "'", CommonClass.ModCommon.ConnType.GoalConnection, True)
+                        CommonClass.ModCommon.ExecuteQuerys("Update S_NoteLink set FState='" & sNes(node.Checked) & "' where  FGuid='" & SqlValue(node.Tag) & "'", CommonClass.ModCommon.ConnType.DATA, True)
+                        CommonClass.ModCommon.ExecuteQuerys("Update S_NoteLink set FState='" & sNes(node.Checked) & "' where  FParent='" & SqlValue(node.Tag) & "'", CommonClass.ModCommon.ConnType.DATA, True)
                     Else
-                        CommonClass.ModCommon.ExecuteQuerys("Update S_UserNote set FState='" & sNes(node.Checked) & "' where  NoteID='" & SqlValue(node.Tag) & "' And UserID=" & mUserID, CommonClass.ModCommon.ConnType.GoalConnection, True)
+                        CommonClass.ModCommon.ExecuteQuerys("Update S_UserNote set FState='" & sNes(node.Checked) & "' where  NoteID='" & SqlValue(node.Tag) & "' And UserID=" & mUserID, CommonClass.ModCommon.ConnType.DATA, True)
                     End If
                 End If
                 If node.Nodes.Count > 0 Then
@@ -371,11 +371,11 @@ Public Class frmSelectBill
                 End If
                 If mIsNoteState = True Then
                     If mIsManager = True Or mIsManager = 1 Then
-                        CommonClass.ModCommon.ExecuteQuerys("Update S_NoteLink set FState='" & sNes(treeNode.Parent.Checked) & "' where FGuid='" & SqlValue(treeNode.Parent.Tag) & "'", CommonClass.ModCommon.ConnType.GoalConnection, True)
+                        CommonClass.ModCommon.ExecuteQuerys("Update S_NoteLink set FState='" & sNes(treeNode.Parent.Checked) & "' where FGuid='" & SqlValue(treeNode.Parent.Tag) & "'", CommonClass.ModCommon.ConnType.DATA, True)
                     ElseIf CheckUserNote() = False Then
-                        CommonClass.ModCommon.ExecuteQuerys("Update S_NoteLink set FState='" & sNes(treeNode.Parent.Checked) & "' where FGuid='" & SqlValue(treeNode.Parent.Tag) & "'", CommonClass.ModCommon.ConnType.GoalConnection, True)
+                        CommonClass.ModCommon.ExecuteQuerys("Update S_NoteLink set FState='" & sNes(treeNode.Parent.Checked) & "' where FGuid='" & SqlValue(treeNode.Parent.Tag) & "'", CommonClass.ModCommon.ConnType.DATA, True)
                     Else
-                        CommonClass.ModCommon.ExecuteQuerys("Update S_UserNote set FState='" & sNes(treeNode.Parent.Checked) & "' where NoteID='" & SqlValue(treeNode.Parent.Tag) & "' And UserID=" & mUserID, CommonClass.ModCommon.ConnType.GoalConnection, True)
+                        CommonClass.ModCommon.ExecuteQuerys("Update S_UserNote set FState='" & sNes(treeNode.Parent.Checked) & "' where NoteID='" & SqlValue(treeNode.Parent.Tag) & "' And UserID=" & mUserID, CommonClass.ModCommon.ConnType.DATA, True)
                     End If
                 End If
                 CheckAllFatherNodes(treeNode.Parent, treeNode.Parent.Checked)
@@ -440,13 +440,13 @@ Public Class frmSelectBill
             ' The clicked node itself is saved last, after its descendants and ancestors.
             If mIsNoteState = True Then
                 If mIsManager = True Or mIsManager = 1 Then
-                    CommonClass.ModCommon.ExecuteQuerys("Update S_NoteLink set FState='" & sNes(e.Node.Checked) & "' where  FGuid='" & SqlValue(e.Node.Tag) & "'", CommonClass.ModCommon.ConnType.GoalConnection, True)
-                    CommonClass.ModCommon.ExecuteQuerys("Update S_NoteLink set FState='" & sNes(e.Node.Checked) & "' where  FParent='" & SqlValue(e.Node.Tag) & "'", CommonClass.ModCommon.ConnType.GoalConnection, True)
+                    CommonClass.ModCommon.ExecuteQuerys("Update S_NoteLink set FState='" & sNes(e.Node.Checked) & "' where  FGuid='" & SqlValue(e.Node.Tag) & "'", CommonClass.ModCommon.ConnType.DATA, True)
+                    CommonClass.ModCommon.ExecuteQuerys("Update S_NoteLink set FState='" & sNes(e.Node.Checked) & "' where  FParent='" & SqlValue(e.Node.Tag) & "'", CommonClass.ModCommon.ConnType.DATA, True)
                 ElseIf CheckUserNote() = False Then
-                    CommonClass.ModCommon.ExecuteQuerys("Update S_NoteLink set FState='" & sNes(e.Node.Checked) & "' where  FGuid='" & SqlValue(e.Node.Tag) & "'", CommonClass.ModCommon.ConnType.GoalConnection, True)
-                    CommonClass.ModCommon.ExecuteQuerys("Update S_NoteLink set FState='" & sNes(e.Node.Checked) & "' where  FParent='" & SqlValue(e.Node.Tag) & "'", CommonClass.ModCommon.ConnType.GoalConnection, True)
+                    CommonClass.ModCommon.ExecuteQuerys("Update S_NoteLink set FState='" & sNes(e.Node.Checked) & "' where  FGuid='" & SqlValue(e.Node.Tag) & "'", CommonClass.ModCommon.ConnType.DATA, True)
+                    CommonClass.ModCommon.ExecuteQuerys("Update S_NoteLink set FState='" & sNes(e.Node.Checked) & "' where  FParent='" & SqlValue(e.Node.Tag) & "'", CommonClass.ModCommon.ConnType.DATA, True)
                 Else
-                    CommonClass.ModCommon.ExecuteQuerys("Update S_UserNote set FState='" & sNes(e.Node.Checked) & "' where  NoteID='" & SqlValue(e.Node.Tag) & "' And UserID=" & mUserID, CommonClass.ModCommon.ConnType.GoalConnection, True)
+                    CommonClass.ModCommon.ExecuteQuerys("Update S_UserNote set FState='" & sNes(e.Node.Checked) & "' where  NoteID='" & SqlValue(e.Node.Tag) & "' And UserID=" & mUserID, CommonClass.ModCommon.ConnType.DATA, True)
                 End If
             End If
         End If

@@ -373,13 +373,13 @@ Public Class AutoUpdate
                             Exit Sub
                         End If
 
-                        If OpenConnections(MainPath & "ini\DATA.db", ConnType.DataConn) Then
+                        If OpenConnections(MainPath & "ini\DATA.db", ConnType.DATA) Then
 
                             Dim fs() As String = _sql.Split(";"c)
                             For f As Integer = 0 To fs.Length - 1
-                                ExecuteQuerys(fs(f), ConnType.DataConn, False)
+                                ExecuteQuerys(fs(f), ConnType.DATA, False)
                             Next
-                            If Not ExecuteQuerys("update S_Version set Version='" & _Version.Replace("'", "''") & "'", ConnType.DataConn, True) Then
+                            If Not ExecuteQuerys("update S_Version set Version='" & _Version.Replace("'", "''") & "'", ConnType.DATA, True) Then
                                 MessageBox.Show("更新失败！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                 Exit Sub
                             End If

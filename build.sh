@@ -1,0 +1,33 @@
+#!/bin/bash
+# Builds every part, lays out the install folder (this checkout's bin/, ini/, files/, temp/)
+# and runs the tests.   Usage: bash build.sh [--no-test]
+set -eo pipefail
+cd "$(dirname "$0")"
+ROOT="$PWD"
+export MONO_IOMAP=all
+
+build() { dotnet build "$1" -c Release -nologo -clp:NoSummary -v:q; }
+
+# The parts that compile whole are built strictly.
+build 004_CommonClass/src/CommonClass.vbproj
+build 003_CheckInvoices/src/CheckInvoices.vbproj
+
+# 001_EvnoVan does not compile whole yet: its error count is printed, the build goes on.
+set +e
+build 001_EvnoVan/src/EvnoVan.vbproj > temp.build001.log 2>&1
+n=$(grep -E ": error " temp.build001.log | sed -E 's| \[[^]]*\]$||' | sort -u | wc -l)
+echo "001_EvnoVan: $n compiler errors (not yet a failure)"
+rm -f temp.build001.log
+set -e
+
+# The install folder beside bin/.
+mkdir -p ini files temp
+
+if [ "$1" != "--no-test" ]; then
+  build tests/EvnoVan.Tests/EvnoVan.Tests.vbproj
+  XUNIT=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+  xvfb-run -a mono "$XUNIT" tests/EvnoVan.Tests/bin/Release/EvnoVan.Tests.dll -noshadow | tee temp/test.log
+  # The closing line in the plain form: "N passed, N failed".
+  awk '/Total: [0-9]+/ { gsub(",", ""); for (i = 1; i <= NF; i++) { if ($i == "Total:") t = $(i+1); if ($i == "Failed:") f = $(i+1) } }
+       END { print (t - f) " passed, " f " failed" }' temp/test.log
+fi

@@ -1,0 +1,11 @@
+Imports CommonClass
+
+Public Class BigNumTests
+
+    ' A bill's amount field in the "<人民币大写>" mode shows the figure in Chinese capitals.
+    <Fact>
+    Public Sub AmountInCapitalsAsABillFieldAsksForIt()
+        Assert.Equal("壹仟贰佰叁拾肆元伍角陆分", BigNum.FormatString("1234.56", "<人民币大写>", 2, True))
+    End Sub
+
+End Class
