@@ -82,6 +82,13 @@ Public Module ModCommon
     End Sub
 
 
+    ''' <summary>
+    ''' The error code that MsgShow shows for a numbered error site, e.g. "04001".
+    ''' </summary>
+    Public Function GetErrorCode(ByVal code As String) As String
+        Return code.Trim()
+    End Function
+
     '*******************************************************************
     '程序名称：写入日志文件
     '程序说明：
