@@ -62,6 +62,10 @@ Module API
             Else
                 SetWindowLong(c.Handle, GWL_STYLE, WS_DISABLED + GetWindowLong(c.Handle, GWL_STYLE))
             End If
+        Catch ex As Exception When TypeOf ex Is EntryPointNotFoundException OrElse TypeOf ex Is DllNotFoundException
+            ' No user32 (Mono): the control's own Enabled does the same, a disabled child window
+            ' passing the mouse on to its parent.
+            c.Enabled = enabled
         Catch ex As Exception
             CommonClass.ModCommon.WriteErrorLogs(ex.ToString)
             CommonClass.ModCommon.MsgShow(ex, CommonClass.ModCommon.GetErrorCode("04001"))

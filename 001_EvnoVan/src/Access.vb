@@ -31,15 +31,16 @@ Public Class Access
             Dim args() As Object = _
             {String.Format(connString, strFile), String.Format(connString, newFileName)}
             ' JRO is late-bound through its ProgID, so the project needs no interop reference.
+            ' CommonClass's GetTypeFromProgID finds the stand-in (stubs/JRO): Mono has no COM.
             Dim obj As Object = _
-            Activator.CreateInstance(Type.GetTypeFromProgID("JRO.JetEngine"))
+            Activator.CreateInstance(GetTypeFromProgID("JRO.JetEngine"))
             obj.GetType. _
         InvokeMember("CompactDatabase", Reflection.BindingFlags.InvokeMethod, Nothing, obj, args)
             ' File.Move throws if the target exists, so the original is deleted before the
             ' compacted copy is moved in.
             IO.File.Delete(strFile)
             IO.File.Move(newFileName, strFile)
-            ReleaseComObject(obj)
+            If IsComObject(obj) Then ReleaseComObject(obj)
             obj = Nothing
             If ControlItem(1) = "db" Then
                 OpenConnections(strFile, ModCommon.ConnType.DATA)

@@ -678,7 +678,7 @@ EIF_JUMP:
     Private Sub AcctCuy_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Half-width IME input keeps typed digits ASCII, since TextChanged drops any other
         ' character.
-        Me.ImeModeBase = Windows.Forms.ImeMode.OnHalf
+        Me.ImeMode = Windows.Forms.ImeMode.OnHalf
 
     End Sub
     Private Sub txtEnterNum_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtEnterNum.TextChanged

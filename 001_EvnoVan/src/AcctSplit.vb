@@ -710,7 +710,7 @@ Public Class AcctSplit
     End Sub
 
     Private Sub AcctSplit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.ImeModeBase = ImeMode.OnHalf
+        Me.ImeMode = ImeMode.OnHalf
 
     End Sub
 

@@ -181,7 +181,7 @@ Partial Public Class DataBridge1
     ''' <summary>
     ''' 此时代码点一下对应EXCEL一格
     ''' </summary>
-    Private Sub dgFieldMap_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dgFieldMap_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgFieldMap.CellClick
         Try
             ' Header clicks arrive with negative indices and are ignored. Read-only cells do not
             ' open.
@@ -210,7 +210,7 @@ Partial Public Class DataBridge1
         LoadPrintData("")
     End Sub
 
-    Private Sub dgFieldMap_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs)
+    Private Sub dgFieldMap_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgFieldMap.DataError
         Try
         Catch ex As Exception
             WriteErrorLogs(ex.ToString())

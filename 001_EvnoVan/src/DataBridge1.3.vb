@@ -667,7 +667,7 @@ Partial Public Class DataBridge1
                                         Case 4
                                             PrefixFontStir = FontStyle.Underline
                                     End Select
-                                    .PrefixFont = New Font(Nes(rowsL(i).Item("FPrefixFontName")), vNes(rowsL(i).Item("FPrefixFontSize")), PrefixFontStir)
+                                    .PrefixFont = New Font(Nes(rowsL(i).Item("FPrefixFontName")), CSng(vNes(rowsL(i).Item("FPrefixFontSize"))), PrefixFontStir)
                                     .SetTop = vNes(rowsL(i).Item("FMaxDigit"))      '组起始日
                                     .SetUp = vNes(rowsL(i).Item("FMinDigit"))       '组截止日
                                     .ForeColors = Color.FromArgb(vNes(rowsL(i).Item("FForeColors")))          '字体颜色

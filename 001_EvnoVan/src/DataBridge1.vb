@@ -89,7 +89,7 @@ Partial Public Class DataBridge1
             Dim _mStr As String
             ' Single quotes in the note ID are doubled so the value stays inside the SQL string
             ' literal.
-            Dim _msds As System.Data.DataSet = CommonClass.ModCommon.SelectRecord("select * from S_DataBridge Where FNoteID=" & "'" & Replace(CommonClass.Fun.NoteID, "'", "''") & "'", CommonClass.ModCommon.ConnType.DATA, True)
+            Dim _msds As System.Data.DataSet = CommonClass.ModCommon.SelectRecord("select * from S_DataBridge Where FNoteID=" & "'" & Replace(Fun.NoteID, "'", "''") & "'", CommonClass.ModCommon.ConnType.DATA, True)
             ' With no result set the form keeps the default type chosen above.
             If _msds Is Nothing Then
                 Exit Sub
@@ -170,13 +170,13 @@ Partial Public Class DataBridge1
 #End Region
 
 #Region "隐藏窗体"
-    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
     End Sub
 #End Region
 
 #Region "根据不同数据源类型转换操作"
-    Private Sub cmbDataBaseType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbDataBaseType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbDataBaseType.SelectedIndexChanged
         Try
             ' Every data and print tool is hidden on a type change. Only the connect button stays
             ' visible until a new connection is made.

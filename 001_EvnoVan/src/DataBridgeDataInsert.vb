@@ -178,7 +178,9 @@ Public Class DataBridgeDataInsert
             Dim s As String = ""
             Dim dValues As Double
             Dim li As New ArrayList
+            Dim bmDone As New ArrayList
             For i = 0 To Me.cmData.Count - 1
+                Me.cmData.Position = i
                 drv = CType(Me.cmData.Current, DataRowView)
                 If CBool(drv.Item("F_Selected")) = True Then
                     If CommonClass.ModCommon.ExecuteQuerys(strSQL) Then
@@ -197,15 +199,15 @@ Public Class DataBridgeDataInsert
                 ' template table must list fields in the same order; a row is only imported when
                 ' its column 1 text equals that row's FName.
                 If outerField = Nes(dt.Rows(loop1).Item("FName")) Then
+                    Dim k As Integer = -1
                     For loop2 = 0 To Me.cmData.Count - 1
                         Me.cmData.Position = loop2
                         drv = Me.cmData.Current
                         s = ""
                         If CBool(drv.Item("F_Selected")) = True Then
+                            k += 1
                             If innerField <> "" Then
-                                If loop2 <= li.Count - 1 Then
-                                    infoID = li(loop2)
-                                End If
+                                infoID = li(k)
                                 ' If the chosen source field is not a column of the record, s
                                 ' stays empty and the row is still inserted.
                                 Try
@@ -222,10 +224,9 @@ Public Class DataBridgeDataInsert
                                     dValues = 0
                                 End If
                                 c.Add("Insert into S_Data(InfoID,FNoteID,FGuid,TypeName,DataType,FName,FContext,FIntContext) values (" & infoID & ",'" & CheckSQL(Fun.NoteID) & "','" & CheckSQL(Nes(dt.Rows(loop1).Item("FGuid"))) & "','" & CheckSQL(Nes(dt.Rows(loop1).Item("FType"))) & "','" & CheckSQL(Nes(dt.Rows(loop1).Item("FDataType"))) & "','" & CheckSQL(Nes(dt.Rows(loop1).Item("FName"))) & "','" & CheckSQL(s) & "'," & dValues & ")")
-                                ' rows counts bill-manager inserts across all mapped fields, so at
-                                ' most cmData.Count S_BillManager rows are queued however many
-                                ' fields are mapped.
-                                If rows <= cmData.Count - 1 Then
+                                ' One S_BillManager row per imported bill, however many fields are mapped.
+                                If Not bmDone.Contains(infoID) Then
+                                    bmDone.Add(infoID)
                                     c.Add("Insert into S_BillManager(FNoteID,InfoID,FDate,BillState,FWho,FWhoNewBill) values ('" & CheckSQL(Fun.NoteID) & "','" & infoID & "','" & System.DateTime.Now.ToString("yyyy-MM-dd") & "',0,'" & CheckSQL(Fun.mUserName) & "','" & CheckSQL(Fun.mUserName) & "')")
                                     rows = rows + 1
                                 End If

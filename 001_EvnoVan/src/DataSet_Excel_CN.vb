@@ -1,5 +1,5 @@
 Imports CommonClass
-Public Class DataSet_Excel_CN
+Public Class DataSet_Excel
 
     Private _dt As System.Data.DataTable
     Private _txt As String = ""
@@ -9,7 +9,7 @@ Public Class DataSet_Excel_CN
         _txt = txt
     End Sub
 
-    Public Sub Save(ByVal _Name As String)
+    Public Sub Save(Optional ByVal _Name As String = "Sheet")
         If Not _dt Is Nothing Then
             '若数据源没有数据
             If _dt.Columns.Count <= 0 Then Exit Sub

@@ -25,4 +25,25 @@ Partial Public Class Dates
             Me.lblDay.BackColor = Color.Gray
         End If
     End Sub
+
+    ''' <summary>
+    ''' 分隔标签样式：0 年月日(lable1)，1 连字符(lable2)，2 斜杠(lable3)；按当前日期组成重新排列。
+    ''' </summary>
+    Private Sub tagchoose(ByVal val)
+        Select Case val
+            Case tmode.lianzifu : tagsign = "lable2"
+            Case tmode.xiegang : tagsign = "lable3"
+            Case Else : tagsign = "lable1"
+        End Select
+        If Not dateval Is Nothing Then datechoose(dateval)
+    End Sub
+
+    Private Sub sborder(ByVal val As Boolean)
+        Me.BorderStyle = IIf(val, BorderStyle.FixedSingle, BorderStyle.None)
+    End Sub
+
+    ''' <summary>显示或隐藏分隔标签(datechoose 按 showtag 处理)。</summary>
+    Private Sub stag(ByVal val As Boolean)
+        If Not dateval Is Nothing Then datechoose(dateval)
+    End Sub
 End Class

@@ -1,3 +1,4 @@
+﻿Namespace NControls
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Designer
     Inherits System.Windows.Forms.UserControl
@@ -31,3 +32,4 @@ Partial Class Designer
     End Sub
 
 End Class
+End Namespace

@@ -80,8 +80,8 @@ Public MustInherit Class DropDownItemTypeConvert
         Ctr = 0
         Dim ds As DictionaryEntry
         For Each ds In _Basehash
-            If Ctr >= _Basehash.Values.Count - 1 Then Exit For
-            s(Math.Max(System.Threading.Interlocked.Increment(Ctr), Ctr - 1)) = ds.Key
+            s(Ctr) = ds.Key
+            Ctr += 1
         Next
 
         Return New StandardValuesCollection(s)

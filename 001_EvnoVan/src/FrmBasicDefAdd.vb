@@ -43,7 +43,7 @@ Public Class FrmBasicDefAdd
                 txtName.Focus()
                 Exit Sub
             End If
-            If CheckSpecialChar(txtName.Text.Trim) = False Then
+            If CommonClass.ModCommon.CheckSpecialChar(txtName.Text.Trim) = False Then
                 txtName.SelectAll()
                 txtName.Focus()
                 Exit Sub

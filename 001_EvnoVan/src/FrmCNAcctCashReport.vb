@@ -29,6 +29,10 @@ Public Class FrmCNAcctCashReport
         _Main.ChangeMenu(ChangeMenuKey.MainUI)
     End Sub
 
+    Private Sub tsRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsRefresh.Click
+        loadInfo()
+    End Sub
+
     Private Sub tsClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsClose.Click
         Me.Close()
     End Sub
@@ -414,7 +418,7 @@ Public Class FrmCNAcctCashReport
             ' included.
             If dgvInfo.DataSource IsNot Nothing Then
                 Dim dt As DataTable = CType(dgvInfo.DataSource, DataTable)
-                Dim _Set As New DataSet_Excel_CN(dt, "")
+                Dim _Set As New DataSet_Excel(dt, "")
                 _Set.Save("资金报表")
             Else
                 MessageBox.Show("没有可引出的数据。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)

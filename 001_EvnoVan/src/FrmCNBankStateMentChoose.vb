@@ -17,7 +17,7 @@ Public Class FrmCNBankStateMentChoose
                 MessageBox.Show("请选择一个账户", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
-            If dtpBeginDate.Value > dtpEndDate.Value Then
+            If dtpBeginDate.Value.Date > dtpEndDate.Value.Date Then
                 MessageBox.Show("开始日期不能大于结束日期。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If

@@ -393,7 +393,7 @@ Public Class FrmCNCashCount
                 tmpSumDebit = vNes(rs.Rows(0).Item("FDayDbAccumulate")) '借方累计
                 tmpSumCredit = vNes(rs.Rows(0).Item("FDayCbAccumulate")) '贷方累计
             End If
-            strSql = "Select sum(DebitMoney)as SumDebitMoney, sum(CreditMoney) as SumCreditMoney from S_CNJournal j left join S_CNCashCount c on j.FID=c.FAcctID where c.FAcctID=" & dID & " "
+            strSql = "Select sum(DebitMoney)as SumDebitMoney, sum(CreditMoney) as SumCreditMoney from S_CNJournal where FAcctID=" & dID & " "
             rs = SelectRecord(strSql).Tables(0)
             If rs IsNot Nothing Then
                 ' Book balance = opening balance + journal debits − journal credits for the

@@ -23,7 +23,7 @@ Public Class FrmCNChooseCashCount
                 Return
             End If
 
-            If dtpBeginDate.Value > dtpEndDate.Value Then
+            If dtpBeginDate.Value.Date > dtpEndDate.Value.Date Then
                 MessageBox.Show("开始日期不能大于结束日期。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return
             End If

@@ -79,7 +79,7 @@ Public Class FrmCNDayJournalReportChoose
 
             '检查日期
             If rbDate.Checked Then
-                If dtpDateBeg.Value > dtpDateEnd.Value Then
+                If dtpDateBeg.Value.Date > dtpDateEnd.Value.Date Then
                     MessageBox.Show("开始日期不能大于结束日期。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Return
                 End If

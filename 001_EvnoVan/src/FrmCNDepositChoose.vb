@@ -52,7 +52,7 @@ Public Class FrmCNDepositChoose
                 MessageBox.Show("请选择一个账户", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
                 ' A start equal to the end passes.
-                If dtpBegin.Value > dtpEnd.Value Then
+                If dtpBegin.Value.Date > dtpEnd.Value.Date Then
                     MessageBox.Show("开始日期不能大于结束日期。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If

@@ -550,14 +550,18 @@ _End:
             If GetIsFreeze(acctID) = True Then Exit Sub
             Dim _AcctID As String = ""
             Dim _SqlList As New Collection
-            ' One posted row anywhere in the selection cancels the whole delete before the
-            ' confirmation, so nothing is removed.
+            ' One posted or reconciled row anywhere in the selection cancels the whole delete
+            ' before the confirmation, so nothing is removed.
             For i As Integer = 0 To Me.dgvInfo.Rows.Count - 1
                 If Me.dgvInfo.Rows(i).Selected = True Then
                     _AcctID = Nes(Me.dgvInfo.Rows(i).Cells("FID").Value)
                     If _AcctID <> "" Then
                         If GetIsPost(_AcctID) = True Then
                             MessageBox.Show("此账项已结账,无法删除。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Exit Sub
+                        End If
+                        If GetIsIdentify(_AcctID) = True Then
+                            MessageBox.Show("此账项已达账,无法删除。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Exit Sub
                         End If
                         ' CInt throws on a non-numeric FID. The catch logs it and nothing is

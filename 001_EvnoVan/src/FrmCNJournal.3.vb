@@ -519,4 +519,78 @@ Partial Public Class FrmCNJournal
             Exit Sub
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Draws the voucher page of journal row _mFID on the journal's voucher template (mNoteID):
+    ''' the background, each field linked to a journal column in S_CNConnectSysField with that
+    ''' column's value, the labels, lines and frames. A preview draws at the template origin,
+    ''' a print shifts by the margins less the printer offsets and the page offset.
+    ''' </summary>
+    Private Sub CreatePrintPage(ByVal ev As System.Drawing.Printing.PrintPageEventArgs, ByVal _PrintView As Boolean)
+        Try
+            If ev Is Nothing OrElse mNoteID = "" Then Exit Sub
+            PrintSetingVH(ev, _ImgWidth, _ImgHeight, _PrintView, mNoteID)
+            Dim nLeft As Integer = 0, nTop As Integer = 0
+            If Not _PrintView Then
+                nLeft = ev.MarginBounds.Left - _X
+                nTop = ev.MarginBounds.Top - _Y - _offSet
+            End If
+            If _PrintView Or _PrintBackImg = 0 Then
+                If _BackImg IsNot Nothing Then
+                    ev.Graphics.DrawImage(_BackImg, -nLeft, -nTop, _ImgWidth, _ImgHeight)
+                Else
+                    ev.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(_BackColor)), -nLeft, -nTop, _ImgWidth, _ImgHeight)
+                End If
+            End If
+            ' Field GUID -> journal value, through the link of this template and journal type.
+            Dim tValues As New Dictionary(Of String, String)
+            Dim jdt As DataTable = CNSelect("Select * from S_CNJournal where FID=?", _mFID)
+            Dim ldt As DataTable = CNSelect("Select f.* from S_CNConnectSysBill b left join S_CNConnectSysField f on b.FID=f.FConnectID where b.FNoteID=? And b.FType=?", mNoteID, JourType)
+            If jdt IsNot Nothing AndAlso jdt.Rows.Count > 0 AndAlso ldt IsNot Nothing AndAlso ldt.Rows.Count > 0 Then
+                Dim j As DataRow = jdt.Rows(0), l As DataRow = ldt.Rows(0)
+                Dim tMoney As String = If(vNes(j("DebitMoney")) <> 0, "DebitMoney", "CreditMoney")
+                For Each tCol As String In New String() {"AddDate", "Opposite", "Settlement", "Summary", "DepartMent", "BType", "CashierNum", "VoucherNum", "SettlementNum", "CheckProject", tMoney}
+                    Dim tGuid As String = Nes(l("F" & tCol.Replace("AddDate", "Date") & "Guid"))
+                    Dim tVal As String = Nes(j(tCol))
+                    If tCol = "AddDate" AndAlso IsDate(tVal) Then tVal = CDate(tVal).ToString("yyyy-MM-dd")
+                    If tCol = tMoney Then tVal = Format(vNes(tVal), "0.00")
+                    If tGuid <> "" Then tValues(tGuid) = tVal
+                Next
+                If Nes(l("FPostUserGuid")) <> "" Then tValues(Nes(l("FPostUserGuid"))) = Nes(j("Personnel"))
+            End If
+            Dim dt As DataTable = SelectRecord("Select * From S_PartProperty where FIsDel=0 And FNoteID='" & Replace(mNoteID, "'", "''") & "'", ConnType.Template, True).Tables(0)
+            For Each r As DataRow In dt.Rows
+                If Not CBool(vNes(r("FIsPrint"))) Then Continue For
+                Dim x As Integer = vNes(r("FLeft")) + 1 - nLeft, y As Integer = vNes(r("FTop")) + 1 - nTop
+                Dim w As Integer = vNes(r("FWidth")) + 1, h As Integer = vNes(r("FHeight")) + 1
+                Dim tType As String = Nes(r("FType"))
+                Dim tPen As New Pen(Color.FromArgb(vNes(r("FLineColor"))), Math.Max(1, CInt(vNes(r("FLineWidth")))))
+                tPen.DashStyle = CType(Math.Min(4, Math.Max(0, CInt(vNes(r("FLineType"))))), Drawing2D.DashStyle)
+                If tType = "Line" Then
+                    ' For lines FWidth and FHeight are the end point.
+                    ev.Graphics.DrawLine(tPen, x, y, w - nLeft, h - nTop)
+                ElseIf tType = "Retangle" Then
+                    ev.Graphics.DrawRectangle(tPen, x, y, w, h)
+                Else
+                    Dim tText As String = Nothing
+                    If tType = "Label" Then
+                        tText = Nes(r("FLabText"))
+                    ElseIf tValues.ContainsKey(Nes(r("FGuid"))) Then
+                        tText = tValues(Nes(r("FGuid")))
+                    End If
+                    If tText Is Nothing Then Continue For
+                    Dim tFont As Font = If(Nes(r("FFontName")) = "", New Font("宋体", 9), New Font(Nes(r("FFontName")), Math.Max(1, CSng(vNes(r("FFontSize")))), CType(vNes(r("FFontStyle")), FontStyle)))
+                    Dim tBrush As Brush = If(vNes(r("FForeColors")) = 0, Brushes.Black, New SolidBrush(Color.FromArgb(vNes(r("FForeColors")))))
+                    Using sf As New StringFormat
+                        sf.LineAlignment = StringAlignment.Center
+                        sf.Alignment = If(tType = "Currency", StringAlignment.Far, If(tType = "Label", StringAlignment.Center, StringAlignment.Near))
+                        ev.Graphics.DrawString(tText, tFont, tBrush, New RectangleF(x, y, w, h), sf)
+                    End Using
+                    If tType = "Label" AndAlso CBool(vNes(r("FIsPrintBorder"))) Then ev.Graphics.DrawRectangle(tPen, x, y, w, h)
+                End If
+            Next
+        Catch ex As Exception
+            WriteErrorLogs(ex.ToString)
+        End Try
+    End Sub
 End Class

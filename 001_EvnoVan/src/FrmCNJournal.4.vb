@@ -4,6 +4,7 @@ Imports System.IO
 Imports Microsoft.Win32
 Imports Microsoft.VisualBasic.DateAndTime
 Imports System.Management
+Imports CommonClass
 Imports CommonClass.ModCommon
 
 Partial Public Class FrmCNJournal
@@ -97,7 +98,7 @@ Partial Public Class FrmCNJournal
                 ' DataSource is assumed to be a DataTable. Any other source type throws, and the
                 ' Catch restores the cursor.
                 Dim mTable As DataTable = CType(dgvInfo.DataSource, DataTable)
-                Dim mDataSet As New DataSet_Excel_CN(mTable, "")
+                Dim mDataSet As New DataSet_Excel(mTable, "")
                 mDataSet.Save("日记账")
             Else
                 MessageBox.Show("没有可引出的数据。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)

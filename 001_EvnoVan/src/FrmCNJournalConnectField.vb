@@ -1,3 +1,4 @@
+Imports CommonClass
 Public Class FrmCNJournalConnectField
     Dim cmb_Temp As New ComboBox
     Dim _mGuid As String = ""

@@ -85,6 +85,11 @@ Public Class FrmComfirm
         End Try
     End Sub
 
+    ''' <summary>查出与本单金额、日期重复的单据，填入将要显示的列表窗体。</summary>
+    Private Sub HandleThreadLoad()
+        _frmsame.loadInfo()
+    End Sub
+
     Public Sub New()
 
         ' 此调用是设计器所必需的。

@@ -69,7 +69,9 @@ Public Class FrmDBDel
                 Exit Sub
             End If
             '1、删除S_BillManager里的连带
-            Dim sWhere As String = "SELECT InfoID From S_BillManager Where "
+            ' InfoID counts per template, so the bill's own template is matched too ({0} is the
+            ' table the rows are deleted from).
+            Dim sWhere As String = "SELECT InfoID From S_BillManager B Where B.FNoteID={0}.FNoteID And "
             If rbndbDel3.Checked = True Then
                 ' Three and six months are taken as 90 and 180 days. .Date drops the time, and the
                 ' test is strictly less than, so rows on the cutoff day itself are kept.
@@ -84,11 +86,12 @@ Public Class FrmDBDel
                 sWhere = sWhere & " Year(FDate)<'" & Date.Now.Year.ToString & "'"
             End If
             Dim sqlDels As New Collection
-            Dim incl As String = "Delete From S_BillManager Where InfoID in (" & sWhere & ")"
+            ' S_BillManager goes last: the other two deletes select their bills from it.
+            Dim incl As String = String.Format("Delete From S_Data Where InfoID in (" & sWhere & ")", "S_Data")
             sqlDels.Add(incl)
-            incl = "Delete From S_Data Where InfoID in (" & sWhere & ")"
+            incl = String.Format("Delete From S_Info Where InfoID in (" & sWhere & ")", "S_Info")
             sqlDels.Add(incl)
-            incl = "Delete From S_Info Where InfoID in (" & sWhere & ")"
+            incl = String.Format("Delete From S_BillManager Where InfoID in (" & sWhere & ")", "S_BillManager")
             sqlDels.Add(incl)
             Dim res As Integer = ModCommon.ExecuteNonQuerys(sqlDels, ModCommon.oOlecon)
             If res > -1 Then

@@ -175,7 +175,7 @@ Partial Public Class FrmEdit
     End Function
 #End Region
 
-    Private Sub tsPreview_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsPreview_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsPreview.Click
         Try
             ' No preview is shown without a printer or when the amount is over its limit.
             If Fun.CheckPrinter() = False Then Exit Sub
@@ -198,12 +198,12 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub Printdocument_PrintPage(ByVal sender As Object, ByVal ev As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub Printdocument_PrintPage(ByVal sender As Object, ByVal ev As System.Drawing.Printing.PrintPageEventArgs) Handles mPrintDoc.PrintPage
         ' Printing and preview share one page builder. The flag is False for the printed page.
         CreatePrintPage(ev, False)
     End Sub
 
-    Private Sub PreViewDoc_PrintPage(ByVal sender As Object, ByVal ev As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub PreViewDoc_PrintPage(ByVal sender As Object, ByVal ev As System.Drawing.Printing.PrintPageEventArgs) Handles mPreViewDoc.PrintPage
         ' Here the flag is True, and this handler serves only the preview document.
         CreatePrintPage(ev, True)
     End Sub

@@ -1,3 +1,4 @@
+Imports CommonClass
 Partial Public Class FrmEdit
     Inherits System.Windows.Forms.Form
 

@@ -11,7 +11,7 @@ Partial Public Class FrmEdit
     ''' and a template file that exists on disk and whose connection opens; otherwise it stops
     ''' without showing the dialog.
     ''' </summary>
-    Private Sub tsRelate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsRelate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsRelate.Click
         Try
             btnHide.Select()
             getFNoteRelate()
@@ -29,7 +29,7 @@ Partial Public Class FrmEdit
                     MessageBox.Show("""" & _relatePath & """" & "模板文件不存在！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Exit Sub
                 Else
-                    If ModCommon.OpenConnections(_relatePath) = False Then
+                    If ModCommon.OpenConnections(_relatePath, ConnType.Template) = False Then
                         Exit Sub
                     End If
                 End If
@@ -40,6 +40,8 @@ Partial Public Class FrmEdit
                 ' The dialog opens 80 pixels right of and below this form's top-left corner.
                 mfrm.Location = New Drawing.Point(Me.Location.X + 80, Me.Location.Y + 80)
                 mfrm.ShowDialog()
+                ' 关联单据用过模板连接，关闭后连回本单的模板。
+                ModCommon.OpenConnections(_FilePath, ConnType.Template)
             Else
                 MessageBox.Show("请先选择要关联的单据。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Stop)
             End If
@@ -49,7 +51,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub tsConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsConnect.Click
         Try
             getFNoteRelate()
             If _rdt Is Nothing Then
@@ -80,6 +82,8 @@ Partial Public Class FrmEdit
                     End If
                 End If
             End If
+            ' 字段映射窗体打开过关联模板，连回本单的模板。
+            ModCommon.OpenConnections(_FilePath, ConnType.Template)
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "45019", "选择关联单据出错！")
@@ -110,7 +114,7 @@ Partial Public Class FrmEdit
     ''' Navigation only reaches documents of the current note with BillState &gt;= 0. The filter on
     ''' b also drops rows with no S_BillManager match.
     ''' </summary>
-    Private Sub tsFirst_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsFirst_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsFirst.Click
         Dim _Info As DataTable
         Try
             ' Taking the lowest InfoID below the current one gives the first document.
@@ -140,7 +144,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub tsPre_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsPre_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsPre.Click
         Dim _Info As DataTable
         Try
             ' With no current document, the bound is max+1, so the newest saved document is
@@ -168,7 +172,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub tsNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsNext.Click
         Dim _Info As DataTable
         Try
             _Info = SelectRecord("Select top 1 * from S_Info i left join S_BillManager b on i.InfoID=b.InfoID " & _
@@ -193,7 +197,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub tsLast_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsLast_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsLast.Click
         Dim _Info As DataTable
         Try
             ' Taking the highest InfoID above the current one gives the last document.
@@ -219,7 +223,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub tsCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsCopy.Click
 
         Try
             ' setInfoID runs before saveClick(False), so the copy is saved under whatever id it
@@ -233,7 +237,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub tsDelBill_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsDelBill_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsDelBill.Click
         Dim _idata As Collection
         Try
             ' Managers skip the delete-permission check; other users need uDeleteBill to return
@@ -292,26 +296,26 @@ Partial Public Class FrmEdit
 
         End Try
     End Sub
-    Private Sub tsUse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsUse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsUse.Click
         CallFrm(eBType.Use)
     End Sub
-    Private Sub tsSummary_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsSummary_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsSummary.Click
         CallFrm(eBType.Summ)
 
     End Sub
-    Private Sub tscalc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tscalc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tscalc.Click
         Calculator()
     End Sub
 
-    Private Sub tsCheckExpress_Click(sender As Object, e As EventArgs)
+    Private Sub tsCheckExpress_Click(sender As Object, e As EventArgs) Handles tsCheckExpress.Click
         Call CallOnLineApp(AppTypes.SExpress)
     End Sub
 
-    Private Sub tsInvoices_Click(sender As Object, e As EventArgs)
+    Private Sub tsInvoices_Click(sender As Object, e As EventArgs) Handles tsInvoices.Click
         Call CallOnLineApp(AppTypes.SInvoices)
     End Sub
 
-    Private Sub tsBillToBase_Click(sender As Object, e As EventArgs)
+    Private Sub tsBillToBase_Click(sender As Object, e As EventArgs) Handles tsBillToBase.Click
         ' Errors are ignored, so a failed ini write still leaves the menu check and the flag
         ' toggled.
         On Error Resume Next
@@ -326,7 +330,7 @@ Partial Public Class FrmEdit
         WriteIni("UpdateToBase", IsUpdateToBase)
     End Sub
 
-    Private Sub tsPwdSeting_Click(sender As Object, e As EventArgs)
+    Private Sub tsPwdSeting_Click(sender As Object, e As EventArgs) Handles tsPwdSeting.Click
         On Error Resume Next
         Dim frm As New frmPayPassword
         frm.ShowDialog()
@@ -334,11 +338,11 @@ Partial Public Class FrmEdit
         frm.Dispose()
     End Sub
 
-    Private Sub tsBasicDef_Click(sender As Object, e As EventArgs)
+    Private Sub tsBasicDef_Click(sender As Object, e As EventArgs) Handles tsBasicDef.Click
         CallFrm(eBType.BDef)
     End Sub
 
-    Private Sub tsDayInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsDayInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsDayInfo.Click
         Try
             Dim objfrmCNAccountScheme As New FrmCNAccountScheme()
             ' The account scheme dialog is scoped to the current note through its id.

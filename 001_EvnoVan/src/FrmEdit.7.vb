@@ -354,7 +354,7 @@ Partial Public Class FrmEdit
 
 #End Region
 
-    Private Sub tsRepeatBill_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsRepeatBill_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsRepeatBill.Click
         On Error Resume Next
         '重复制单
         Dim dom As New FrmRepeatBill
@@ -362,7 +362,7 @@ Partial Public Class FrmEdit
         dom.ShowDialog()
     End Sub
 
-    Private Sub tsmWLDBD_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsmWLDBD_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmWLDBD.Click
 
         Try
 
@@ -373,7 +373,7 @@ Partial Public Class FrmEdit
 
     End Sub
 
-    Private Sub tsDataBridge_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsDataBridge_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsDataBridge.Click
         Try
             Dim dBridge As New DataBridge1
             dBridge.NoteName = _NoteName
@@ -387,7 +387,7 @@ Partial Public Class FrmEdit
     End Sub
 
 
-    Private Sub tsBillDemand_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsBillDemand_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsBillDemand.Click
         Dim _FrmBillDemand As FrmBillDemand     '单据选择返回
         Try
             '传值的话 定义一个FrmBillDemand变量 

@@ -84,8 +84,8 @@ Partial Public Class FrmEdit
     ''' Printing and preview use separate documents, so each field's event handlers respond only to
     ''' that document's page events.
     ''' </summary>
-    Private WithEvents mPrintDoc As System.Drawing.Printing.PrintDocument
-    Private WithEvents mPreViewDoc As System.Drawing.Printing.PrintDocument
+    Friend WithEvents mPrintDoc As System.Drawing.Printing.PrintDocument
+    Friend WithEvents mPreViewDoc As System.Drawing.Printing.PrintDocument
     Private InfoID As Integer        '母单ID
     Private _NoteName As String
     Private _FilePath As String

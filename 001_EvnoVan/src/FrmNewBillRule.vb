@@ -37,8 +37,8 @@ Public Class FrmNewBillRule
         Dim sql As String
         Try
             If Not OpenConnections(_FilePath, ConnType.Template) Then Exit Sub
-            sql = "Select FGuid,FName From S_PartProperty where FIsDel=0 And FType='Edit'" & _
-                  "or FType='DropDown' And FNoteID ='" & SqlText(fguid) & "'"
+            sql = "Select FGuid,FName From S_PartProperty where FIsDel=0 And (FType='Edit'" & _
+                  " or FType='DropDown') And FNoteID ='" & SqlText(fguid) & "'"
 
             dt_data = SelectRecord(sql, ConnType.Template, True).Tables(0)
             cbField.DisplayMember = "FName"
@@ -190,7 +190,7 @@ Public Class FrmNewBillRule
 
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "63004", "创建票据规则出错。", "")
-            Save_Logs(LogMsgType.AddRule, eStatusType.Success)
+            Save_Logs(LogMsgType.AddRule, eStatusType.Failure)
         End Try
     End Sub
 

@@ -6,8 +6,6 @@ Imports EvnoVan.NControls
 Partial Public Class FrmRelate
     Inherits System.Windows.Forms.Form
 
-    Public Property _frmEdit As FrmEdit
-    Public Property _ControlGid As String
     ''' <summary>
     ''' 绑定数据
     ''' </summary>

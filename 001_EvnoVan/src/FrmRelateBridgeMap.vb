@@ -13,7 +13,7 @@ Public Class FrmRelateBridgeMap
             ' read. The second call repoints it at the related template.
             getConnTemplate()
             '源字段
-            _tdt = SelectRecord("Select * From S_PartProperty where FIsDel=0 And FNoteID='" + SqlText(Fun.NoteID) + "' And FType in('DropDown','Edit','Date','Currency','Split')").Tables(0)
+            _tdt = SelectRecord("Select * From S_PartProperty where FIsDel=0 And FNoteID='" + SqlText(Fun.NoteID) + "' And FType in('DropDown','Edit','Date','Currency','Split')", ConnType.Template).Tables(0)
             If _tdt Is Nothing Then Exit Sub
             If _tdt.Rows.Count = 0 Then Exit Sub
             Dim dt = New DataTable
@@ -27,7 +27,7 @@ Public Class FrmRelateBridgeMap
             dgFieldMap.DataSource = dt
             '目的字段
             getConnTemplate(mRelateNoteID)
-            _rdt = SelectRecord("Select * From S_PartProperty where FIsDel=0 And FNoteID='" + SqlText(mRelateNoteID) + "' And FType in('DropDown','Edit','Date','Currency','Split')").Tables(0)
+            _rdt = SelectRecord("Select * From S_PartProperty where FIsDel=0 And FNoteID='" + SqlText(mRelateNoteID) + "' And FType in('DropDown','Edit','Date','Currency','Split')", ConnType.Template).Tables(0)
             If _rdt Is Nothing Then Exit Sub
             If _rdt.Rows.Count = 0 Then Exit Sub
             For i As Integer = 0 To _tdt.Rows.Count - 1

@@ -46,6 +46,24 @@ Public Class FrmShowBillDemand
         AddHandler Me.Load, AddressOf FrmShowBillDemand_Load
     End Sub
 
+    ''' <summary>
+    ''' The form is only hidden on close, so this runs once: it joins the list print to its page
+    ''' handler, shows the scheme title over the grid and names the grid's columns.
+    ''' </summary>
+    Private Sub FrmShowBillDemand_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            AddHandler MyPrintDocument.PrintPage, AddressOf Printdocument_PrintPage
+            AddLabBillName()
+            setGridStyle()
+            ' Headers and the hidden id column are set again: the grid is bound before the
+            ' form is first shown, and Mono binds it anew (with plain column names) on showing.
+            If dgvInfo.Columns.Contains("d.InfoID") Then loadInfo(False)
+        Catch ex As Exception
+            WriteErrorLogs(ex.ToString)
+            MsgShow(ex, "990016", "", "")
+        End Try
+    End Sub
+
     Private Sub MenuItemA_D_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemA_D.Click
         Try
             Dim tmpItem As RichMenuItem = CType(sender, RichMenuItem)

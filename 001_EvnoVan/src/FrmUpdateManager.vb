@@ -24,20 +24,20 @@ Public Class FrmUpdateManager
                     Me.selectID = i
                     ''将选中的行的数据赋值
                     RuleID = MainUI.NoteManager.dgvManager.Rows(i).Cells(0).Value
-                    comboxBind(MainUI.NoteManager.dgvManager.Rows(i).Cells(11).Value)
-                    Me.txtNum.Text = MainUI.NoteManager.dgvManager.Rows(i).Cells(5).Value
+                    comboxBind(MainUI.NoteManager.dgvManager.Rows(i).Cells(12).Value)
+                    Me.txtNum.Text = MainUI.NoteManager.dgvManager.Rows(i).Cells(6).Value
                     Me.txtUser.Text = mUserName
                     ' An empty field name means the rule covers all fields. Ticking ckbAll also
                     ' disables cbField through its handler.
-                    If MainUI.NoteManager.dgvManager.Rows(i).Cells(6).Value = "" Then
+                    If MainUI.NoteManager.dgvManager.Rows(i).Cells(7).Value = "" Then
                         Me.ckbAll.Checked = True
                     Else
                         ' FindString matches by prefix. If no name matches, it returns -1 and no
                         ' field is selected.
-                        Me.cbField.SelectedIndex = Me.cbField.FindString(MainUI.NoteManager.dgvManager.Rows(i).Cells(6).Value)
+                        Me.cbField.SelectedIndex = Me.cbField.FindString(MainUI.NoteManager.dgvManager.Rows(i).Cells(7).Value)
                     End If
 
-                    If MainUI.NoteManager.dgvManager.Rows(i).Cells(10).Value = "未启用" Then
+                    If MainUI.NoteManager.dgvManager.Rows(i).Cells(11).Value = "未启用" Then
                         Me.rbnCancel.Checked = True
                     Else
                         Me.rbnYes.Checked = True

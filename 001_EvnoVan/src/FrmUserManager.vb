@@ -194,6 +194,12 @@ Public Class FrmUserManager
         End Try
     End Sub
 
+    Private Sub tsRole_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsRole.Click
+        Dim frm As New FrmRole
+        frm.ShowDialog()
+        frm.Dispose()
+    End Sub
+
     Private Sub tsCashier_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsCashier.Click
         Try
             If dgvUsers.Rows.Count <= 0 Then

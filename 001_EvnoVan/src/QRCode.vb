@@ -75,7 +75,7 @@ Public Class QRCode
     End Sub
 
     Private Sub QRCode_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.ImeModeBase = ImeMode.OnHalf
+        Me.ImeMode = ImeMode.OnHalf
         rtbQRText.MaxLength = 200
     End Sub
 

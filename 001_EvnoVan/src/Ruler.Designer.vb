@@ -1,5 +1,5 @@
 Class Ruler
-    Inherits System.ComponentModel.Component
+    Inherits System.Windows.Forms.Control
 
     <DebuggerNonUserCode()> _
     Public Sub New(ByVal Container As System.ComponentModel.IContainer)

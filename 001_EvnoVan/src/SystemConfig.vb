@@ -228,7 +228,7 @@ Public Class SystemConfig
                 End If
                 ' A failed compact is only logged, and the file is still copied uncompacted.
                 Try
-                    Dim ocess As New DBSoft.Access
+                    Dim ocess As New Access
                     ocess.CompactDatabase(_mPath)
                 Catch ex As Exception
                     WriteErrorLogs(ex.ToString)

@@ -51,6 +51,10 @@ Public Class UpdateNewNote
             End If
             Dim _enc As New Encrypto
             Dim _paths As String = "http://downloads.example/NoteManager/Download/link.rar"
+            '配置文件的UpdateServer项可指定下载服务器(如 http://127.0.0.1:8000)
+            Section = "ini"
+            Dim _server As String = ReadIni("UpdateServer", "")
+            If _server <> "" Then _paths = _server.TrimEnd("/"c) & New Uri(_paths).AbsolutePath
             finfos = _paths.Split("/")
             Dim fileCount As String = UBound(finfos)
             filepath = MainPath & "temp\" & finfos(fileCount)
@@ -78,7 +82,7 @@ Public Class UpdateNewNote
                     File.Delete(filepath)
                 End If
                 filepath = MainPath & "ini\" & "link.kw"
-                If Not _enc.DecryptFile("YOUR_FILE_KEY", filepath) Then
+                If Not _enc.DecryptFile("pteis100", filepath) Then
                     MessageBox.Show("读取更新文件失败！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     GoTo errNote
                 End If
@@ -87,7 +91,7 @@ Public Class UpdateNewNote
                 Me.btnCancel.Enabled = True
                 Me.updateNoteList.ReadXml(filepath, XmlReadMode.ReadSchema)
                 loaddt = Me.updateNoteList.Tables("T_NewBillLink")
-                If Not _enc.EncryptFile("YOUR_FILE_KEY", filepath) Then
+                If Not _enc.EncryptFile("pteis100", filepath) Then
                     If File.Exists(filepath) Then File.Delete(filepath)
                 End If
                 Me.loadInfo(loaddt)

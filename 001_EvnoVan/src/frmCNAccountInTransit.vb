@@ -50,6 +50,8 @@ Public Class FrmCNAccountInTransit
             Dim _mShow As Integer = -2
             mFID = mflt.cbAcct.SelectedValue
             mCurrencyID = mflt.cbCurrency.SelectedValue
+            mDate = mflt.dtpDate.Value.Date
+            mDay = CInt(Val(mflt.txtDay.Text))
             If mflt.rbAllShow.Checked = True Then
                 _mShow = -1
             ElseIf mflt.rbOnlyShowDai.Checked = True Then
@@ -209,7 +211,7 @@ Public Class FrmCNAccountInTransit
         End If
     End Sub
 
-    Private Sub cbCashType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbCashType.SelectedIndexChanged
+    Private Sub cbCashType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbCashType.SelectedIndexChanged, tsRefresh.Click
         Try
             Dim _filter As String = ""
             ' The text must match the items added in Load exactly, or no type filter is applied.

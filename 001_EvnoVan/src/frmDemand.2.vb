@@ -39,6 +39,8 @@ Partial Public Class frmDemand
         End Get
         Set(ByVal Value As String)
             labBillName.Text = Value
+            ' Kept as the caption loadData puts back, so a template chosen later stays shown.
+            BillTextName = Value
         End Set
     End Property
     Public Property NoteIsAlive() As Boolean
@@ -157,6 +159,8 @@ Partial Public Class frmDemand
                 dgHead.Columns(colName).Visible = Not bNes(visible)
                 setGridStyle(temdt.Rows(i)("IsDisPlay"), dgHead.Columns(colName).Index)
                 setColWidth(temdt.Rows(i)("ColumnWidth"), dgHead.Columns(colName).Index)
+                ' The sort chosen in the field properties ("asc"/"desc"); any other value keeps the order.
+                setSort(IIf(Nes(temdt.Rows(i)("OrderColumn")) = "asc", 1, IIf(Nes(temdt.Rows(i)("OrderColumn")) = "desc", 0, -1)), dgHead.Columns(colName).Index)
             Next
 
             dgHead.Columns("choose").DisplayIndex = 0
@@ -220,12 +224,33 @@ Partial Public Class frmDemand
                 dt = dataT
             End If
 
+            ' Later binds keep the columns of the first one with their order, visibility, width
+            ' and header. Mono drops generated columns on every rebind, so their layout is taken here
+            ' and put back on the columns the bind generates again.
+            Dim lay As New List(Of Object())
+            For Each c As DataGridViewColumn In dgHead.Columns
+                lay.Add(New Object() {c.Name, c.DisplayIndex, c.Visible, c.Width, c.HeaderText})
+            Next
+            lay.Sort(Function(x, y) CInt(x(1)).CompareTo(CInt(y(1))))
+            dgHead.AutoGenerateColumns = True
             ' Resetting to Nothing forces a rebind even when dt is the same table object as
             ' before.
             dgHead.DataSource = Nothing
             dgHead.DataSource = dt
-            ' This is set after binding, so this bind still generates columns from dt.
             dgHead.AutoGenerateColumns = False
+            Dim wasLoaded As Boolean = _IsLoadOff
+            _IsLoadOff = False
+            For Each l As Object() In lay
+                If dgHead.Columns.Contains(CStr(l(0))) Then
+                    With dgHead.Columns(CStr(l(0)))
+                        .DisplayIndex = Math.Min(CInt(l(1)), dgHead.Columns.Count - 1)
+                        .Visible = CBool(l(2))
+                        .Width = CInt(l(3))
+                        .HeaderText = CStr(l(4))
+                    End With
+                End If
+            Next
+            _IsLoadOff = wasLoaded
 
             If bselect <> -1 Then
                 Dim i As Integer

@@ -14,9 +14,6 @@ Imports EvnoVan.mdlUtility
 Partial Public Class frmDemand
     Inherits System.Windows.Forms.Form
 
-    Private Property MenuItemA_D As CommonClass.MenuItemArray
-    Public Property BillID As String
-    Public Property BillName As String
 
     ''' <summary>
     '''     单据关闭时，不可操作工具栏、菜单、功能键
@@ -314,7 +311,7 @@ Partial Public Class frmDemand
                     Me.dgHead.Rows(i).Cells(5).Value = BillCancel
                     ' Each document is updated on its own. A failed update stops the loop, and
                     ' documents already processed stay voided.
-                    If ExecuteQuerys("update " & CurSysDBHead & "BillManager set BillState=2 where InfoID=" & CType(Me.dgHead.Rows(i).Cells(1).Value, Integer) & " and FNoteID='" & Replace(NoteID, "'", "''") & "'") = False Then
+                    If ExecuteQuerys("update " & CurSysDBHead & "BillManager set BillState=2 where InfoID=" & CType(Me.dgHead.Rows(i).Cells(1).Value, Integer) & " and FNoteID='" & Replace(BillID, "'", "''") & "'") = False Then
                         Throw New Exception
                     End If
                     ' One log entry is written per voided document.
@@ -390,7 +387,7 @@ Partial Public Class frmDemand
                     ' Restored documents always become 已打印, whatever state they had before
                     ' voiding.
                     Me.dgHead.Rows(i).Cells(5).Value = BillPrint
-                    ExecuteQuerys("update " & CurSysDBHead & "BillManager set BillState=1 where InfoID=" & CType(Me.dgHead.Rows(i).Cells(1).Value, Integer) & " and FNoteID='" & Replace(NoteID, "'", "''") & "'")
+                    ExecuteQuerys("update " & CurSysDBHead & "BillManager set BillState=1 where InfoID=" & CType(Me.dgHead.Rows(i).Cells(1).Value, Integer) & " and FNoteID='" & Replace(BillID, "'", "''") & "'")
                     Save_Logs(LogMsgType.cCancelNote, eStatusType.Success)
                 End If
             Next

@@ -280,7 +280,7 @@ Partial Public Class frmDemand
                     ' unmarked.
                     If setPrint(mPrintDoc, "", pd) Then
                         If _BCancel = False Then
-                            ExecuteQuerys("update S_BillManager set BillState=1 where InfoID=" & pd & " and FNoteID='" & Replace(NoteID, "'", "''") & "'", ConnType.DATA, True)
+                            ExecuteQuerys("update S_BillManager set BillState=1 where InfoID=" & pd & " and FNoteID='" & Replace(BillID, "'", "''") & "'", ConnType.DATA, True)
                         End If
                     End If
 

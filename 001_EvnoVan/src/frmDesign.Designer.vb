@@ -21,7 +21,7 @@ Partial Class FrmDesign
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FrmDesign))
-        Me.DocumentSpace1 = New EvnoVan.NControls.Control.DocumentSpace
+        Me.DocumentSpace1 = New EvnoVan.NControls.DocumentSpace
         Me.MainMenu1 = New System.Windows.Forms.MainMenu(Me.components)
         Me.SuspendLayout()
         '
@@ -52,6 +52,6 @@ Partial Class FrmDesign
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents DocumentSpace1 As EvnoVan.NControls.Control.DocumentSpace
+    Friend WithEvents DocumentSpace1 As EvnoVan.NControls.DocumentSpace
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
 End Class

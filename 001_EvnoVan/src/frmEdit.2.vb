@@ -34,7 +34,7 @@ Partial Public Class FrmEdit
     ''' <summary>
     ''' Classes 16 to 19 map to fixed tables. All other classes are resolved by Fun.gFTables.
     ''' </summary>
-    Private Function getTables(ByVal _BaseClass As String) As String
+    Friend Shared Function getTables(ByVal _BaseClass As String) As String
         getTables = ""
         Select Case _BaseClass
             Case 18
@@ -53,7 +53,7 @@ Partial Public Class FrmEdit
     ''' For classes 16 and 17, items 0 to 9 map to fixed columns and any other item leaves "*".
     ''' Classes 18 and 19 always use Context.
     ''' </summary>
-    Private Function getFileds(ByVal _BaseClass As String, ByVal _BaseItem As String, Optional ByVal _bool As Boolean = True) As String
+    Friend Shared Function getFileds(ByVal _BaseClass As String, ByVal _BaseItem As String, Optional ByVal _bool As Boolean = True) As String
         getFileds = "*"
         Select Case _BaseClass
             Case 18, 19
@@ -276,12 +276,12 @@ err:
         End If
         Me.Close()
     End Sub
-    Private Sub tsClose_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsClose.Click
         On Error Resume Next
         closeEdit()
     End Sub
 
-    Private Sub drawDesigner_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub drawDesigner_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles drawDesigner.Click
         On Error Resume Next
         ' Selection is kept while the month calendar is showing.
         If mcMonth.Visible = False Then
@@ -291,7 +291,7 @@ err:
         btnHide.Select()
     End Sub
 
-    Private Sub tsSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsSave.Click
         CheckIsSaveClick = True
         saveClick(True)
     End Sub

@@ -7,7 +7,7 @@ Imports System.Drawing.Drawing2D
 Friend Class frmEditImage
     Inherits System.Windows.Forms.Form
 
-    Public Sub New(ByVal img As System.Drawing.Image, Optional ByVal _frmDesign As NControls.Control.DocumentSpace = Nothing)
+    Public Sub New(ByVal img As System.Drawing.Image, Optional ByVal _frmDesign As NControls.DocumentSpace = Nothing)
         MyBase.New()
 
         'Windows 窗体设计器需要该调用。
@@ -35,7 +35,7 @@ Friend Class frmEditImage
     ''' </summary>
     Dim TempImage As Bitmap
     Private Saved As Boolean = False
-    Dim fDesign As NControls.Control.DocumentSpace
+    Dim fDesign As NControls.DocumentSpace
 
     Private Const HTCAPTION As Integer = 2
 

@@ -345,7 +345,7 @@ Partial Public Class FrmEdit
                         aControls.Enabled = False
                         addControls = Nothing
                     Case "Check"
-                        Dim addDraw2 As NControls.DrawItem.DrawItems
+                        Dim addDraw2 As NControls.DrawItem.DrawItemBase
                         Dim aDraw As NControls.DrawItem.DrawCheck = New NControls.DrawItem.DrawCheck(dLeft, dTop, dWidth, dHeight)
                         Dim aControls As myCheck = New myCheck
                         addDraw2 = aDraw
@@ -446,7 +446,7 @@ Partial Public Class FrmEdit
                         AddHandler aCurrency.ValueChanged, AddressOf aEditValueChanged
                         API.SetControlEnabled(aControls, False)
                     Case "DropDown"
-                        Dim addDraw5 As NControls.DrawItem.DrawItems
+                        Dim addDraw5 As NControls.DrawItem.DrawItemBase
                         Dim aDraw As NControls.DrawItem.DrawDropDown = New NControls.DrawItem.DrawDropDown(dLeft, dTop, dWidth, dHeight)
                         Dim aControls As myDropDown = New myDropDown
                         Dim addControls As myDropDown = aControls
@@ -628,7 +628,7 @@ Partial Public Class FrmEdit
                         drawDesigner.Controls.Add(aControls)
                         drawDesigner.Items.Add(addDraw)
                     Case "Image"
-                        Dim addDraw2 As NControls.DrawItem.DrawItems
+                        Dim addDraw2 As NControls.DrawItem.DrawItemBase
                         Dim aDraw As NControls.DrawItem.DrawImage = New NControls.DrawItem.DrawImage(dLeft, dTop, dWidth, dHeight)
                         Dim aControls As myPicture = New myPicture
                         Dim addDraw As NControls.DrawItem.DrawImage = aDraw
@@ -652,7 +652,7 @@ Partial Public Class FrmEdit
                         AddHandler aImage.MonthCalVisible, AddressOf aMonCalVisible
                         API.SetControlEnabled(aControls, False)
                     Case "Split"
-                        Dim addDraw2 As NControls.DrawItem.DrawItems
+                        Dim addDraw2 As NControls.DrawItem.DrawItemBase
                         Dim aDraw As NControls.DrawItem.DrawsEdit = New NControls.DrawItem.DrawsEdit(dLeft, dTop, dWidth, dHeight)
                         Dim aControls As AcctSplit = New AcctSplit
                         addDraw2 = aDraw
@@ -697,7 +697,7 @@ Partial Public Class FrmEdit
                         ' The prefix font gets no default name or size. A size of 0 makes the Font
                         ' constructor throw ArgumentException, which ends loading through the
                         ' Catch below.
-                        addControls.PrefixFont = New System.Drawing.Font(Nes(tdt.Rows(i).Item("FPrefixFontName")), vNes(tdt.Rows(i).Item("FPrefixFontSize")), fPrefixFontStyle)
+                        addControls.PrefixFont = New System.Drawing.Font(Nes(tdt.Rows(i).Item("FPrefixFontName")), CSng(vNes(tdt.Rows(i).Item("FPrefixFontSize"))), fPrefixFontStyle)
 
                         addControls.SetTop = vNes(tdt.Rows(i).Item("FMaxDigit"))
                         addControls.SetUp = vNes(tdt.Rows(i).Item("FMinDigit"))
@@ -729,7 +729,7 @@ Partial Public Class FrmEdit
 
                     Case "Label"
                         '添加自定义形状
-                        Dim addDraw3 As NControls.DrawItem.DrawItems
+                        Dim addDraw3 As NControls.DrawItem.DrawItemBase
                         Dim aDraw As NControls.DrawItem.DrawText = New NControls.DrawItem.DrawText(dLeft, dTop, dWidth, dHeight)
                         Dim aControls As mLabels = New mLabels
                         addDraw3 = aDraw
@@ -768,7 +768,7 @@ Partial Public Class FrmEdit
                         AddHandler aLabel.MonthCalVisible, AddressOf aMonCalVisible
                         API.SetControlEnabled(aControls, False)
                     Case "PassWord"
-                        Dim addDraw9 As NControls.DrawItem.DrawItems
+                        Dim addDraw9 As NControls.DrawItem.DrawItemBase
                         Dim aDraw As NControls.DrawItem.DrawPassWord = New NControls.DrawItem.DrawPassWord(dLeft, dTop, dWidth, dHeight)
                         Dim aControls As mLabels = New mLabels
                         Dim addControls As mLabels = aControls
@@ -845,7 +845,7 @@ Partial Public Class FrmEdit
 
                     Case "QRCode"
                         '添加自定义形状
-                        Dim addDraw3 As NControls.DrawItem.DrawItems
+                        Dim addDraw3 As NControls.DrawItem.DrawItemBase
                         Dim aDraw As NControls.DrawItem.DrawQRCode = New NControls.DrawItem.DrawQRCode(dLeft, dTop, dWidth, dHeight)
                         Dim aControls As QRCode = New QRCode
                         addDraw3 = aDraw

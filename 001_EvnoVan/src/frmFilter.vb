@@ -191,6 +191,13 @@ Public Class FrmFilter
         End Try
     End Sub
 
+    ''' <summary>
+    ''' 字段条件：票据中名为 fieldName 的字段满足 expr（每个条件单独成子查询，多个条件可同时成立）。
+    ''' </summary>
+    Private Function FieldCond(ByVal fieldName As String, ByVal expr As String) As String
+        Return " and d.InfoID in (select InfoID from S_Data where FIsShow=0 and FName='" & CheckSQL(fieldName) & "' and " & expr & ")"
+    End Function
+
     Private Function getInfoId() As String
         Try
             Dim sQuery As String
@@ -250,24 +257,24 @@ Public Class FrmFilter
             sText2Value1 = txtText2Value1.Text.Trim
             If sText1 <> "" Then
                 If cbTextRelation1.SelectedIndex = 1 Then   '等于
-                    sQuery = sQuery & " and FConText='" & CheckSQL(sText1Value1) & "'"
+                    sQuery &= FieldCond(sText1, "FConText='" & CheckSQL(sText1Value1) & "'")
                 ElseIf cbTextRelation1.SelectedIndex = 2 Then '不等于
-                    sQuery = sQuery & " and FConText<>'" & CheckSQL(sText1Value1) & "'"
+                    sQuery &= FieldCond(sText1, "FConText<>'" & CheckSQL(sText1Value1) & "'")
                 ElseIf cbTextRelation1.SelectedIndex = 3 Then   '包含
-                    sQuery = sQuery & " and FConText Like '%" & EscapeLikeValue(sText1Value1) & "%'"
+                    sQuery &= FieldCond(sText1, "FConText Like '%" & EscapeLikeValue(sText1Value1) & "%'")
                 ElseIf cbTextRelation1.SelectedIndex = 4 Then '不包含
-                    sQuery = sQuery & " and FConText not Like '%" & EscapeLikeValue(sText1Value1) & "%'"
+                    sQuery &= FieldCond(sText1, "FConText not Like '%" & EscapeLikeValue(sText1Value1) & "%'")
                 End If
             End If
             If sText2 <> "" Then
                 If cbTextRelation2.SelectedIndex = 1 Then   '等于
-                    sQuery = sQuery & " and FConText='" & CheckSQL(sText2Value1) & "'"
+                    sQuery &= FieldCond(sText2, "FConText='" & CheckSQL(sText2Value1) & "'")
                 ElseIf cbTextRelation2.SelectedIndex = 2 Then '不等于
-                    sQuery = sQuery & " and FConText<>'" & CheckSQL(sText2Value1) & "'"
+                    sQuery &= FieldCond(sText2, "FConText<>'" & CheckSQL(sText2Value1) & "'")
                 ElseIf cbTextRelation2.SelectedIndex = 3 Then   '包含
-                    sQuery = sQuery & " and FConText Like '%" & EscapeLikeValue(sText2Value1) & "%'"
+                    sQuery &= FieldCond(sText2, "FConText Like '%" & EscapeLikeValue(sText2Value1) & "%'")
                 ElseIf cbTextRelation2.SelectedIndex = 4 Then '不包含
-                    sQuery = sQuery & " and FConText not Like '%" & EscapeLikeValue(sText2Value1) & "%'"
+                    sQuery &= FieldCond(sText2, "FConText not Like '%" & EscapeLikeValue(sText2Value1) & "%'")
                 End If
             End If
             '金额
@@ -289,36 +296,36 @@ Public Class FrmFilter
             End If
             If sMoney1 <> "" Then
                 If cbMoneyRelation1.SelectedIndex = 1 Then
-                    sQuery += "And FIntContext=" & dbMoney1Value1
+                    sQuery &= FieldCond(sMoney1, "FIntContext=" & dbMoney1Value1)
                 ElseIf cbMoneyRelation1.SelectedIndex = 2 Then
-                    sQuery += "And FIntContext<>" & dbMoney1Value1
+                    sQuery &= FieldCond(sMoney1, "FIntContext<>" & dbMoney1Value1)
                 ElseIf cbMoneyRelation1.SelectedIndex = 3 Then
-                    sQuery += "And FIntContext>" & dbMoney1Value1
+                    sQuery &= FieldCond(sMoney1, "FIntContext>" & dbMoney1Value1)
                 ElseIf cbMoneyRelation1.SelectedIndex = 4 Then
-                    sQuery += "And FIntContext>=" & dbMoney1Value1
+                    sQuery &= FieldCond(sMoney1, "FIntContext>=" & dbMoney1Value1)
                 ElseIf cbMoneyRelation1.SelectedIndex = 5 Then
-                    sQuery += "And FIntContext<" & dbMoney1Value1
+                    sQuery &= FieldCond(sMoney1, "FIntContext<" & dbMoney1Value1)
                 ElseIf cbMoneyRelation1.SelectedIndex = 6 Then
-                    sQuery += "And FIntContext<=" & dbMoney1Value1
+                    sQuery &= FieldCond(sMoney1, "FIntContext<=" & dbMoney1Value1)
                 ElseIf cbMoneyRelation1.SelectedIndex = 7 Then
-                    sQuery += "And FIntContext>=" & dbMoney1Value1 & " And FIntContext<=" & dbMoney1Value2 & ""
+                    sQuery &= FieldCond(sMoney1, "FIntContext>=" & dbMoney1Value1 & " And FIntContext<=" & dbMoney1Value2 & "")
                 End If
             End If
             If sMoney2 <> "" Then
                 If cbMoneyRelation2.SelectedIndex = 1 Then
-                    sQuery += "And FIntContext=" & dbMoney2Value1
+                    sQuery &= FieldCond(sMoney2, "FIntContext=" & dbMoney2Value1)
                 ElseIf cbMoneyRelation2.SelectedIndex = 2 Then
-                    sQuery += "And FIntContext<>" & dbMoney2Value1
+                    sQuery &= FieldCond(sMoney2, "FIntContext<>" & dbMoney2Value1)
                 ElseIf cbMoneyRelation2.SelectedIndex = 3 Then
-                    sQuery += "And FIntContext>" & dbMoney2Value1
+                    sQuery &= FieldCond(sMoney2, "FIntContext>" & dbMoney2Value1)
                 ElseIf cbMoneyRelation2.SelectedIndex = 4 Then
-                    sQuery += "And FIntContext>=" & dbMoney2Value1
+                    sQuery &= FieldCond(sMoney2, "FIntContext>=" & dbMoney2Value1)
                 ElseIf cbMoneyRelation2.SelectedIndex = 5 Then
-                    sQuery += "And FIntContext<" & dbMoney2Value1
+                    sQuery &= FieldCond(sMoney2, "FIntContext<" & dbMoney2Value1)
                 ElseIf cbMoneyRelation2.SelectedIndex = 6 Then
-                    sQuery += "And FIntContext<=" & dbMoney2Value1
+                    sQuery &= FieldCond(sMoney2, "FIntContext<=" & dbMoney2Value1)
                 ElseIf cbMoneyRelation2.SelectedIndex = 7 Then
-                    sQuery += "And FIntContext>=" & dbMoney2Value1 & " And FIntContext<=" & dbMoney2Value2 & ""
+                    sQuery &= FieldCond(sMoney2, "FIntContext>=" & dbMoney2Value1 & " And FIntContext<=" & dbMoney2Value2 & "")
                 End If
             End If
             Dim sDate1, sDate2, sDate1Value1, sDate1Value2, sDate2Value1, sDate2Value2 As String
@@ -330,36 +337,36 @@ Public Class FrmFilter
             sDate2Value2 = txtDate2Value2.Value.ToString("yyyy-MM-dd")
             If sDate1 <> "" Then
                 If cbDateRelation1.SelectedIndex = 1 Then
-                    sQuery += " and FConText='" & sDate1Value1 & "'"
+                    sQuery &= FieldCond(sDate1, "FConText='" & sDate1Value1 & "'")
                 ElseIf cbDateRelation1.SelectedIndex = 2 Then
-                    sQuery += " and FConText<>'" & sDate1Value1 & "'"
+                    sQuery &= FieldCond(sDate1, "FConText<>'" & sDate1Value1 & "'")
                 ElseIf cbDateRelation1.SelectedIndex = 3 Then
-                    sQuery += " and FConText> '" & sDate1Value1 & "'"
+                    sQuery &= FieldCond(sDate1, "FConText> '" & sDate1Value1 & "'")
                 ElseIf cbDateRelation1.SelectedIndex = 4 Then
-                    sQuery += " and FConText>= '" & sDate1Value1 & "'"
+                    sQuery &= FieldCond(sDate1, "FConText>= '" & sDate1Value1 & "'")
                 ElseIf cbDateRelation1.SelectedIndex = 5 Then
-                    sQuery += " and FConText< '" & sDate1Value1 & "'"
+                    sQuery &= FieldCond(sDate1, "FConText< '" & sDate1Value1 & "'")
                 ElseIf cbDateRelation1.SelectedIndex = 6 Then
-                    sQuery += " and FConText<= '" & sDate1Value1 & "'"
+                    sQuery &= FieldCond(sDate1, "FConText<= '" & sDate1Value1 & "'")
                 ElseIf cbDateRelation1.SelectedIndex = 7 Then
-                    sQuery += " and FConText>= '" & sDate1Value1 & "' and FConText <= '" & sDate1Value2 & "'"
+                    sQuery &= FieldCond(sDate1, "FConText>= '" & sDate1Value1 & "' and FConText <= '" & sDate1Value2 & "'")
                 End If
             End If
             If sDate2 <> "" Then
                 If cbDateRelation2.SelectedIndex = 1 Then
-                    sQuery += " and FConText= '" & sDate2Value1 & "'"
+                    sQuery &= FieldCond(sDate2, "FConText= '" & sDate2Value1 & "'")
                 ElseIf cbDateRelation2.SelectedIndex = 2 Then
-                    sQuery += " and FConText<> '" & sDate2Value1 & "'"
+                    sQuery &= FieldCond(sDate2, "FConText<> '" & sDate2Value1 & "'")
                 ElseIf cbDateRelation2.SelectedIndex = 3 Then
-                    sQuery += " and FConText> '" & sDate2Value1 & "'"
+                    sQuery &= FieldCond(sDate2, "FConText> '" & sDate2Value1 & "'")
                 ElseIf cbDateRelation2.SelectedIndex = 4 Then
-                    sQuery += " and FConText>= '" & sDate2Value1 & "'"
+                    sQuery &= FieldCond(sDate2, "FConText>= '" & sDate2Value1 & "'")
                 ElseIf cbDateRelation2.SelectedIndex = 5 Then
-                    sQuery += " and FConText< '" & sDate2Value1 & "'"
+                    sQuery &= FieldCond(sDate2, "FConText< '" & sDate2Value1 & "'")
                 ElseIf cbDateRelation2.SelectedIndex = 6 Then
-                    sQuery += " and FConText<= '" & sDate2Value1 & "'"
+                    sQuery &= FieldCond(sDate2, "FConText<= '" & sDate2Value1 & "'")
                 ElseIf cbDateRelation2.SelectedIndex = 7 Then
-                    sQuery += " and FConText>= '" & sDate2Value1 & "' and FConText <= '" & sDate2Value2 & "'"
+                    sQuery &= FieldCond(sDate2, "FConText>= '" & sDate2Value1 & "' and FConText <= '" & sDate2Value2 & "'")
                 End If
             End If
             If txtBillNum.Text.Trim <> "" Then
@@ -444,10 +451,11 @@ Public Class FrmFilter
             ElseIf rbnCancel.Checked = True Then    '已作废
                 sQuery += " And BillState=2"
             End If
+            ' An empty list means no bill met the conditions; InfoID 0 is never issued, so the
+            ' grid comes back empty instead of listing every bill.
             Dim sInfoIDs As String = getInfoId()
-            If sInfoIDs <> "" Then
-                sQuery = sQuery & " And d.InfoID in (" & sInfoIDs & ")"
-            End If
+            If sInfoIDs = "" Then sInfoIDs = "0"
+            sQuery = sQuery & " And d.InfoID in (" & sInfoIDs & ")"
             If txtBillNum.Text.Trim <> "" Then
                 sQuery += " And FNoteNum Like '%" & CheckSQL(txtBillNum.Text.Trim) & "%'"
             End If
@@ -471,6 +479,31 @@ Public Class FrmFilter
             WriteErrorLogs(ex.ToString)
         End Try
     End Sub
+    ''' <summary>
+    ''' 按当前条件重新取数（AfterFilterData 在后台线程中运行），装入并显示查询列表。
+    ''' </summary>
+    Public Sub threadLoad()
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            HandleThread()
+            If _thLoad IsNot Nothing Then _thLoad.Join()
+            Me.Cursor = Cursors.Default
+            If _frm Is Nothing OrElse _frm.dataT Is Nothing Then Exit Sub
+            getFilter(_frm.dataT)
+            If Not _frm.Visible Then
+                _frm.MdiParent = _Main
+                _frm.IsOpen = True
+                _frm.Show()
+            End If
+            _frm.Activate()
+            If Me.Modal Then Me.DialogResult = Windows.Forms.DialogResult.OK
+        Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            WriteErrorLogs(ex.ToString)
+            MsgShow(ex, "58003", "", "")
+        End Try
+    End Sub
+
     Private Sub getFilter(ByVal dt As DataTable)
         Try
             dv = dt.DefaultView

@@ -192,7 +192,7 @@ StartConfig:        MessageBox.Show("缺少必要的文件，请重新安装金�
             If tmpDs Is Nothing Then Exit Sub
             If MainUI Is Nothing Then Exit Sub
             MainUI.NoteSelect.ReLoad(tmpDs)
-            MainUI.NoteSelect.LoadNotes()
+            MainUI.NoteSelect.LoadNotes("")
             MainUI.NoteType.LoadNoteInfo(tmpDs)
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
@@ -400,6 +400,12 @@ StartConfig:        MessageBox.Show("缺少必要的文件，请重新安装金�
         If e.KeyCode = Keys.Enter Then
             btnOK_Click(sender, e)
         End If
+    End Sub
+
+    Private Sub frmLogin_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+        ' Under Mono the splash form comes back disabled when it is shown again as the login
+        ' dialog; it is enabled once the dialog's message loop runs.
+        If Me.Visible AndAlso Me.Modal Then Me.BeginInvoke(New MethodInvoker(Sub() Me.Enabled = True))
     End Sub
 
     Private Sub frmLogin_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed

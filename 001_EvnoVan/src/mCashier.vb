@@ -79,6 +79,10 @@ Public Class mCashier
                 .Add(Me.BankList)
                 .Add(Me.BankAcctBal)
                 .Add(Me.SettleCNAcct)
+                .Add(Me.CashAcctBal)
+                .Add(Me.CNAcctManager)
+                .Add(Me.ConnSet)
+                .Add(Me.CNConfig)
             End With
         Catch ex As Exception
             ' The full trace goes to the log. MsgShow shows code MCN0001, which sets load failures

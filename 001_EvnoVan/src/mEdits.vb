@@ -996,7 +996,7 @@ Public Class mEdits
     ''' </summary>
     Private Sub mEdits_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            Me.ImeModeBase = Windows.Forms.ImeMode.OnHalf
+            Me.ImeMode = Windows.Forms.ImeMode.OnHalf
 
             Me.BackColor = Color.FromArgb(CType(60, Byte), System.Drawing.Color.Transparent)
             If canEdit Then

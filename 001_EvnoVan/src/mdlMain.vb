@@ -133,7 +133,7 @@ Module mdlMain
     Private WithEvents myWebclient As WebClient
     Private Function downXML() As Boolean
         Try
-            Dim _url As String = "http://update.example/NoteManager/Download/update.rar"
+            Dim _url As String = Fun.UpdateUrl()
             Dim _DirectoryPath As String = MainPath & "temp"
             If Not IO.Directory.Exists(_DirectoryPath) Then
                 IO.Directory.CreateDirectory(_DirectoryPath)
@@ -187,7 +187,7 @@ Module mdlMain
     ''' 升级文件判断
     ''' </summary>
     ''' <remarks></remarks>
-    Private _mKey As String = "YOUR_UPDATE_KEY"
+    Private _mKey As String = "pteis100"
     Private Function loadInfo(ByVal path As String) As Boolean
         Try
             Dim _encrypto As Encrypto = New Encrypto
@@ -333,7 +333,7 @@ Error1:
             Dim processes() As Process = Process.GetProcessesByName(current.ProcessName())
             Dim p As Process
             For Each p In processes
-                If p.Id <> current.Id AndAlso System.Reflection.Assembly.GetExecutingAssembly.Location.Replace("/", "\") = current.MainModule.FileName Then
+                If p.Id <> current.Id AndAlso System.Reflection.Assembly.GetExecutingAssembly.Location.Replace("/", "\") = Application.ExecutablePath.Replace("/", "\") Then
                     Return True
                 End If
             Next

@@ -456,7 +456,7 @@ Public Class myDropDown
 
     Private Sub myComboBox_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            Me.ImeModeBase = ImeMode.OnHalf
+            Me.ImeMode = ImeMode.OnHalf
             Me.BackColor = Color.FromArgb(60, Color.Transparent)
             ' When editing is allowed, the label is always shown on load. Otherwise it is shown
             ' only while the text box lacks focus.

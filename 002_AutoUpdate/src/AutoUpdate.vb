@@ -65,7 +65,7 @@ Public Class AutoUpdate
 
             If _p.Id <> myProcess.Id Then
                 '扩展属性过滤，需要用到 System.Reflection
-                If System.Reflection.Assembly.GetExecutingAssembly.Location.Replace("/", "\") = myProcess.MainModule.FileName Then
+                If System.Reflection.Assembly.GetExecutingAssembly.Location.Replace("/", "\") = Application.ExecutablePath.Replace("/", "\") Then
                     Return True
                 End If
             End If
@@ -205,6 +205,10 @@ Public Class AutoUpdate
     Private Function downXML() As Boolean 'true:成功下载并提取文件 false：失败
         Try
             url = "http://peitao.kingdee.com/NoteManager/Download/update.rar"
+            '配置文件ini\ini.Config的UpdateServer项可指定更新服务器(如 http://127.0.0.1:8000)
+            iniFile = MainPath + "ini\ini.Config" : Section = "ini"
+            Dim _server As String = ReadIni("UpdateServer", "")
+            If _server <> "" Then url = _server.TrimEnd("/"c) + New Uri(url).AbsolutePath
             Dim _getTPath As String = MainPath + "temp"
             '创建temp文件夹
             If Not IO.Directory.Exists(_getTPath) Then
@@ -329,8 +333,9 @@ Public Class AutoUpdate
     End Sub
     Private Sub btnFinish_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFinish.Click
         Try
-            Dim processList As Process() = Process.GetProcesses()
             If MessageBox.Show("更新完成后软件将关闭，请确保您现在的工作已经保存？", msgTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
+                '在回答之后取进程列表：提问期间退出的进程读取名称时会出错
+                Dim processList As Process() = Process.GetProcesses()
                 For Each p As System.Diagnostics.Process In processList
                     If p.ProcessName.ToLower = "evnovan" Then
                         _AutoUpdate = True

@@ -30,7 +30,7 @@ Public Class Frmfapiao
 		For Each pTmp As Process In pTmpProcess
 			' Skip this process, so only another copy with the same name counts.
 			If pTmp.Id <> pProc.Id Then
-				If System.Reflection.Assembly.GetExecutingAssembly().Location.Replace("/", "\") = pProc.MainModule.FileName Then
+				If System.Reflection.Assembly.GetExecutingAssembly().Location.Replace("/", "\") = Application.ExecutablePath.Replace("/", "\") Then
 					Return True
 				End If
 			End If

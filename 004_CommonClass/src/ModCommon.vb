@@ -631,8 +631,9 @@ Public Module ModCommon
             Dim oproUnzip As New System.Diagnostics.Process
             oproUnzip.StartInfo.FileName = _winrarStr
             oproUnzip.StartInfo.CreateNoWindow = True
-            ' Both paths are wrapped in quotes so that paths with spaces stay single arguments.
-            oproUnzip.StartInfo.Arguments = "x " & """" & _sourcefilePath & """ -o""" & ExtractToPath & """ -y"
+            ' Both paths are wrapped in quotes so that paths with spaces stay single arguments; a
+            ' closing "\" would escape the quote after it, so the folder is passed without it.
+            oproUnzip.StartInfo.Arguments = "x " & """" & _sourcefilePath & """ -o""" & ExtractToPath.TrimEnd("\"c) & """ -y"
             oproUnzip.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
 
             oproUnzip.Start()

@@ -393,7 +393,8 @@ Public Class FrmPatchMain
     ''' </summary>
     Private Sub CopyDirectory(ByVal srcdir As String, ByVal desdir As String, Optional ByVal _except As String() = Nothing)
 
-        Dim folderName As String = srcdir.Substring(srcdir.LastIndexOf("\") + 1)
+        ' Path.GetFileName takes the last part after either separator (Mono lists entries with "/").
+        Dim folderName As String = Path.GetFileName(srcdir)
 
         Dim desfolderdir As String = desdir & "\" & folderName
 
@@ -409,7 +410,7 @@ Public Class FrmPatchMain
 
             If Directory.Exists(fileEntry) Then
 
-                Dim currentdir As String = desfolderdir & "\" & fileEntry.Substring(fileEntry.LastIndexOf("\") + 1)
+                Dim currentdir As String = desfolderdir & "\" & Path.GetFileName(fileEntry)
                 If Not Directory.Exists(currentdir) Then
                     Directory.CreateDirectory(currentdir)
                 End If
@@ -418,18 +419,21 @@ Public Class FrmPatchMain
                 ' relative place under the install path.
                 CopyDirectory(fileEntry, desfolderdir, _except)
             Else
-                Dim srcfileName As String = fileEntry.Substring(fileEntry.LastIndexOf("\") + 1)
+                Dim srcfileName As String = Path.GetFileName(fileEntry)
                 Dim exceptFile As String = srcfileName
+                Dim IsExcept As Boolean = False
 
+                ' A file named in ExceptFile.txt keeps the installed copy when there is one.
                 For i As Integer = 0 To _except.Length - 1
-                    If Not File.Exists(desfolderdir & "\" & _except(i)) Then
-                        srcfileName = desfolderdir & "\" & srcfileName
-                        If Not Directory.Exists(desfolderdir) Then
-                            Directory.CreateDirectory(desfolderdir)
-                        End If
-                        File.Copy(fileEntry, srcfileName, True)
-                    End If
+                    If _except(i) = exceptFile AndAlso File.Exists(desfolderdir & "\" & _except(i)) Then IsExcept = True
                 Next
+                If Not IsExcept Then
+                    srcfileName = desfolderdir & "\" & srcfileName
+                    If Not Directory.Exists(desfolderdir) Then
+                        Directory.CreateDirectory(desfolderdir)
+                    End If
+                    File.Copy(fileEntry, srcfileName, True)
+                End If
 
             End If
         Next

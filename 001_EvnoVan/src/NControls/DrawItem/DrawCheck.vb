@@ -3,7 +3,7 @@ Imports System.ComponentModel
 Imports System.Drawing.Drawing2D
 Imports System.Runtime.Serialization
 Imports System.Drawing.Printing
-Imports EvnoVan.CommonClass.ModCommon
+Imports CommonClass.ModCommon
 #End Region
 
 Namespace NControls.DrawItem
@@ -634,7 +634,7 @@ Namespace NControls.DrawItem
 
         '//Use this constructor for deserialization
         Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            Me.New()
+            MyBase.New()
             Me.m_rectangle = info.GetValue("Rectangle", GetType(System.Drawing.Rectangle))
             ' PenWidth is read back with GetInt32, so the stored value has to convert to Int32.
             Me.LineWidth = info.GetInt32("PenWidth")

@@ -705,7 +705,7 @@ Namespace NControls.DrawItem
         End Sub ' GetObjectData
 
         Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            MyClass.New()
+            MyBase.New()
             ' Reads back exactly the four keys written by GetObjectData. A missing key throws from
             ' SerializationInfo.
             Me.m_rectangle = CType(info.GetValue("Rectangle", GetType(Rectangle)), Rectangle)

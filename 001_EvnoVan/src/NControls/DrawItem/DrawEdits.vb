@@ -967,7 +967,7 @@ Public Property FTab() As Integer
         End Sub
 
         Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            Me.New()
+            MyBase.New()
             m_rectangle = CType(info.GetValue("Rectangle", GetType(Rectangle)), Rectangle)
             ' PenWidth is read with GetInt32, so LineWidth must be stored as a value convertible
             ' to Int32.

@@ -654,7 +654,7 @@ Category("位置")>
         info.AddValue("ImageRectangle", Rectangle)
     End Sub
     Public Sub New(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
-        MyClass.New()
+        MyBase.New()
         Dim new_rectangle As Rectangle = CType(info.GetValue("ImageRectangle", GetType(Rectangle)), Rectangle)
         ' The value goes through the property setter, so a restored rectangle is normalized.
         Rectangle = new_rectangle

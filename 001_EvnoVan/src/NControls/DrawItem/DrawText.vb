@@ -848,7 +848,7 @@ Namespace NControls.DrawItem
 
         Public Sub New(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
             ' The keys read here must match those written in GetObjectData.
-            Me.New()
+            MyBase.New()
             m_rectangle = DirectCast(info.GetValue("Rectangle", GetType(Rectangle)), Rectangle)
             LineWidth = info.GetInt32("PenWidth")
             LineColor = DirectCast(info.GetValue("LineColor", GetType(Color)), Color)

@@ -940,7 +940,7 @@ Partial Public Class DrawsEdit
     End Sub
     '序列化
     Public Sub New(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
-        Me.New()
+        MyBase.New()
         ' PenWidth is read as Int32, so LineWidth must be stored as an integer.
         Me.m_rectangle = CType(info.GetValue("Rectangle", GetType(System.Drawing.Rectangle)), System.Drawing.Rectangle)
         Me.LineWidth = info.GetInt32("PenWidth")

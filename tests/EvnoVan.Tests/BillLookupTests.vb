@@ -1,0 +1,131 @@
+Imports System.Drawing.Printing
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports CommonClass
+Imports EvnoVan
+Imports EvnoVan.Tests.CashierTests
+
+''' <summary>
+''' Bill lookup (FrmFilter -> frmDemand) and bill-stock management (BillManager, FrmBuyBill,
+''' FrmNumberFilter -> FrmSearchBill) on the template of BillEntryTests, linked in S_NoteLink, with
+''' three saved bills: 张三 on 1 Dec (opened), 李四 on 5 Dec (opened, its 大写 field reads 张三) and
+''' 张三 on 10 Dec (voided).
+''' </summary>
+<Collection("DataSet")>
+Public Class BillLookupTests
+
+    Private Const Note As String = BillEntryTests.Note
+
+    Private Shared Function Bill(ByVal payee As String, ByVal day As String, ByVal state As Integer, Optional ByVal words As String = "") As Integer
+        Sql("Insert into S_Info(FNoteID) values ('" & Note & "')")
+        Dim id As Integer = CInt(Scalar("Select max(InfoID) from S_Info"))
+        Sql("Insert into S_Data(InfoID,FNoteID,FGuid,DataType,FName,FContext,TypeName,FIsShow,FIntContext) values (" & id & ",'" & Note & "','收款人-g',0,'收款人','" & payee & "','DropDown',0,0)")
+        If words <> "" Then Sql("Insert into S_Data(InfoID,FNoteID,FGuid,DataType,FName,FContext,TypeName,FIsShow,FIntContext) values (" & id & ",'" & Note & "','大写-g',0,'大写','" & words & "','Edit',0,0)")
+        Sql("Insert into S_BillManager(FNoteID,InfoID,FDate,BillState,FWho,FWhoNewBill) values ('" & Note & "'," & id & ",'" & day & "'," & state & ",'manager','manager')")
+        Return id
+    End Function
+
+    Private Shared Function ThreeBills() As Integer()
+        OpenBlankDataSet()
+        Dim f As String = BillEntryTests.OpenBillTemplate()
+        Sql("Insert into S_NoteLink(FGuid,FFileName,FCaption,FParent,FType,FOrderID,FImage) values ('" & Note & "','" & f & "','测试票据','-1',-1,0,-1)")
+        Return {Bill("张三", "2026-12-01", 0), Bill("李四", "2026-12-05", 0, "张三"), Bill("张三", "2026-12-10", 2)}
+    End Function
+
+    ''' <summary>The query's filter dialog as the program opens it for the template, its OK pressed.</summary>
+    Private Shared Function Query(ByVal from As Date, ByVal till As Date, Optional ByVal payee As String = "") As frmDemand
+        Dim flt As New FrmFilter(Nothing, Note, True, "测试票据")
+        Fun._frmFilter = flt
+        C(flt, "rbnCustom").Checked = True
+        C(flt, "DateFrom").Value = from
+        C(flt, "DateTo").Value = till
+        If payee <> "" Then
+            C(flt, "cbText1").SelectedIndex = C(flt, "cbText1").FindStringExact("收款人")
+            C(flt, "cbTextRelation1").SelectedIndex = 1
+            C(flt, "txtText1Value1").Text = payee
+        End If
+        Invoke(flt, "btnOK_Click", flt, EventArgs.Empty)
+        Return CType(flt.GetType().GetField("_frm", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(flt), frmDemand)
+    End Function
+
+    Private Shared Function Ids(ByVal d As frmDemand) As Integer()
+        Return (From r As DataGridViewRow In CType(C(d, "dgHead"), DataGridView).Rows Select CInt(r.Cells("d.InfoID").Value)).ToArray
+    End Function
+
+    ' 张三 between 1 and 6 Dec: the 10 Dec bill is out of the dates, and 李四's bill only has 张三 in
+    ' another field than 收款人.
+    <Fact>
+    Public Sub FilterListsTheBillsOfTheDatesAndFieldValue()
+        Dim b() As Integer = ThreeBills()
+        Using d As frmDemand = Query(#12/1/2026#, #12/6/2026#, "张三")
+            Assert.Equal({b(0)}, Ids(d))
+        End Using
+        Using d As frmDemand = Query(#11/1/2026#, #12/31/2026#)
+            Assert.Equal(b, Ids(d))
+        End Using
+    End Sub
+
+    ' No bill in the dates gives an empty list, not every bill.
+    <Fact>
+    Public Sub FilterWithNoMatchListsNoBill()
+        ThreeBills()
+        Using d As frmDemand = Query(#1/1/2020#, #1/2/2020#)
+            Assert.Empty(Ids(d))
+        End Using
+    End Sub
+
+    ' Four bills bought under a rule (NO0001..NO0004); one issued, one printed, one voided: the rule's
+    ' counts follow, one stays unused, and the number lookup finds NO0002.
+    <Fact>
+    Public Sub RuleCountsFollowTheBoughtBills()
+        ThreeBills()
+        Sql("Insert into S_BillRule(FNoteID,FNoteName,FNoteFiledID,FNoteFiled,FNoteLimitMoney,FUserID,FUser,FState,FBillName) values ('" & Note & "','测试票据','','',0,1,'manager',0,'规则一')")
+        Using buy As New FrmBuyBill(CInt(Scalar("Select max(ID) from S_BillRule")))
+            buy.Show()
+            C(buy, "txtPrefix").Text = "NO"
+            C(buy, "txtStart").Text = "0001"
+            C(buy, "numCount").Value = 4
+            Invoke(buy, "btnOK_Click", buy, EventArgs.Empty)
+        End Using
+        For Each s As String() In {New String() {"NO0001", "0"}, New String() {"NO0002", "1"}, New String() {"NO0003", "2"}}
+            Sql("Update S_BillManager set BillState=" & s(1) & " where FNoteNum='" & s(0) & "'")
+        Next
+        Using m As New BillManager
+            m.loadInfo()
+            Dim r As DataGridViewRow = CType(C(m, "dgvManager"), DataGridView).Rows(0)
+            Assert.Equal({"规则一", "1", "1", "1", "4", "1"}, (From n In {"规则名称", "已开单", "已作废", "已打印", "总计", "剩余数"} Select CStr(r.Cells(n).Value)).ToArray)
+        End Using
+        Using flt As New FrmNumberFilter, found As New FrmSearchBill(flt)
+            flt.Show()
+            C(flt, "txtNum").Text = "0002"
+            found.Show()
+            Dim g As DataGridView = CType(C(found, "dgvInfo"), DataGridView)
+            Assert.Equal(1, g.Rows.Count)
+            Assert.Equal({"NO0002", "已打印"}, {CStr(g.Rows(0).Cells("票据号码").Value), CStr(g.Rows(0).Cells("票据状态").Value)})
+        End Using
+    End Sub
+
+    ' The ticked bills are printed; the opened one becomes printed (BillState 1), the voided one stays
+    ' voided and the unticked one stays opened. Without a printer nothing is printed or marked.
+    <Fact>
+    Public Sub BatchPrintMarksTheTickedBillsPrinted()
+        Dim b() As Integer = ThreeBills()
+        ModCommon.PrintFile = Path.Combine(Path.GetTempPath(), "print_" & Guid.NewGuid().ToString("N") & ".xml")
+        Assert.True(Fun.CreatePrintSet(ModCommon.PrintFile))
+        Using d As frmDemand = Query(#11/1/2026#, #12/31/2026#), t As New Timer With {.Interval = 200}
+            Dim g As DataGridView = CType(C(d, "dgHead"), DataGridView)
+            g.Rows(0).Cells(0).Value = True
+            g.Rows(2).Cells(0).Value = True
+            AddHandler t.Tick, Sub()
+                                   For Each fm As Form In Application.OpenForms
+                                       If fm.GetType().Name.Contains("MessageBox") Then fm.Close() : Exit For
+                                   Next
+                               End Sub
+            t.Start()
+            Invoke(d, "tsPrint_Click", d, EventArgs.Empty)
+        End Using
+        Dim printed As Integer = If(PrinterSettings.InstalledPrinters.Count > 0, 1, 0)
+        Assert.Equal({printed, 0, 2}, (From id In b Select CInt(Scalar("Select BillState from S_BillManager where InfoID=" & id))).ToArray)
+    End Sub
+
+End Class

@@ -1,0 +1,86 @@
+Imports System.Windows.Forms
+Imports EvnoVan
+Imports EvnoVan.Tests.CashierTests
+
+''' <summary>The cashier reports on the small data set of CashierTests, worked out by hand.</summary>
+<Collection("DataSet")>
+Public Class CashierReportTests
+
+    ' Opening 1000; January debits 600, credits 200; closing 1400.
+    <Fact>
+    Public Sub DailyReportEndsWithGrandTotal()
+        Dim id As Integer = CashAcctWithEntries()
+        Using flt As New FrmCNDayJournalReportChoose, f As New FrmCNDayJournalReport(flt)
+            flt.mAType = 0
+            flt.Show()
+            C(flt, "cbAcct").SelectedIndex = 0
+            C(flt, "dptBeg").Value = New Date(2026, 1, 1)
+            C(flt, "dptEnd").Value = New Date(2026, 1, 1)
+            f.loadInfo()
+            Dim t As DataTable = CType(C(f, "dgvInfo").DataSource, DataTable)
+            Dim last As DataRow = t.Rows(t.Rows.Count - 1)
+            Assert.Equal("合 计", last("摘要"))
+            Assert.Equal(600D, CDec(last("借方金额(原币)")))
+            Assert.Equal(200D, CDec(last("贷方金额(原币)")))
+            Assert.Equal(1400D, CDec(last("余额(原币)")))
+        End Using
+    End Sub
+
+    ' February: the January entries form the opening 1400, a 6 Feb credit of 50 leaves 1350.
+    <Fact>
+    Public Sub FundsReportGivesOpeningMovementsAndClosing()
+        Dim id As Integer = CashAcctWithEntries()
+        Entry(id, 0, "2026-02-06", 0, 50)
+        Using flt As New FrmCNAcctCashReportChoose, f As New FrmCNAcctCashReport(flt)
+            flt.mAllFilter = "Define;2026-02-01;2026-02-28"
+            flt.mCollect.Add(id)
+            f.loadInfo()
+            Dim t As DataTable = CType(C(f, "dgvInfo").DataSource, DataTable)
+            Assert.Equal("小计", t.Rows(0)("摘要"))
+            Assert.Equal({1400D, 0D, 50D, 1350D}, {CDec(t.Rows(0)("上月余额(本币)")), CDec(t.Rows(0)("借方金额(本币)")), CDec(t.Rows(0)("贷方金额(本币)")), CDec(t.Rows(0)("本月余额(本币)"))})
+        End Using
+    End Sub
+
+    ' Journal balance 1000 with an unticked 300 receipt; the bank's unrecorded receipt of 200 on
+    ' the statement adjusts the journal side to 1000 + 300 + 200.
+    <Fact>
+    Public Sub ReconciliationAdjustsTheJournalBalance()
+        OpenBlankDataSet()
+        Dim id As Integer = NewAcct(1, 1000, 1000)
+        Entry(id, 1, "2026-01-05", 300, 0)
+        Sql("Insert into S_CNBankStateMent(FAcctID,FDate,FSummary,FDebitMoney,FCreditMoney) values (" & id & ",'2026-01-06','利息',0,200)")
+        Using flt As New FrmCNReconciliationChoose, f As New FrmCNReconciliation(flt)
+            flt.Show()
+            C(flt, "cbAcct").SelectedIndex = 0
+            C(flt, "dtpBeginDate").Value = New Date(2026, 1, 1)
+            C(flt, "dtpEndDate").Value = New Date(2026, 1, 31)
+            f.loadInfo()
+            Dim t As DataTable = CType(C(f, "dgvInfo").DataSource, DataTable)
+            Assert.Equal(1300.0, CDbl(t.Rows(0)("BankMoney")))
+            Assert.Equal(200.0, CDbl(t.Rows(1)("BankMoney")))
+            Assert.Equal("调整后（银行存款日记账）余额", t.Rows(t.Rows.Count - 1)("Bank"))
+            Assert.Equal(1500.0, CDbl(t.Rows(t.Rows.Count - 1)("BankMoney")))
+        End Using
+    End Sub
+
+    ' Outstanding items older than 30 days before 10 Mar: the 1 Jan statement line, not the 1 Mar entry.
+    <Fact>
+    Public Sub LongOutstandingItemsUseTheChosenDateAndDays()
+        OpenBlankDataSet()
+        Dim id As Integer = NewAcct(1, 0)
+        Entry(id, 1, "2026-03-01", 70, 0, 1)
+        Sql("Insert into S_CNBankStateMent(FAcctID,FDate,FSummary,FDebitMoney,FCreditMoney,FOutStandEntry) values (" & id & ",'2026-01-01','未达',50,0,1)")
+        Using flt As New FrmCNAccountInTransitChoose, f As New FrmCNAccountInTransit(flt)
+            flt.Show()
+            C(flt, "cbAcct").SelectedIndex = 0
+            C(flt, "cbCurrency").SelectedIndex = 0
+            C(flt, "dtpDate").Value = New Date(2026, 3, 10)
+            C(flt, "txtDay").Text = "30"
+            f.loadInfo("")
+            Dim t As DataTable = CType(C(f, "dgvInfo").DataSource, DataTable)
+            Assert.Equal(1, t.Rows.Count)
+            Assert.Equal(50D, CDec(t.Rows(0)("借方金额")))
+        End Using
+    End Sub
+
+End Class

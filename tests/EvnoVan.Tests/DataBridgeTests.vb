@@ -1,0 +1,129 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports CommonClass
+Imports EvnoVan
+Imports EvnoVan.Tests.BillEntryTests
+Imports EvnoVan.Tests.CashierTests
+
+''' <summary>
+''' The data bridge on the bill template of BillEntryTests and an Access source (a Jet stand-in
+''' file) with three rows: its column map saved and read back, and two selected rows imported.
+''' </summary>
+<Collection("DataSet")>
+Public Class DataBridgeTests
+
+    Private Shared Function Source() As String
+        Dim d As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While Not File.Exists(Path.Combine(d.FullName, "ini", "tempdb.db"))
+            d = d.Parent
+        End While
+        Dim f As String = Path.Combine(Path.GetTempPath(), "src_" & Guid.NewGuid().ToString("N") & ".mdb")
+        File.Copy(Path.Combine(d.FullName, "ini", "tempdb.db"), f)
+        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & f)
+            cn.Open()
+            For Each s As String In {"Create Table 付款 (收款人 TEXT, 金额 DOUBLE, 日期 TEXT)",
+                                     "Insert Into 付款 Values ('张三', 100.5, '2026-03-01')",
+                                     "Insert Into 付款 Values ('李四', 200, '2026-03-02')",
+                                     "Insert Into 付款 Values ('王五', 300, '2026-03-03')"}
+                Using c As New OleDbCommand(s, cn)
+                    c.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Return f
+    End Function
+
+    Private Shared Function Field(Of TF)(ByVal o As Object, ByVal name As String) As TF
+        Return CType(o.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(o), TF)
+    End Function
+
+    ''' <summary>A bridge connected to the source's table 付款, on the field map step.</summary>
+    Private Shared Function Bridge(ByVal src As String) As DataBridge1
+        Dim b As New DataBridge1
+        b.NoteName = "测试票据"
+        b.Show()
+        Application.DoEvents()
+        C(b, "cmbDataBaseType").SelectedIndex = 1
+        C(b, "txtPathA").Text = src
+        Invoke(b, "DBConnection")
+        C(b, "cmbTableA").SelectedIndex = C(b, "cmbTableA").FindString("付款")
+        Invoke(b, "btnNext_Click", b, EventArgs.Empty)
+        Return b
+    End Function
+
+    Private Shared Function MapOf(ByVal b As DataBridge1) As Dictionary(Of String, String)
+        Dim m As New Dictionary(Of String, String)
+        For Each r As DataGridViewRow In C(b, "dgFieldMap").Rows
+            m(Fun.Nes(r.Cells(1).Value)) = Fun.Nes(r.Cells(0).Value)
+        Next
+        Return m
+    End Function
+
+    ' 收款人 and 金额 mapped to the source's columns of those names, 日期 left out: the saved map
+    ' and the source setting come back in a new bridge.
+    <Fact>
+    Public Sub ColumnMapIsSavedAndReadBack()
+        OpenBlankDataSet()
+        OpenBillTemplate()
+        Dim src As String = Source()
+        Using b As DataBridge1 = Bridge(src)
+            For Each r As DataGridViewRow In C(b, "dgFieldMap").Rows
+                r.Cells(0).Value = If(Fun.Nes(r.Cells(1).Value) = "金额" Or Fun.Nes(r.Cells(1).Value) = "收款人", Fun.Nes(r.Cells(1).Value), "")
+            Next
+            Assert.True(CBool(Invoke(b, "SaveFieldMap")))
+        End Using
+        Assert.Equal(2, CInt(Scalar("Select Count(*) From S_DataBridge_Mapping Where FNoteID='" & Note & "'")))
+        Assert.Equal("付款", Scalar("Select FTable From S_DataBridge Where FNoteID='" & Note & "'"))
+        Using b As New DataBridge1
+            b.Show()
+            Application.DoEvents()
+            Assert.Equal(src, C(b, "txtPathA").Text)
+            Invoke(b, "btnNext_Click", b, EventArgs.Empty)
+            Dim m = MapOf(b)
+            Assert.Equal("金额", m("金额"))
+            Assert.Equal("收款人", m("收款人"))
+            Assert.Equal("", m("日期"))
+        End Using
+    End Sub
+
+    ' Rows 1 and 2 of three selected: two bills, each with its own S_Info id, one bill manager
+    ' row and the mapped values; the third row is not imported.
+    <Fact>
+    Public Sub ImportMakesOneBillPerSelectedRow()
+        OpenBlankDataSet()
+        OpenBillTemplate()
+        Using b As DataBridge1 = Bridge(Source())
+            For Each r As DataGridViewRow In C(b, "dgFieldMap").Rows
+                r.Cells(0).Value = If(Fun.Nes(r.Cells(1).Value) = "金额" Or Fun.Nes(r.Cells(1).Value) = "收款人", Fun.Nes(r.Cells(1).Value), "")
+            Next
+            Invoke(b, "btnNext1_Click", b, EventArgs.Empty)
+            ' The rows are ticked in the data itself, with the grid let go of it first so that its
+            ' cell editor does not write its own value back.
+            C(b, "dgData").DataSource = Nothing
+            Dim data As DataTable = Field(Of DataSet)(b, "dsData").Tables(0)
+            data.Rows(0)("F_Selected") = True
+            data.Rows(1)("F_Selected") = True
+            Using ins As New DataBridgeDataInsert(CType(C(b, "dgFieldMap").DataSource, DataTable).Copy, Field(Of Object)(b, "rcADO"), b.cmData, Field(Of DataSet)(b, "dsTemplate"))
+                ins.Show()
+                Using t As New Timer With {.Interval = 200}
+                    AddHandler t.Tick, Sub()
+                                           For Each fm As Form In Application.OpenForms
+                                               If fm.GetType().Name.Contains("MessageBox") Then fm.Close() : Exit For
+                                           Next
+                                       End Sub
+                    t.Start()
+                    Invoke(ins, "btnOK_Click", ins, EventArgs.Empty)
+                End Using
+            End Using
+        End Using
+        Assert.Equal(2, CInt(Scalar("Select Count(*) From S_BillManager Where FNoteID='" & Note & "'")))
+        Assert.Equal(2, CInt(Scalar("Select Count(Distinct InfoID) From S_Data Where FNoteID='" & Note & "' And FName='收款人'")))
+        Dim names As New List(Of String)
+        For Each r As DataRow In ModCommon.SelectRecord("Select FContext From S_Data Where FNoteID='" & Note & "' And FName='收款人' Order By InfoID", ModCommon.ConnType.DATA, False).Tables(0).Rows
+            names.Add(CStr(r(0)))
+        Next
+        Assert.Equal({"张三", "李四"}, names.ToArray())
+        Assert.Equal(300.5, CDbl(Scalar("Select Sum(FIntContext) From S_Data Where FNoteID='" & Note & "' And FName='金额'")), 2)
+    End Sub
+
+End Class

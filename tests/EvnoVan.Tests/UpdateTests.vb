@@ -1,0 +1,79 @@
+Imports System.IO.Compression
+Imports System.Reflection
+Imports CommonClass
+
+Public Class UpdateTests
+
+    Private Shared Function CallPrivate(ByVal o As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Return o.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(o, args)
+    End Function
+
+    Private Shared Function FieldOf(ByVal o As Object, ByVal name As String) As Object
+        Return o.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(o)
+    End Function
+
+    Private Shared Function NewTempDir() As String
+        Dim d As String = Path.Combine(Path.GetTempPath(), "evnovan_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(d)
+        Return d
+    End Function
+
+    ' The server's update.kw, DES-encrypted with the updater's key, gives the notes, the version,
+    ' the package address, its MD5 and the SQL; afterwards the file is encrypted again.
+    <Fact>
+    Public Sub UpdaterReadsTheEncryptedUpdateFile()
+        Dim kw As String = Path.Combine(NewTempDir(), "update.kw")
+        Dim xml As String = "<AutoUpdater><UpdateTime>2026-12-01</UpdateTime><UpdateText>修正打印</UpdateText><Version>1.0.1</Version>" &
+            "<DownLoadURl>http://127.0.0.1:8000/NoteManager/Download/p.rar</DownLoadURl><md5>ABC</md5><SQL>delete from S_Log</SQL></AutoUpdater>"
+        File.WriteAllText(kw, xml)
+        Assert.True(New Encrypto().EncryptFile("pteis100", kw))
+        Using f As New AutoUpdate.AutoUpdate
+            Assert.True(CallPrivate(f, "loadInfo", kw))
+            Assert.Equal("1.0.1", FieldOf(f, "_Version"))
+            Assert.Equal("修正打印", FieldOf(f, "_updateText"))
+            Assert.Equal("http://127.0.0.1:8000/NoteManager/Download/p.rar", FieldOf(f, "_DownLoadURl"))
+            Assert.Equal("ABC", FieldOf(f, "_md5"))
+            Assert.Equal("delete from S_Log", FieldOf(f, "_sql"))
+            Assert.NotEqual(xml, File.ReadAllText(kw))
+            Assert.Equal("1.0.1", CallPrivate(f, "loadVersion", kw))
+        End Using
+    End Sub
+
+    ' A file that is not encrypted with the key (a broken download) is refused, not read.
+    <Fact>
+    Public Sub UpdaterRefusesAPlainUpdateFile()
+        Dim kw As String = Path.Combine(NewTempDir(), "update.kw")
+        File.WriteAllText(kw, "<AutoUpdater><Version>9.9.9</Version></AutoUpdater>")
+        Using f As New AutoUpdate.AutoUpdate
+            Assert.False(CallPrivate(f, "loadInfo", kw))
+        End Using
+    End Sub
+
+    ' The package's md5 in update.kw is compared with the upper-case hex digest of the download.
+    <Fact>
+    Public Sub PackageDigestIsUpperCaseHex()
+        Dim p As String = Path.Combine(NewTempDir(), "DownTemp.rar")
+        File.WriteAllText(p, "abc")
+        Assert.Equal("900150983CD24FB0D6963F7D28E17F72", AutoUpdate.AutoUpdate.GetHashByFilePath(p))
+        Assert.Equal("", AutoUpdate.AutoUpdate.GetHashByFilePath(p & ".missing"))
+    End Sub
+
+    ' winRar runs the install's bin\HaoZipC.exe: a zip package (named .rar as the server names it)
+    ' lands with its folders in the install root, which is passed with its closing "\".
+    <Fact>
+    Public Sub ArchiveToolExtractsAZipPackage()
+        Dim root As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", ".."))
+        ModCommon.MainPath = root & Path.DirectorySeparatorChar
+        Dim work As String = NewTempDir()
+        Dim pkg As String = Path.Combine(work, "DownTemp.rar")
+        Using z As ZipArchive = ZipFile.Open(pkg, ZipArchiveMode.Create)
+            Using w As New StreamWriter(z.CreateEntry("bin/new.txt").Open())
+                w.Write("新文件")
+            End Using
+        End Using
+        Dim dest As String = Path.Combine(work, "inst")
+        Assert.True(ModCommon.winRar(pkg, dest & "\"))
+        Assert.Equal("新文件", File.ReadAllText(Path.Combine(dest, "bin", "new.txt")))
+    End Sub
+
+End Class
