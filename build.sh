@@ -8,34 +8,28 @@ export MONO_IOMAP=all
 
 build() { dotnet build "$1" -c Release -nologo -clp:NoSummary -v:q; }
 
-# The parts that compile whole are built strictly.
+# Every part is built strictly: a compiler error fails the build.
 build 004_CommonClass/src/CommonClass.vbproj
 build 003_CheckInvoices/src/CheckInvoices.vbproj
 build 002_AutoUpdate/src/AutoUpdate.vbproj
 build 005_PatchInstall/src/PatchInstall.vbproj
 build stubs/HaoZipC/HaoZipC.vbproj
-
-# 001_EvnoVan does not compile whole yet: its error count is printed, the build goes on.
-set +e
-build 001_EvnoVan/src/EvnoVan.vbproj > temp.build001.log 2>&1
-n=$(grep -E ": error " temp.build001.log | sed -E 's| \[[^]]*\]$||' | sort -u | wc -l)
-echo "001_EvnoVan: $n compiler errors (not yet a failure)"
-rm -f temp.build001.log
-set -e
+build 001_EvnoVan/src/EvnoVan.vbproj
 
 # The install folder beside bin/.
 mkdir -p ini files temp
 
 # The data files the Jet stand-in (stubs/OleDb) serves: the data set DATA.db and its blank copy
 # tempdb.db, the blank template ini.db (each made anew when its SQL is newer), the workgroup file
-# System.db (only checked for) and the blank workbook ini.xls (through NPOI from bin/).
+# System.db (only checked for), the blank workbook ini.xls and the template icons
+# Notesimage.resources (blank placeholders, keys "0" to "9").
 make_db() { [ "$1" -nt "$2" ] && return; rm -f "$1.new"; sqlite3 "$1.new" < "$2"; mv "$1.new" "$1"; }
 make_db ini/DATA.db 001_EvnoVan/ini/DATA.sql
 make_db ini/tempdb.db 001_EvnoVan/ini/DATA.sql
 make_db ini/ini.db 001_EvnoVan/ini/ini.sql
 [ -f ini/System.db ] || sqlite3 ini/System.db "PRAGMA user_version = 1;"
-[ -f ini/ini.xls ] || csharp -r:bin/NPOI.dll -e 'var b = new NPOI.HSSF.UserModel.HSSFWorkbook(); b.CreateSheet("Sheet1");
-  using (var f = System.IO.File.Create("ini/ini.xls")) b.Write(f);' > /dev/null
+[ -f ini/ini.xls ] || cp 001_EvnoVan/ini/ini.xls ini/
+[ -f ini/Notesimage.resources ] || cp 001_EvnoVan/ini/Notesimage.resources ini/
 
 if [ "$1" != "--no-test" ]; then
   build tests/EvnoVan.Tests/EvnoVan.Tests.vbproj

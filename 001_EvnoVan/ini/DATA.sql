@@ -373,8 +373,8 @@ CREATE TABLE S_NoteLink (
   FGuid TEXT,
   FImage INTEGER,
   FOrderID INTEGER,
-  FParent TEXT,
-  FState TEXT,
+  FParent TEXT DEFAULT '-1',
+  FState TEXT DEFAULT '1',
   FType INTEGER
 );
 CREATE TABLE S_NoteName (
@@ -453,7 +453,7 @@ CREATE TABLE S_Summary (
   ID INTEGER PRIMARY KEY AUTOINCREMENT
 );
 CREATE TABLE S_UserNote (
-  FState TEXT,
+  FState TEXT DEFAULT '1',
   NoteID TEXT,
   UserID INTEGER
 );

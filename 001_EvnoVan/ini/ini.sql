@@ -21,7 +21,7 @@ CREATE TABLE S_Img (
   FImg BLOB
 );
 CREATE TABLE S_PartProperty (
-  FAlignType INTEGER,
+  FAlignType TEXT,
   FAllPrefix TEXT,
   FAutoID BOOLEAN,
   FBackColor INTEGER,

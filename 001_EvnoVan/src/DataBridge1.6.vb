@@ -19,7 +19,7 @@ Partial Public Class DataBridge1
                 If vNes(dt.Rows(0)("FType")) > 0 Then _BackImg = getBackImage(vNes(dt.Rows(0)("FImgID")))
             End If
             dsTemplate = New DataSet
-            dsTemplate.Tables.Add(BillSql.SelectParams("Select * From S_PartProperty Where FIsDel=0 And FNoteID=? And FType in('DropDown','Edit','Date','Currency','Split','Label','QRCode')", Templcn, Fun.NoteID))
+            dsTemplate.Tables.Add(BillSql.SelectParams("Select * From S_PartProperty Where FIsDel=0 And FNoteID=? And FType in('DropDown','Edit','Date','Currency','Split','QRCode')", Templcn, Fun.NoteID))
             Dim mds As DataSet = getdsIni(PrintFile)
             If mds IsNot Nothing AndAlso mds.Tables("OffSet") IsNot Nothing Then
                 Dim r() As DataRow = mds.Tables("OffSet").Select("FNoteID='" & Fun.NoteID.Replace("'", "''") & "'")

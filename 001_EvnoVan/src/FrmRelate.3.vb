@@ -191,7 +191,7 @@ Partial Public Class FrmRelate
                 c.LabText = Nes(r("FLabText"))
                 c.LabAlign = Nes(r("FAlignType"))
                 c.LineType = vNes(r("FLineType"))
-                c.IsBorders = IIf(border, 1, 0)
+                c.IsBorders = iNes(border)
                 ctl = c
                 If Nes(r("FType")) = "Label" Then draw = New DrawItem.DrawText(x, y, w, h) Else draw = New DrawItem.DrawPassWord(x, y, w, h)
             Case "QRCode"
@@ -232,16 +232,20 @@ Partial Public Class FrmRelate
             mdtRelate = BillSql.SelectParams("Select FInnerFieldName,FOuterFieldName From S_RelateBridge_Mapping Where FNoteID=?", oOlecon, Fun.NoteID)
             If mdtRelate Is Nothing Then Exit Sub
             For i As Integer = 0 To _frmEdit.drawDesigner.Items.Count - 1
-                Dim ctl As Object = _frmEdit.drawDesigner.Items(i).selectControls
+                Dim ctl As Control = _frmEdit.drawDesigner.Items(i).selectControls
                 Select Case _frmEdit.drawDesigner.Items(i).Name
                     Case "Date"
-                        _relate(ctl.FName, ctl.year & "-" & ctl.month & "-" & ctl.day)
+                        With CType(ctl, Dates)
+                            _relate(.FName, .year & "-" & .month & "-" & .day)
+                        End With
                     Case "DropDown"
-                        _relate(ctl.FName, ctl.lblHideShow.Text)
+                        _relate(CType(ctl, myDropDown).FName, CType(ctl, myDropDown).lblHideShow.Text)
                     Case "Edit"
-                        _relate(ctl.FName, ctl.rbMyTextBox.Text)
-                    Case "Currency", "Split"
-                        _relate(ctl.FName, CStr(ctl.gIntVal))
+                        _relate(CType(ctl, mEdits).FName, CType(ctl, mEdits).rbMyTextBox.Text)
+                    Case "Currency"
+                        _relate(CType(ctl, AcctCuy).FName, CStr(CType(ctl, AcctCuy).gIntVal))
+                    Case "Split"
+                        _relate(CType(ctl, AcctSplit).FName, CStr(CType(ctl, AcctSplit).gIntVal))
                 End Select
             Next
         Catch ex As Exception
@@ -361,15 +365,15 @@ Partial Public Class FrmRelate
                         End If
                         dType = 3
                     Case "DropDown"
-                        v = ctl.txtContext.Text
+                        v = CType(ctl, myDropDown).txtContext.Text
                     Case "Edit"
-                        v = ctl.rbMyTextBox.Text
+                        v = CType(ctl, mEdits).rbMyTextBox.Text
                         If ctl.showMode = mEdits.modes.money Or ctl.showMode = mEdits.modes.num Then dType = 1 : n = Val(v)
                     Case "Label", "PassWord"
                         v = ctl.LabText
                         show = 1
                     Case "Check"
-                        v = IIf(ctl.signStyle, "1", "0")
+                        v = IIf(CType(ctl, myCheck).signStyle, "1", "0")
                     Case "Currency", "Split"
                         v = ctl.CuyValue.ToString
                         n = ctl.gIntVal
@@ -522,11 +526,7 @@ Partial Public Class FrmRelate
                 Dim ctl As Control = drawDesigner.Items(i).selectControls
                 If ctl Is Nothing OrElse ctl.Width <= 0 OrElse ctl.Height <= 0 Then Continue For
                 If Not CBool(CObj(ctl).IsPrint) Then Continue For
-                Using bmp As New Bitmap(ctl.Width, ctl.Height)
-                    ctl.DrawToBitmap(bmp, New Rectangle(0, 0, ctl.Width, ctl.Height))
-                    bmp.MakeTransparent(ctl.BackColor)
-                    g.DrawImage(bmp, ctl.Left - xx, ctl.Top - yy)
-                End Using
+                DrawField(g, ctl, ctl.Left - xx, ctl.Top - yy)
             Next
             BillDraw.PaintShapes(g, _drawDt, xx, yy, True)
             If CheckSoftDog() = False Then
@@ -537,6 +537,30 @@ Partial Public Class FrmRelate
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "45003", "生成打印/预览页面出错。", "")
         End Try
+    End Sub
+    ''' <summary>
+    ''' 一个字段画在 (x, y)：金额格子按控件自己的画法，其余画出它显示的文字（各标签）和图片。
+    ''' </summary>
+    Private Sub DrawField(ByVal g As Graphics, ByVal c As Control, ByVal x As Integer, ByVal y As Integer)
+        If TypeOf c Is AcctCuy OrElse TypeOf c Is AcctSplit Then
+            Using bmp As New Bitmap(c.Width, c.Height)
+                c.DrawToBitmap(bmp, New Rectangle(0, 0, c.Width, c.Height))
+                bmp.MakeTransparent(c.BackColor)
+                g.DrawImage(bmp, x, y)
+            End Using
+            Exit Sub
+        End If
+        If c.BackgroundImage IsNot Nothing Then g.DrawImage(c.BackgroundImage, New Rectangle(x, y, c.Width, c.Height))
+        If TypeOf c Is Label AndAlso c.Text <> "" Then
+            Dim a As ContentAlignment = CType(c, Label).TextAlign
+            Dim sf As New StringFormat With {.LineAlignment = StringAlignment.Center}
+            If a = ContentAlignment.TopCenter Or a = ContentAlignment.MiddleCenter Or a = ContentAlignment.BottomCenter Then sf.Alignment = StringAlignment.Center
+            If a = ContentAlignment.TopRight Or a = ContentAlignment.MiddleRight Or a = ContentAlignment.BottomRight Then sf.Alignment = StringAlignment.Far
+            g.DrawString(c.Text, c.Font, New SolidBrush(c.ForeColor), New RectangleF(x, y, c.Width, c.Height), sf)
+        End If
+        For Each ch As Control In c.Controls
+            If ch.Visible Then DrawField(g, ch, x + ch.Left, y + ch.Top)
+        Next
     End Sub
 #End Region
 

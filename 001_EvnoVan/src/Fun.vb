@@ -589,8 +589,24 @@ Public Module Fun
 #End Region
 
 #Region "模板链接 S_NoteLink"
+    ''' <summary>
+    ''' The types and templates the user may use, as frmSelectBill shows them: a user limited by
+    ''' S_UserNote gets his own, the others all; in both only the enabled ones (FState not "0").
+    ''' </summary>
     Public Function dsLinkIni() As DataSet
-        Return SelectRecord("Select * From S_NoteLink Order By FOrderID", ConnType.DATA, True)
+        Try
+            Dim ds As New DataSet
+            If CheckUserNote() Then
+                ds.Tables.Add(QueryTable("Select L.FCaption,L.FFileName,L.FGuid,L.FImage,L.FOrderID,L.FParent,U.FState,L.FType From S_NoteLink L,S_UserNote U Where L.FGuid=U.NoteID And U.UserID=? And U.FState<>'0' Order By L.FOrderID", ConnType.DATA, mUserID))
+            Else
+                ds.Tables.Add(QueryTable("Select * From S_NoteLink Where FState<>'0' Order By FOrderID", ConnType.DATA))
+            End If
+            Return ds
+        Catch ex As Exception
+            WriteErrorLogs(ex.ToString)
+            MsgShow(ex, "43010", "读取模板列表出错。")
+            Return Nothing
+        End Try
     End Function
 
     ''' <summary>File of a template by its FGuid, with the "MainPath\" prefix resolved.</summary>

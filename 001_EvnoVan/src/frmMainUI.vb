@@ -26,7 +26,7 @@ Public Class frmMainUI
     ''' Button order follows this list. The last three names must stay at the end: the separator
     ''' is placed at index Length - 3, and these three names are shifted below it.
     ''' </summary>
-    Private strFunction As String = "NotePrint:NoteManager:CashierManager:BaseData:DataBridge:System:OnLineApp:NoteDowload"
+    Private strFunction As String = "NotePrint:NoteQuery:NoteManager:CashierManager:BaseData:DataBridge:System:OnLineApp:NoteDowload"
 #End Region
 #Region "事件定义"
     Public Event NotePrint(ByVal NotePath As String, ByVal NoteName As String)
@@ -91,9 +91,10 @@ Public Class frmMainUI
             Dim frmMN As frmMain = MdiParent
             frmMN.ChangeMenu(ChangeMenuKey.MainUI)
             ' Activated fires each time the form regains focus. The flag makes the start-up
-            ' template open only on the first activation, after Load has built the controls.
+            ' template open only on the first activation. Under Mono that one comes from
+            ' CreateHandle, before Load has read dsLink, so StartDoc is posted to run after Load.
             If blnStart Then
-                StartDoc()
+                BeginInvoke(New MethodInvoker(AddressOf StartDoc))
                 blnStart = False
             End If
         Catch ex As Exception
@@ -482,9 +483,9 @@ Public Class frmMainUI
             btnSpace = MiddleLeft.Top + MiddleLeft.Height
             For i = 0 To FunctionName.Length - 1
                 imgBtn = New PictureBox
-                ' With eight names, index 5 ("System") gets the separator at btnSpace + 5*44.
-                ' Buttons from index 5 on sit BtnSplit.Height lower, e.g. index 6 at btnSpace
-                ' + 264 + BtnSplit.Height.
+                ' With nine names, index 6 ("System") gets the separator at btnSpace + 6*44.
+                ' Buttons from index 6 on sit BtnSplit.Height lower, e.g. index 7 at btnSpace
+                ' + 308 + BtnSplit.Height.
                 If i = FunctionName.Length - 3 Then
                     BtnSplit.Name = "BtnSplit"
                     BtnSplit.Location = New Point(0, btnSpace + i * 44) : ReDrawImage(BtnSplit, "")

@@ -9,4 +9,15 @@ Public Class RichMenuItem
         MyBase.New()
     End Sub
 
+    ''' <summary>
+    ''' A form whose maximized MDI child is shown merges its menu from clones of the items, and a
+    ''' clone raises Click as sender itself: it stays a RichMenuItem and keeps the Name.
+    ''' </summary>
+    Public Overrides Function CloneMenu() As System.Windows.Forms.MenuItem
+        Dim m As New RichMenuItem
+        m.CloneMenu(Me)
+        m.Name = Me.Name
+        Return m
+    End Function
+
 End Class

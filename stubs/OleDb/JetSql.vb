@@ -7,6 +7,7 @@
 '   a quoted VB date text ('2024/1/5 9:30:00', '01/05/2024') -> the ISO text the data holds.
 ' Functions: IsNull(x), iif(c,a,b) (Jet: text that is not a number counts as true, Null as
 ' false, and all three arguments are evaluated), Year, Month, UCase, Format(v, fmt).
+' Results name a column that two tables of a join give as Jet does: "alias.column".
 Imports System.Globalization
 Imports System.Text
 Imports System.Text.RegularExpressions

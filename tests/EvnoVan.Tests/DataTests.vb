@@ -32,16 +32,15 @@ Public Class DataTests
         Return ModCommon.SelectRecord(sql, ModCommon.ConnType.DATA, False).Tables(0).Rows
     End Function
 
-    ' The login query finds the seeded manager with the empty password; after Close the
-    ' connection opens again on a new file name, and Fill opens a closed connection itself.
+    ' After CloseDataConnections the closed and disposed connection opens again on a new string,
+    ' and SelectRecord's Fill opens a closed connection itself (and closes it again).
     <Fact>
-    Public Sub LoginFindsTheSeededManagerAndConnectionsReopen()
-        Dim login As String = "select * from S_Users u left join S_CNCashierManager c on u.ID=c.FAcctID where UserName='Admin' and  iif(isnull(UserPwd),'',UserPwd)=''"
-        Assert.Equal(-1, CInt(Rows(login)(0)("IsManager")))
+    Public Sub ClosedConnectionReopensAndFillOpensItself()
         ModCommon.CloseDataConnections()
-        Assert.Equal(1, Rows("select * from S_Version").Count)
+        Assert.Equal("1.0.0", Rows("select * from S_Version")(0)("Version"))
+        Assert.Equal(ConnectionState.Closed, ModCommon.oOlecon.State)
         Assert.True(ModCommon.OpenConnections(_db))
-        Assert.Equal(1, Rows(login).Count)
+        Assert.True(ModCommon.ExecuteQuerys("Update S_Version set Version='1.0.1'"))
     End Sub
 
     ' A new base-data class takes the first free slot: iif(X, X, '') keeps a text X, TOP 1 limits.

@@ -314,7 +314,7 @@ Namespace NControls
                 designer1.ActiveTool = New ToolSelector
                 designer1.ChangeFlage = False
                 _ImgChanged = False
-                ShowPage()
+                designer1_ShowProperity(Nothing)
                 designer1.Refresh()
             Catch ex As Exception
                 WriteErrorLogs(ex.ToString)
