@@ -819,21 +819,21 @@ Partial Public Class frmMain
             '目的是将运行的自动更新程序结束
             If _AutoUpdate = False Then
                 ' Ends every running autoupdate, checkexpress and checkinvoices process.
-                ' ProcessName has no ".exe" and is compared in lower case.
+                ' The program name (ProgramName) has no ".exe" and is compared in lower case.
                 Dim procs() As Process = System.Diagnostics.Process.GetProcesses()
                 Dim CexPress As Boolean = False 'CheckExpress.exe程序，记录是否存在
                 Dim CInvoices As Boolean = False 'CheckInvoices.exe程序，记录是否存在
                 Dim AUpdate As Boolean = False 'aUpdate.exe 是否存在
                 For Each proc As Process In procs
-                    If proc.ProcessName.ToLower = "autoupdate" Then
+                    If ProgramName(proc).ToLower = "autoupdate" Then
                         proc.Kill()
                         AUpdate = True
                     End If
-                    If proc.ProcessName.ToLower = "checkexpress" Then
+                    If ProgramName(proc).ToLower = "checkexpress" Then
                         proc.Kill()
                         CexPress = True
                     End If
-                    If proc.ProcessName.ToLower = "checkinvoices" Then
+                    If ProgramName(proc).ToLower = "checkinvoices" Then
                         proc.Kill()
                         CInvoices = True
                     End If

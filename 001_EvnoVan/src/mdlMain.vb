@@ -330,7 +330,7 @@ Error1:
         Try
             '检查程序是否重复运行
             Dim current As Process = Process.GetCurrentProcess
-            Dim processes() As Process = Process.GetProcessesByName(current.ProcessName())
+            Dim processes() As Process = ModCommon.GetProcessesByName(current.ProcessName())
             Dim p As Process
             For Each p In processes
                 If p.Id <> current.Id AndAlso System.Reflection.Assembly.GetExecutingAssembly.Location.Replace("/", "\") = Application.ExecutablePath.Replace("/", "\") Then
@@ -358,6 +358,8 @@ Error1:
         ICalcExpression
         Lenders
     End Enum
+    ' A program is started by the system's own path form: under Mono one started by a "\" path
+    ' takes it for a relative path and cannot tell its own place (ExecutablePath) or find its files.
     Private ProcessPath As String = ""
     Public Sub CallOnLineApp(ByVal eType As AppTypes)
         Dim ps() As Process
@@ -371,9 +373,9 @@ Error1:
                         MessageBox.Show("AutoUpdate.exe文件不存在！", "升级出错", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Exit Sub
                     End If
-                    ps = Process.GetProcessesByName("AutoUpdate")
+                    ps = ModCommon.GetProcessesByName("AutoUpdate")
                     If ps.Length = 0 Then
-                        Process.Start(ProcessPath)
+                        Process.Start(ProcessPath.Replace("\", IO.Path.DirectorySeparatorChar))
                     Else
                         SetForegroundWindow(ps(0).MainWindowHandle)
                     End If
@@ -384,9 +386,9 @@ Error1:
                         MessageBox.Show("CheckExpress.exe文件不存在！", "快递查询出错", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Exit Sub
                     End If
-                    ps = Process.GetProcessesByName("CheckExpress")
+                    ps = ModCommon.GetProcessesByName("CheckExpress")
                     If ps.Length = 0 Then
-                        Process.Start(ProcessPath)
+                        Process.Start(ProcessPath.Replace("\", IO.Path.DirectorySeparatorChar))
                     Else
                         SetForegroundWindow(ps(0).MainWindowHandle)
                     End If
@@ -397,9 +399,9 @@ Error1:
                         MessageBox.Show("CheckInvoices.exe文件不存在！", "发票查询出错", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Exit Sub
                     End If
-                    ps = Process.GetProcessesByName("CheckInvoices")
+                    ps = ModCommon.GetProcessesByName("CheckInvoices")
                     If ps.Length = 0 Then
-                        Process.Start(ProcessPath)
+                        Process.Start(ProcessPath.Replace("\", IO.Path.DirectorySeparatorChar))
                     Else
                         SetForegroundWindow(ps(0).MainWindowHandle)
                     End If

@@ -59,7 +59,7 @@ Public Class AutoUpdate
             _ProcessName = _ProcessName.ToLower
         End If
 
-        Dim MysProcess() As Process = Process.GetProcessesByName(_ProcessName)
+        Dim MysProcess() As Process = CommonClass.ModCommon.GetProcessesByName(_ProcessName)
         For Each _p As Process In MysProcess
             '过滤掉自己
 
@@ -337,7 +337,7 @@ Public Class AutoUpdate
                 '在回答之后取进程列表：提问期间退出的进程读取名称时会出错
                 Dim processList As Process() = Process.GetProcesses()
                 For Each p As System.Diagnostics.Process In processList
-                    If p.ProcessName.ToLower = "evnovan" Then
+                    If CommonClass.ModCommon.ProgramName(p).ToLower = "evnovan" Then
                         _AutoUpdate = True
                         p.Kill()
                         setKill(p)

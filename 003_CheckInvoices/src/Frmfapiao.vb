@@ -26,7 +26,7 @@ Public Class Frmfapiao
 		Else
 			_ProcessName = _ProcessName.ToLower()
 		End If
-		Dim pTmpProcess As Process() = Process.GetProcessesByName(_ProcessName)
+		Dim pTmpProcess As Process() = CommonClass.ModCommon.GetProcessesByName(_ProcessName)
 		For Each pTmp As Process In pTmpProcess
 			' Skip this process, so only another copy with the same name counts.
 			If pTmp.Id <> pProc.Id Then

@@ -128,6 +128,34 @@ Public Module ModCommon
         MessageBox.Show("您没有使用此功能的权限。", msgTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Sub
 
+    ''' <summary>
+    ''' A process's program name without ".exe", as Process.ProcessName gives it. Mono names every
+    ''' other managed program after the runtime ("mono-sgen"): there it is the first .exe on the
+    ''' process's command line.
+    ''' </summary>
+    Public Function ProgramName(ByVal p As Process) As String
+        Dim n As String = p.ProcessName
+        Dim cmd As String = "/proc/" & p.Id & "/cmdline"
+        If n.StartsWith("mono") AndAlso File.Exists(cmd) Then
+            For Each a As String In ReadAllText(cmd).Split(ChrW(0))
+                If a.EndsWith(".exe", StringComparison.OrdinalIgnoreCase) Then Return Path.GetFileNameWithoutExtension(a.Replace("\", "/"))
+            Next
+        End If
+        Return n
+    End Function
+
+    ''' <summary>The running copies of a program by its ProgramName (any case), as Process.GetProcessesByName.</summary>
+    Public Function GetProcessesByName(ByVal name As String) As Process()
+        Dim found As New List(Of Process)
+        For Each p As Process In Process.GetProcesses()
+            Try
+                If String.Compare(ProgramName(p), name, True) = 0 Then found.Add(p)
+            Catch ex As Exception
+            End Try
+        Next
+        Return found.ToArray
+    End Function
+
     '*******************************************************************
     '程序名称：读取Main图标
     '程序说明：

@@ -48,6 +48,39 @@ Public Class StartTests
         Assert.Equal(1, Fun.sNes(True))
     End Sub
 
+    ' The main window's menu commands go by the clicked item's Name. A maximized home screen
+    ' shows a menu merged from clones of the items: a clone's click must still carry the Name.
+    <Fact>
+    Public Sub MergedMenuItemCarriesItsCommandName()
+        Dim items As New MenuItemArray
+        Dim clicked As Object = Nothing
+        AddHandler items.Click, Sub(s, e) clicked = s
+        items.Add("Logs", "上机日志(&L)")
+        items("Logs").CloneMenu().PerformClick()
+        Assert.Equal("Logs", CType(clicked, RichMenuItem).Name)
+    End Sub
+
+    ' The bill-printing screen lists the enabled templates (a new link is enabled, the
+    ' enable-templates dialog stores "0" to disable); a user given his own templates
+    ' (S_UserNote) sees only those.
+    <Fact>
+    Public Sub TemplateListHoldsEnabledAndAssignedTemplates()
+        Assert.True(ModCommon.OpenConnections(SeededDataCopy(), ModCommon.ConnType.DATA))
+        ModCommon.ExecuteQuerys("insert into S_NoteLink(FGuid,FCaption,FType,FOrderID,FImage) values ('a','A',-1,0,1),('b','B',-1,1,1),('c','C',-1,2,1)")
+        ModCommon.ExecuteQuerys("update S_NoteLink set FState='0' where FGuid='b'")
+        Fun.mUserID = 7
+        Dim guids = Function()
+                        Dim l As New List(Of String)
+                        For Each r As DataRow In Fun.dsLinkIni().Tables(0).Rows
+                            l.Add(Fun.Nes(r("FGuid")))
+                        Next
+                        Return String.Join(",", l)
+                    End Function
+        Assert.Equal("a,c", guids())
+        ModCommon.ExecuteQuerys("insert into S_UserNote(UserID,NoteID) values (7,'c')")
+        Assert.Equal("c", guids())
+    End Sub
+
     <Fact>
     Public Sub CentimetresAndPixelsAt96Dpi()
         Assert.Equal(96.0, Fun.CM_Pixel(2.54, 96), 6)
