@@ -17,7 +17,7 @@ build stubs/HaoZipC/HaoZipC.vbproj
 build 001_EvnoVan/src/EvnoVan.vbproj
 
 # The install folder beside bin/.
-mkdir -p ini files temp
+mkdir -p ini files/常用票据 temp
 
 # The data files the Jet stand-in (stubs/OleDb) serves: the data set DATA.db and its blank copy
 # tempdb.db, the blank template ini.db (each made anew when its SQL is newer), the workgroup file

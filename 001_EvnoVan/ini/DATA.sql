@@ -318,7 +318,7 @@ CREATE TABLE S_Data (
   FContext TEXT,
   FGuid TEXT,
   FIntContext DOUBLE,
-  FIsShow INTEGER,
+  FIsShow INTEGER DEFAULT 0,
   FName TEXT,
   FNoteID TEXT,
   InfoID INTEGER,

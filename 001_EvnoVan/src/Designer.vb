@@ -129,6 +129,9 @@ Namespace NControls
             it.ctrlMove(c)
             it.ControlProperty(c)
             HookMouse(c)
+            ' Dates 在鼠标经过时把自己设为不可用，好让鼠标落到设计面上；Mono 下不可用的控件收不到
+            ' 鼠标，所以保持可用，由 HookMouse 把鼠标交给设计面。
+            AddHandler c.EnabledChanged, Sub() c.Enabled = True
         End Sub
 
         Private Sub HookMouse(ByVal c As System.Windows.Forms.Control)

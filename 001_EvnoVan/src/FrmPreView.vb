@@ -115,6 +115,9 @@ Public Class FrmPreView
             With PrintPreviewControl1
                 .Document = _PreViewDoc
                 If .Document Is Nothing Then Exit Sub
+                ' Mono's preview keeps its page controller on the document: a document shown in an
+                ' earlier preview would draw into that one and leave this preview blank.
+                .Document.PrintController = Nothing
                 Dim dr() As DataRow
                 If IsPrintReport = False Then
                     dr = PrintSet_dr(mNoteID)

@@ -10,7 +10,31 @@ Public Class FrmSameBillInfo
     Const NewBill As String = "已开单"
 
 
+    ''' <summary>
+    ''' The grid makes its columns anew when the form is shown (Mono), so the column titles and
+    ''' hidden columns are set here, after loadInfo has filled it.
+    ''' </summary>
     Private Sub FrmSameBillInfo_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Try
+            If dgvInfo.Columns.Count >= 6 Then
+                dgvInfo.Columns("d.InfoID").HeaderText = "分录页码"
+                dgvInfo.Columns("FWhoNewBill").HeaderText = "制单人"
+                dgvInfo.Columns("FWho").HeaderText = "领用人"
+                dgvInfo.Columns("FNoteNum").HeaderText = "票据号码"
+                dgvInfo.Columns("BillState").HeaderText = "票据状态"
+                dgvInfo.Columns("Dates").HeaderText = "开单日期"
+
+                ' Only the property columns stay visible.
+                dgvInfo.Columns("d.InfoID").Visible = False
+                dgvInfo.Columns("FWhoNewBill").Visible = False
+                dgvInfo.Columns("FWho").Visible = False
+                dgvInfo.Columns("FNoteNum").Visible = False
+                dgvInfo.Columns("BillState").Visible = False
+                dgvInfo.Columns("Dates").Visible = False
+            End If
+        Catch ex As Exception
+            ModCommon.WriteErrorLogs(ex.ToString)
+        End Try
     End Sub
 
     ''' <summary>
@@ -76,27 +100,6 @@ Public Class FrmSameBillInfo
             Cursor = Cursors.Default
             dgvInfo.DataSource = dtinfo
 
-            If dtinfo IsNot Nothing Then
-                ' With no bills merged the table has no columns, so the six fixed columns are only
-                ' touched when something was found.
-                If dtinfo.Columns.Count >= 6 Then
-                    dgvInfo.Columns("d.InfoID").HeaderText = "分录页码"
-                    dgvInfo.Columns("FWhoNewBill").HeaderText = "制单人"
-                    dgvInfo.Columns("FWho").HeaderText = "领用人"
-                    dgvInfo.Columns("FNoteNum").HeaderText = "票据号码"
-                    dgvInfo.Columns("BillState").HeaderText = "票据状态"
-                    dgvInfo.Columns("Dates").HeaderText = "开单日期"
-
-                    ' Only the property columns stay visible.
-                    dgvInfo.Columns("d.InfoID").Visible = False
-                    dgvInfo.Columns("FWhoNewBill").Visible = False
-                    dgvInfo.Columns("FWho").Visible = False
-                    dgvInfo.Columns("FNoteNum").Visible = False
-                    dgvInfo.Columns("BillState").Visible = False
-                    dgvInfo.Columns("Dates").Visible = False
-
-                End If
-            End If
         Catch ex As Exception
             ModCommon.WriteErrorLogs(ex.ToString)
             Me.Cursor = Cursors.Default

@@ -89,6 +89,7 @@ Public Class FrmSearchBill
             If sState = "未使用" Then sState = ""
             Dim frm As New FrmEdit(CInt(vNes(r.Cells("InfoID").Value)), sNoteID, True, Nes(r.Cells("票据名称").Value), Nes(r.Cells("票据号码").Value), Nothing, e.RowIndex, "", sState)
             frm.getFrmSearch = Me
+            frm.FBorderStyle = True
             frm.plShowManager.Visible = True
             frm.FilePath = sPath
             frm.ShowDialog()

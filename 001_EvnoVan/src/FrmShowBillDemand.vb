@@ -433,7 +433,7 @@ Public Class FrmShowBillDemand
                 If vNes(dr("FIntContext")) = 0 Then
                     tmpRow(colName) = Nes(dr("FContext"))
                 Else
-                    tmpRow(colName) = vNes(dr("FIntContext")).ToString("#,##0.00")
+                    tmpRow(colName) = CDbl(vNes(dr("FIntContext"))).ToString("#,##0.00")
                 End If
                 ' Only states 0, 1 and 2 have labels. Any other value leaves the state column
                 ' empty.

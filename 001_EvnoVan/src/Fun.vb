@@ -391,7 +391,7 @@ Public Module Fun
                 If ctl Is Nothing Then Continue For
                 If Nes(ctl.GID) = mGuid Then
                     found = True
-                    If _designer.Items(i).Name = "Currency" Then money = vNes(ctl.CuyValue) Else money = vNes(rNum(ctl.context))
+                    If _designer.Items(i).Name = "Currency" Then money = vNes(ctl.gIntVal) Else money = vNes(rNum(ctl.context))
                 ElseIf Nes(ctl.GID) = dGuid Then
                     If IsDate(ctl.year & "-" & ctl.month & "-" & ctl.day) Then billDate = CDate(ctl.year & "-" & ctl.month & "-" & ctl.day)
                 End If
@@ -656,7 +656,8 @@ Public Module Fun
         Try
             Dim parent As String = "-1"
             Dim dt As DataTable = QueryTable("Select FGuid From S_NoteLink Where FType=0 And FCaption=?", ConnType.DATA, "常用票据")
-            If dt.Rows.Count > 0 Then parent = Nes(dt.Rows(0)(0))
+            ' 还没有"常用票据"类型时先建它(如同下载模板时建"新下载模板")，新模板才列在主界面上。
+            If dt.Rows.Count > 0 Then parent = Nes(dt.Rows(0)(0)) Else parent = frmBills.AddType("常用票据", "-1")
             dt = QueryTable("Select Max(FOrderID) From S_NoteLink Where FParent=?", ConnType.DATA, parent)
             Dim order As Integer = If(dt.Rows.Count > 0, CInt(vNes(dt.Rows(0)(0))) + 1, 0)
             Return Execute("Insert Into S_NoteLink(FGuid,FFileName,FCaption,FParent,FType,FOrderID,FImage) Values (?,?,?,?,-1,?,?)", ConnType.DATA, _

@@ -206,7 +206,8 @@ Public Class SystemConfig
                 ' Each entry is "name,guid". The guid finds the file row, and the first four
                 ' characters of the name are dropped, e.g. "abcdTax,g1" gives "Tax".
                 NameList = mdName.Split(","c)
-                _lk = Fun.dsLinkIni.Tables(0)
+                ' 引出对话框列出全部模板(含停用的)，所以在全部链接里找，不只在启用的里找。
+                _lk = CommonClass.ModCommon.SelectRecord("select * from S_NoteLink", CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
                 ' If no row matches, indexing the empty result throws. The outer handler then
                 ' stops the loop, and files already copied stay in place.
                 _r = _lk.Select("FGuid=" & Chr(39) & NameList(1) & Chr(39))(0)

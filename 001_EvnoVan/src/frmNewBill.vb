@@ -27,7 +27,7 @@ Public Class frmNewBill
             AllImage.ImageSize = New System.Drawing.Size(50, 50)
             lstIcon.LargeImageList = AllImage
 
-            Dim path As String = MainPath & "ini\notesimage.resources"
+            Dim path As String = MainPath & "ini\Notesimage.resources"
             If Not System.IO.File.Exists(path) Then
                 MessageBox.Show("图标文件不存在！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ' Leaving here keeps the icon list empty and picbox without an image, while aIndex

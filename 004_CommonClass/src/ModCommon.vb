@@ -131,17 +131,21 @@ Public Module ModCommon
     ''' <summary>
     ''' A process's program name without ".exe", as Process.ProcessName gives it. Mono names every
     ''' other managed program after the runtime ("mono-sgen"): there it is the first .exe on the
-    ''' process's command line.
+    ''' process's command line. A process that ends while it is looked at gives "".
     ''' </summary>
     Public Function ProgramName(ByVal p As Process) As String
-        Dim n As String = p.ProcessName
-        Dim cmd As String = "/proc/" & p.Id & "/cmdline"
-        If n.StartsWith("mono") AndAlso File.Exists(cmd) Then
-            For Each a As String In ReadAllText(cmd).Split(ChrW(0))
-                If a.EndsWith(".exe", StringComparison.OrdinalIgnoreCase) Then Return Path.GetFileNameWithoutExtension(a.Replace("\", "/"))
-            Next
-        End If
-        Return n
+        Try
+            Dim n As String = p.ProcessName
+            Dim cmd As String = "/proc/" & p.Id & "/cmdline"
+            If n.StartsWith("mono") AndAlso File.Exists(cmd) Then
+                For Each a As String In ReadAllText(cmd).Split(ChrW(0))
+                    If a.EndsWith(".exe", StringComparison.OrdinalIgnoreCase) Then Return Path.GetFileNameWithoutExtension(a.Replace("\", "/"))
+                Next
+            End If
+            Return n
+        Catch ex As Exception When TypeOf ex Is InvalidOperationException OrElse TypeOf ex Is IOException
+            Return ""
+        End Try
     End Function
 
     ''' <summary>The running copies of a program by its ProgramName (any case), as Process.GetProcessesByName.</summary>

@@ -113,8 +113,8 @@ Public Class BillEntryTests
         End Using
     End Sub
 
-    ' The repeat rule (FrmRepeatBill's S_Repeat row): the same amount inside the date window is a
-    ' repeat; outside the window, or with no rule, it is not.
+    ' The repeat rule (FrmRepeatBill's S_Repeat row, whose amount field is an amount grid): the same
+    ' amount inside the date window is a repeat; outside the window, or with no rule, it is not.
     <Fact>
     Public Sub SecondIdenticalBillIsARepeatOnlyInsideTheRule()
         OpenBlankDataSet()
@@ -125,7 +125,7 @@ Public Class BillEntryTests
             Assert.True(e.saveClick(False))
             Dim rd As String = "", rm As String = ""
             Assert.False(Fun.RepeatBill(rd, rm, e.drawDesigner, Note))
-            Sql("Insert Into S_Repeat(FBegDate,FEndDate,FMoney,FNoteID,FDateGuid,FMoneyGuid) Values ('2026-03-01','2026-03-31',100,'" & Note & "','日期-g','大写-g')")
+            Sql("Insert Into S_Repeat(FBegDate,FEndDate,FMoney,FNoteID,FDateGuid,FMoneyGuid) Values ('2026-03-01','2026-03-31',100,'" & Note & "','日期-g','金额-g')")
             Assert.True(Fun.RepeatBill(rd, rm, e.drawDesigner, Note))
             Assert.Equal("2026-03-05", rd)
             Ctl(Of Dates)(e, "日期").month = 4

@@ -128,4 +128,17 @@ Public Class BillLookupTests
         Assert.Equal({printed, 0, 2}, (From id In b Select CInt(Scalar("Select BillState from S_BillManager where InfoID=" & id))).ToArray)
     End Sub
 
+    ' The cross-template lookup's row for a bill with an amount: the amount shows grouped with two
+    ' decimals under the join's d.InfoID (a non-zero amount used to throw and leave the list empty).
+    <Fact>
+    Public Sub CrossTemplateRowShowsTheAmount()
+        Dim b() As Integer = ThreeBills()
+        Sql("Insert into S_Data(InfoID,FNoteID,FGuid,DataType,FName,FContext,TypeName,FIsShow,FIntContext) values (" & b(0) & ",'" & Note & "','金额-g',1,'金额','123456','Currency',0,1234.56)")
+        Dim t As DataTable = ModCommon.SelectRecord("select * from (S_Data d left join S_BillManager b on b.InfoID=d.InfoID) left join S_NoteName n on d.FNoteID=n.FNoteID where FIsShow=0 And d.FNoteID='" & Note & "' And FGuid='金额-g'").Tables(0)
+        Using f As New FrmShowBillDemand(Nothing)
+            Dim r As DataRow = f.ProcedureData(t).Rows(0)
+            Assert.Equal({CStr(b(0)), "1,234.56", "已开单"}, {CStr(r("d.InfoID")), CStr(r("金额")), CStr(r("BillState"))})
+        End Using
+    End Sub
+
 End Class

@@ -117,7 +117,8 @@ Public Class DataBridgeTests
             End Using
         End Using
         Assert.Equal(2, CInt(Scalar("Select Count(*) From S_BillManager Where FNoteID='" & Note & "'")))
-        Assert.Equal(2, CInt(Scalar("Select Count(Distinct InfoID) From S_Data Where FNoteID='" & Note & "' And FName='收款人'")))
+        ' The bill lookup (frmDemand) lists only fields with FIsShow=0.
+        Assert.Equal(2, CInt(Scalar("Select Count(Distinct InfoID) From S_Data Where FNoteID='" & Note & "' And FName='收款人' And FIsShow=0")))
         Dim names As New List(Of String)
         For Each r As DataRow In ModCommon.SelectRecord("Select FContext From S_Data Where FNoteID='" & Note & "' And FName='收款人' Order By InfoID", ModCommon.ConnType.DATA, False).Tables(0).Rows
             names.Add(CStr(r(0)))

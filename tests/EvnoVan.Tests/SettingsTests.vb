@@ -25,6 +25,19 @@ Public Class SettingsTests
         Assert.False(EvnoVan.frmBills.DeleteType(t))
     End Sub
 
+    ' A new template on a data set without types is linked under a "常用票据" type made for it,
+    ' a root type the home screen's type tree lists; the next one joins the same type.
+    <Fact>
+    Public Sub NewTemplateIsListedUnderCommonType()
+        NewDataSet()
+        Assert.True(EvnoVan.Fun.WriteLinkIni("g1", "甲", 1))
+        Assert.True(EvnoVan.Fun.WriteLinkIni("g2", "乙", 1))
+        Dim dt As DataTable = EvnoVan.Fun.dsLinkIni().Tables(0)
+        Dim types() As DataRow = dt.Select("FType=0 And FParent='-1'")
+        Assert.Equal("常用票据", Assert.Single(types)("FCaption"))
+        Assert.Equal(2, dt.Select("FType=-1 And FParent='" & CStr(types(0)("FGuid")) & "'").Length)
+    End Sub
+
     ' The start function chosen in frmStartUp is the home-screen button LoadStatus selects.
     <Fact>
     Public Sub StartFunctionIsReadBackByLoadStatus()

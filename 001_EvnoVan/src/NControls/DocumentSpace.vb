@@ -180,6 +180,8 @@ Namespace NControls
 
         Private Sub designer1_ShowProperity(ByVal item As DrawItemBase) Handles designer1.ShowProperity
             If item Is Nothing Then ShowPage() Else pgProperty.SelectedObject = item
+            ' 同一对象移动或改大小后，属性面板要重读位置(Mono 下重设同一对象不会刷新)
+            pgProperty.Refresh()
             Dim multi As Boolean = designer1.Items.SelectionCount > 1
             For Each b As ToolStripItem In tsCommand.Items
                 If "Align".Equals(b.Tag) Then b.Enabled = multi
