@@ -19,7 +19,7 @@ Partial Public Class DataBridge1
                 If vNes(dt.Rows(0)("FType")) > 0 Then _BackImg = getBackImage(vNes(dt.Rows(0)("FImgID")))
             End If
             dsTemplate = New DataSet
-            dsTemplate.Tables.Add(BillSql.SelectParams("Select * From S_PartProperty Where FIsDel=0 And FNoteID=? And FType in('DropDown','Edit','Date','Currency','Split','QRCode')", Templcn, Fun.NoteID))
+            dsTemplate.Tables.Add(SelectParams("Select * From S_PartProperty Where FIsDel=0 And FNoteID=? And FType in('DropDown','Edit','Date','Currency','Split','QRCode')", ConnType.Template, False, Fun.NoteID))
             Dim mds As DataSet = getdsIni(PrintFile)
             If mds IsNot Nothing AndAlso mds.Tables("OffSet") IsNot Nothing Then
                 Dim r() As DataRow = mds.Tables("OffSet").Select("FNoteID='" & Fun.NoteID.Replace("'", "''") & "'")
@@ -305,7 +305,7 @@ Partial Public Class DataBridge1
             dgFieldMap.Columns(1).SortMode = DataGridViewColumnSortMode.NotSortable
             dgFieldMap.Columns(2).Visible = False
         End If
-        Dim map As DataTable = BillSql.SelectParams("Select FInnerFieldName,FOuterFieldName From S_DataBridge_Mapping Where FNoteID=?", oOlecon, Fun.NoteID)
+        Dim map As DataTable = SelectParams("Select FInnerFieldName,FOuterFieldName From S_DataBridge_Mapping Where FNoteID=?", ConnType.DATA, False, Fun.NoteID)
         For i As Integer = 0 To dgFieldMap.RowCount - 1
             Dim inner As String = Nes(ddt.Rows(i)("源表字段"))
             Dim outer As String = ""
@@ -331,16 +331,16 @@ Partial Public Class DataBridge1
             MessageBox.Show("请选择目的表字段。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
         End If
-        If BillSql.ExecParams("Delete From S_DataBridge_Mapping Where FNoteID=?", oOlecon, Fun.NoteID) < 0 Then Return False
+        If ExecuteParams("Delete From S_DataBridge_Mapping Where FNoteID=?", ConnType.DATA, False, Fun.NoteID) < 0 Then Return False
         For Each p As String() In pairs
-            If BillSql.ExecParams("Insert Into S_DataBridge_Mapping(FNoteID,FInnerFieldName,FOuterFieldName) Values (?,?,?)", oOlecon, Fun.NoteID, p(0), p(1)) <= 0 Then Return False
+            If ExecuteParams("Insert Into S_DataBridge_Mapping(FNoteID,FInnerFieldName,FOuterFieldName) Values (?,?,?)", ConnType.DATA, False, Fun.NoteID, p(0), p(1)) <= 0 Then Return False
         Next
         Dim server As String = IIf(mDbType = eDataBaseType.Oracle, txtServerO.Text.Trim, txtServerS.Text.Trim)
         Dim user As String = Choose(mDbType + 1, "", txtUserA.Text.Trim, txtUserS.Text.Trim, txtUserO.Text.Trim)
         Dim pwd As String = Choose(mDbType + 1, "", txtPasswordA.Text, txtPassWordS.Text, txtPasswordO.Text)
         Dim db As String = Choose(mDbType + 1, txtPathE.Text.Trim, txtPathA.Text.Trim, cmbDataBase.Text.Trim, txtDataName.Text.Trim)
-        BillSql.ExecParams("Delete From S_DataBridge Where FNoteID=?", oOlecon, Fun.NoteID)
-        Return BillSql.ExecParams("Insert Into S_DataBridge(FNoteID,FDataBaseType,FUser,FPassWord,FServer,FDataBase,FSystemDB,FDataPassWord,FTable) Values (?,?,?,?,?,?,?,?,?)", oOlecon,
+        ExecuteParams("Delete From S_DataBridge Where FNoteID=?", ConnType.DATA, False, Fun.NoteID)
+        Return ExecuteParams("Insert Into S_DataBridge(FNoteID,FDataBaseType,FUser,FPassWord,FServer,FDataBase,FSystemDB,FDataPassWord,FTable) Values (?,?,?,?,?,?,?,?,?)", ConnType.DATA, False,
                                   Fun.NoteID, cmbDataBaseType.Text, user, pwd, server, db, _SysPaths, _SysDbPaw, mTable) > 0
     End Function
 #End Region

@@ -150,7 +150,7 @@ Public Class DataInsert
             ' Name lists: the first field is the name; an empty one or one already in the list is skipped.
             Dim tName As String = v(_fields(0).Value)
             If tName Is Nothing OrElse tName = "" Then Return False
-            Dim dt As DataTable = CNSelect("Select * from " & _table & " where " & _fields(0).Value & "=?", tName)
+            Dim dt As DataTable = SelectParams("Select * from " & _table & " where " & _fields(0).Value & "=?", ConnType.DATA, True, tName)
             If dt Is Nothing OrElse dt.Rows.Count > 0 Then Return False
             For Each k As KeyValuePair(Of String, String) In v
                 tCols.Add(k.Key)
@@ -158,7 +158,7 @@ Public Class DataInsert
             Next
         End If
         Dim tMarks As String = String.Join(",", tCols.ConvertAll(Function(c) "?").ToArray)
-        Return CNExecute("Insert into " & _table & "(" & String.Join(",", tCols.ToArray) & ") values (" & tMarks & ")", tVals.ToArray)
+        Return ExecuteParams("Insert into " & _table & "(" & String.Join(",", tCols.ToArray) & ") values (" & tMarks & ")", ConnType.DATA, True, tVals.ToArray) >= 0
     End Function
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
@@ -176,7 +176,7 @@ Public Class DataInsert
                 ' Dates before the open period are refused, as in the entry forms.
                 Dim tClose As Date = GetCloseDate(_AcctID)
                 tMin = tClose.AddDays(1 - tClose.Day).Date
-                Dim dt As DataTable = CNSelect("Select FExchange from S_CNAcct a left join S_CNCurrency c on a.FCurrencyID=c.FID where a.FID=?", _AcctID)
+                Dim dt As DataTable = SelectParams("Select FExchange from S_CNAcct a left join S_CNCurrency c on a.FCurrencyID=c.FID where a.FID=?", ConnType.DATA, True, _AcctID)
                 If dt IsNot Nothing AndAlso dt.Rows.Count > 0 AndAlso vNes(dt.Rows(0)(0)) <> 0 Then tExchange = vNes(dt.Rows(0)(0))
             End If
             Me.Cursor = Cursors.WaitCursor

@@ -93,7 +93,7 @@ Public Class FrmBuyBill
                 nums.Add(txtPrefix.Text.Trim & (first + i).ToString.PadLeft(sStart.Length, "0"c))
             Next
             '号码已存在则不购置
-            Dim dtHave As DataTable = ParamSelect("select FNoteNum from S_BillManager where FNoteID=? and FNoteNum>=? and FNoteNum<=?", sNoteID, nums(0), nums(nums.Count - 1))
+            Dim dtHave As DataTable = SelectParams("select FNoteNum from S_BillManager where FNoteID=? and FNoteNum>=? and FNoteNum<=?", ConnType.DATA, False, sNoteID, nums(0), nums(nums.Count - 1))
             If dtHave Is Nothing Then Exit Sub
             For Each dr As DataRow In dtHave.Rows
                 If nums.Contains(Nes(dr("FNoteNum"))) Then
@@ -105,9 +105,9 @@ Public Class FrmBuyBill
             Dim sDate As String = dtpDate.Value.ToString("yyyy-MM-dd")
             Dim bOK As Boolean = True
             For Each sNum As String In nums
-                bOK = ParamExecute("Insert into S_Info(FNoteID) values (?)", sNoteID)
-                If bOK Then bOK = ParamExecute("Insert into S_BillManager(FNoteID,InfoID,FNoteNum,FRuleID,FDate,BillState,FWhoNewBill) values (?,?,?,?,?,-1,?)", sNoteID, GetAutoID(), sNum, ruleID, sDate, mUserName)
-                If bOK Then bOK = ParamExecute("Insert into S_BillNum(FNoteID,FNoteNum) values (?,?)", sNoteID, sNum)
+                bOK = ExecuteParams("Insert into S_Info(FNoteID) values (?)", ConnType.DATA, False, sNoteID) >= 0
+                If bOK Then bOK = ExecuteParams("Insert into S_BillManager(FNoteID,InfoID,FNoteNum,FRuleID,FDate,BillState,FWhoNewBill) values (?,?,?,?,?,-1,?)", ConnType.DATA, False, sNoteID, GetAutoID(), sNum, ruleID, sDate, mUserName) >= 0
+                If bOK Then bOK = ExecuteParams("Insert into S_BillNum(FNoteID,FNoteNum) values (?,?)", ConnType.DATA, False, sNoteID, sNum) >= 0
                 If Not bOK Then Exit For
             Next
             Me.Cursor = Cursors.Default

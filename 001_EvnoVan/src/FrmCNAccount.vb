@@ -36,7 +36,7 @@ Public Class FrmCNAccount
     ''' <summary>The accounts one close or reopen acts on: all enabled ones when S_CNDBSet.Fzhtsjz asks for it.</summary>
     Private Function GetAcctIDs() As List(Of Integer)
         Dim ids As New List(Of Integer)
-        Dim dt As DataTable = CNSelect("Select Fzhtsjz from S_CNDBSet")
+        Dim dt As DataTable = SelectParams("Select Fzhtsjz from S_CNDBSet", ConnType.DATA, True)
         If dt IsNot Nothing AndAlso dt.Rows.Count > 0 AndAlso Not bNes(CInt(vNes(dt.Rows(0)("Fzhtsjz")))) Then
             For Each r As DataRow In CType(cbAcct.DataSource, DataTable).Rows
                 ids.Add(CInt(vNes(r("FID"))))
@@ -68,10 +68,10 @@ Public Class FrmCNAccount
             ' first day of the reopened month on.
             Dim tBound As String = tNew.ToString("yyyy-MM-dd")
             Dim tCmp As String = If(_Close, "<", ">=")
-            If CNExecute("Update S_CNJournal set IsPost=?, PostUser=? where FAcctID=? And AddDate" & tCmp & "?", tFlag, If(_Close, Fun.mUserName, ""), id, tBound) AndAlso _
-               CNExecute("Update S_CNBankStateMent set IsPost=? where FAcctID=? And FDate" & tCmp & "?", tFlag, id, tBound) AndAlso _
-               CNExecute("Update S_CNCashCount set FIsPost=? where FAcctID=? And FDate" & tCmp & "?", tFlag, id, tBound) AndAlso _
-               CNExecute("Update S_CNAcct set FCloseDate=? where FID=?", tNew.ToString("yyyy-MM-dd"), id) Then
+            If ExecuteParams("Update S_CNJournal set IsPost=?, PostUser=? where FAcctID=? And AddDate" & tCmp & "?", ConnType.DATA, True, tFlag, If(_Close, Fun.mUserName, ""), id, tBound) >= 0 AndAlso _
+               ExecuteParams("Update S_CNBankStateMent set IsPost=? where FAcctID=? And FDate" & tCmp & "?", ConnType.DATA, True, tFlag, id, tBound) >= 0 AndAlso _
+               ExecuteParams("Update S_CNCashCount set FIsPost=? where FAcctID=? And FDate" & tCmp & "?", ConnType.DATA, True, tFlag, id, tBound) >= 0 AndAlso _
+               ExecuteParams("Update S_CNAcct set FCloseDate=? where FID=?", ConnType.DATA, True, tNew.ToString("yyyy-MM-dd"), id) >= 0 Then
                 n += 1
             End If
         Next

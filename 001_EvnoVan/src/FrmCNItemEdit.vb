@@ -10,7 +10,7 @@ Public Class FrmCNItemEdit
     Private Sub FrmCNItemEdit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
             If mUpdate = True Then
-                Dim dt As DataTable = CNSelect("Select * from S_CNItem where FID=?", mFID)
+                Dim dt As DataTable = SelectParams("Select * from S_CNItem where FID=?", ConnType.DATA, True, mFID)
                 If dt Is Nothing OrElse dt.Rows.Count <= 0 Then Exit Sub
                 txtItem.Text = Nes(dt.Rows(0).Item("FItem"))
             End If
@@ -32,7 +32,7 @@ Public Class FrmCNItemEdit
                 Exit Sub
             End If
             '查重
-            Dim dt As DataTable = CNSelect("Select * from S_CNItem where FItem=? And FID<>?", tName, If(mUpdate, mFID, -1))
+            Dim dt As DataTable = SelectParams("Select * from S_CNItem where FItem=? And FID<>?", ConnType.DATA, True, tName, If(mUpdate, mFID, -1))
             If dt Is Nothing Then Exit Sub
             If dt.Rows.Count > 0 Then
                 MessageBox.Show("存在相同的核算项目，请重新输入。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -40,9 +40,9 @@ Public Class FrmCNItemEdit
             End If
             Dim blnOK As Boolean
             If mUpdate = True Then
-                blnOK = CNExecute("Update S_CNItem set FItem=? where FID=?", tName, mFID)
+                blnOK = ExecuteParams("Update S_CNItem set FItem=? where FID=?", ConnType.DATA, True, tName, mFID) >= 0
             Else
-                blnOK = CNExecute("Insert into S_CNItem(FItem) values (?)", tName)
+                blnOK = ExecuteParams("Insert into S_CNItem(FItem) values (?)", ConnType.DATA, True, tName) >= 0
             End If
             If blnOK = True Then
                 Me.DialogResult = Windows.Forms.DialogResult.OK

@@ -544,8 +544,8 @@ Partial Public Class FrmCNJournal
             End If
             ' Field GUID -> journal value, through the link of this template and journal type.
             Dim tValues As New Dictionary(Of String, String)
-            Dim jdt As DataTable = CNSelect("Select * from S_CNJournal where FID=?", _mFID)
-            Dim ldt As DataTable = CNSelect("Select f.* from S_CNConnectSysBill b left join S_CNConnectSysField f on b.FID=f.FConnectID where b.FNoteID=? And b.FType=?", mNoteID, JourType)
+            Dim jdt As DataTable = SelectParams("Select * from S_CNJournal where FID=?", ConnType.DATA, True, _mFID)
+            Dim ldt As DataTable = SelectParams("Select f.* from S_CNConnectSysBill b left join S_CNConnectSysField f on b.FID=f.FConnectID where b.FNoteID=? And b.FType=?", ConnType.DATA, True, mNoteID, JourType)
             If jdt IsNot Nothing AndAlso jdt.Rows.Count > 0 AndAlso ldt IsNot Nothing AndAlso ldt.Rows.Count > 0 Then
                 Dim j As DataRow = jdt.Rows(0), l As DataRow = ldt.Rows(0)
                 Dim tMoney As String = If(vNes(j("DebitMoney")) <> 0, "DebitMoney", "CreditMoney")

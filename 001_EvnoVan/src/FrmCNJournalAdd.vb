@@ -27,9 +27,9 @@ Public Class FrmCNJournalAdd
             dtpTime.MinDate = mDate.AddDays(1 - mDate.Day)
             dtpTime.Value = If(dtpTime.MinDate < Now.Date, Now.Date, dtpTime.MinDate)
             If Not IsEdit Then Me.Text = "新增-" & If(mJouranalType = 0, "现金", "银行") & Me.Text
-            Dim dt As DataTable = CNSelect("Select FExchange from S_CNAcct a left join S_CNCurrency c on a.FCurrencyID=c.FID where a.FID=?", mAcctID)
+            Dim dt As DataTable = SelectParams("Select FExchange from S_CNAcct a left join S_CNCurrency c on a.FCurrencyID=c.FID where a.FID=?", ConnType.DATA, True, mAcctID)
             If dt IsNot Nothing AndAlso dt.Rows.Count > 0 AndAlso Fun.vNes(dt.Rows(0)("FExchange")) <> 0 Then mExchange = Fun.vNes(dt.Rows(0)("FExchange"))
-            dt = CNSelect("Select * from S_CNDBSet")
+            dt = SelectParams("Select * from S_CNDBSet", ConnType.DATA, True)
             If dt IsNot Nothing AndAlso dt.Rows.Count > 0 Then
                 Dim r As DataRow = dt.Rows(0)
                 Dim tMap() As Object = {"Fpzh", txtVoucherNum, "Fcnbh", txtCashierNum, "Fjsfs", txtSettlement, "Fjsh", txtSettlementNum, "Fzy", txtSummary, _
@@ -40,7 +40,7 @@ Public Class FrmCNJournalAdd
                 mAutoNum = Not Fun.bNes(CInt(Fun.vNes(r("FcnbhAuto"))))
             End If
             If IsEdit Then
-                dt = CNSelect("Select * from S_CNJournal where FID=?", JourID)
+                dt = SelectParams("Select * from S_CNJournal where FID=?", ConnType.DATA, True, JourID)
                 If dt Is Nothing OrElse dt.Rows.Count = 0 Then Exit Sub
                 Dim r As DataRow = dt.Rows(0)
                 dtpTime.Value = CDate(r("AddDate"))
@@ -70,7 +70,7 @@ Public Class FrmCNJournalAdd
     ''' <summary>With FcnbhAuto on, a new entry gets the account's highest numeric cashier number plus one.</summary>
     Private Sub SetCashierNum()
         If Not mAutoNum Then Exit Sub
-        Dim dt As DataTable = CNSelect("Select CashierNum from S_CNJournal where FAcctID=? And JouranalType=?", mAcctID, mJouranalType)
+        Dim dt As DataTable = SelectParams("Select CashierNum from S_CNJournal where FAcctID=? And JouranalType=?", ConnType.DATA, True, mAcctID, mJouranalType)
         Dim n As Long = 0
         If dt IsNot Nothing Then
             For Each r As DataRow In dt.Rows
@@ -119,12 +119,12 @@ Public Class FrmCNJournalAdd
             Dim tOK As Boolean
             If IsEdit Then
                 Dim a As New List(Of Object)(v) : a.Add(JourID)
-                tOK = CNExecute("Update S_CNJournal set " & tCols & " where FID=?", a.ToArray)
+                tOK = ExecuteParams("Update S_CNJournal set " & tCols & " where FID=?", ConnType.DATA, True, a.ToArray) >= 0
             Else
                 Dim a As New List(Of Object)(v)
                 a.AddRange(New Object() {mAcctID, mJouranalType, mOutStandEntry, Fun.mUserName})
-                tOK = CNExecute("Insert into S_CNJournal(" & tCols.Replace("=?", "") & ",FAcctID,JouranalType,FOutStandEntry,BulidUser,FIdentify,IsPost) " & _
-                                "values (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,0,0)", a.ToArray)
+                tOK = ExecuteParams("Insert into S_CNJournal(" & tCols.Replace("=?", "") & ",FAcctID,JouranalType,FOutStandEntry,BulidUser,FIdentify,IsPost) " & _
+                                "values (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,0,0)", ConnType.DATA, True, a.ToArray) >= 0
             End If
             If Not tOK Then Exit Sub
             If mCNJournal IsNot Nothing Then mCNJournal.LoadJourInfo()

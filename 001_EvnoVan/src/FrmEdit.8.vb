@@ -241,7 +241,7 @@ Partial Public Class FrmEdit
     ''' <summary>读出一张已保存的单据，把各字段的值填入控件。</summary>
     Public Sub LoadData(ByVal _InfoID As Integer)
         Try
-            Dim dt As DataTable = BillSql.SelectParams("Select FGuid,FContext,FIntContext,TypeName From S_Data Where FNoteID=? And InfoID=?", oOlecon, NoteID, _InfoID)
+            Dim dt As DataTable = SelectParams("Select FGuid,FContext,FIntContext,TypeName From S_Data Where FNoteID=? And InfoID=?", ConnType.DATA, False, NoteID, _InfoID)
             If dt Is Nothing Then Exit Sub
             InfoID = _InfoID
             ifoID = _InfoID
@@ -298,7 +298,7 @@ Partial Public Class FrmEdit
                         CType(ctl, QRCode).getQRCodeImage()
                 End Select
             Next
-            Dim bm As DataTable = BillSql.SelectParams("Select * From S_BillManager Where FNoteID=? And InfoID=?", oOlecon, NoteID, _InfoID)
+            Dim bm As DataTable = SelectParams("Select * From S_BillManager Where FNoteID=? And InfoID=?", ConnType.DATA, False, NoteID, _InfoID)
             If bm IsNot Nothing AndAlso bm.Rows.Count > 0 Then
                 BuyBillTime = Nes(bm.Rows(0)("FDate"))
                 Select Case vNes(bm.Rows(0)("BillState"))
@@ -345,7 +345,7 @@ Partial Public Class FrmEdit
     ''' 当前模板已保存单据的最大ID：_IsInsert时取S_Info（新单据将得到的ID之前的一个），否则取S_BillManager。
     ''' </summary>
     Public Function getMaxInfoID(ByVal _IsInsert As Boolean) As Integer
-        Dim dt As DataTable = BillSql.SelectParams("Select Max(InfoID) From " & IIf(_IsInsert, "S_Info", "S_BillManager") & " Where FNoteID=?", oOlecon, NoteID)
+        Dim dt As DataTable = SelectParams("Select Max(InfoID) From " & IIf(_IsInsert, "S_Info", "S_BillManager") & " Where FNoteID=?", ConnType.DATA, False, NoteID)
         If dt Is Nothing OrElse dt.Rows.Count = 0 Then Return 0
         Return vNes(dt.Rows(0)(0))
     End Function
@@ -374,7 +374,7 @@ Partial Public Class FrmEdit
     Private Sub SaveJournal(ByVal _noteID As String, ByVal _values As Collection, ByVal _InfoID As Integer)
         Try
             If Not mIsJournalBuild OrElse mJournalID <= 0 Then Exit Sub
-            Dim dt As DataTable = BillSql.SelectParams("Select f.* From S_CNConnectSysBill b left join S_CNConnectSysField f on b.FID=f.FConnectID Where b.FNoteID=? And FType=?", oOlecon, _noteID, mJournalType)
+            Dim dt As DataTable = SelectParams("Select f.* From S_CNConnectSysBill b left join S_CNConnectSysField f on b.FID=f.FConnectID Where b.FNoteID=? And FType=?", ConnType.DATA, False, _noteID, mJournalType)
             If dt Is Nothing OrElse dt.Rows.Count = 0 Then Exit Sub
             Dim cols() As String = {"AddDate", "Opposite", "Settlement", "Summary", "DepartMent", "BType", "CashierNum", "VoucherNum", "SettlementNum", "CheckProject", "Personnel", "DebitMoney", "CreditMoney"}
             Dim guids() As String = {"FDateGuid", "FOppositeGuid", "FSettlementGuid", "FSummaryGuid", "FDepartMentGuid", "FBTypeGuid", "FCashierNumGuid", "FVoucherNumGuid", "FSettlementNumGuid", "FCheckProjectGuid", "FPostUserGuid", "FDebitMoneyGuid", "FCreditMoneyGuid"}
@@ -393,7 +393,7 @@ Partial Public Class FrmEdit
             Next
             If sets = "" Then Exit Sub
             vals.Add(mJournalID)
-            BillSql.ExecParams("Update S_CNJournal Set " & sets & " Where FID=?", oOlecon, vals.ToArray())
+            ExecuteParams("Update S_CNJournal Set " & sets & " Where FID=?", ConnType.DATA, False, vals.ToArray())
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
         End Try
@@ -402,7 +402,7 @@ Partial Public Class FrmEdit
     ''' <summary>当前模板关联的单据：_rdt为S_BillRelate中的行，没有时为空表。</summary>
     Private Sub getFNoteRelate()
         Try
-            _rdt = BillSql.SelectParams("Select r.FChildNoteID As FChildNoteID,n.FCaption As FCaption,n.FFileName As FFileName From S_BillRelate r left join S_NoteLink n on r.FChildNoteID=n.FGuid Where r.FNoteID=?", oOlecon, Fun.NoteID)
+            _rdt = SelectParams("Select r.FChildNoteID As FChildNoteID,n.FCaption As FCaption,n.FFileName As FFileName From S_BillRelate r left join S_NoteLink n on r.FChildNoteID=n.FGuid Where r.FNoteID=?", ConnType.DATA, False, Fun.NoteID)
             If _rdt Is Nothing OrElse _rdt.Rows.Count = 0 Then Exit Sub
             _relateNoteID = Nes(_rdt.Rows(0)("FChildNoteID"))
             _relateNoteName = Nes(_rdt.Rows(0)("FCaption"))
@@ -416,7 +416,7 @@ Partial Public Class FrmEdit
     ''' <summary>票据管理：列出当前模板未开出的票据号码。</summary>
     Private Sub loadBillNum()
         Try
-            Dim dt As DataTable = BillSql.SelectParams("Select FNoteNum From S_BillManager Where FNoteID=? And (BillState Is Null Or BillState<0) Order By FNoteNum", oOlecon, NoteID)
+            Dim dt As DataTable = SelectParams("Select FNoteNum From S_BillManager Where FNoteID=? And (BillState Is Null Or BillState<0) Order By FNoteNum", ConnType.DATA, False, NoteID)
             cbxBillNum.Items.Clear()
             If _BillNum <> "" Then cbxBillNum.Items.Add(_BillNum)
             If dt Is Nothing Then Exit Sub
@@ -589,7 +589,7 @@ Partial Public Class FrmEdit
             End If
             Me.Cursor = Cursors.WaitCursor
             If setPrint(mPrintDoc, Fun.NoteID, InfoID) Then
-                BillSql.ExecParams("Update S_BillManager Set BillState=1 Where BillState=0 And InfoID=? And FNoteID=?", oOlecon, InfoID, Fun.NoteID)
+                ExecuteParams("Update S_BillManager Set BillState=1 Where BillState=0 And InfoID=? And FNoteID=?", ConnType.DATA, False, InfoID, Fun.NoteID)
                 sStatus = "已打印"
                 If plShowManager.Visible Then lblShowStatus.Text = "已打印"
             End If
@@ -630,43 +630,6 @@ Partial Public Class FrmEdit
 #End Region
 
 End Class
-
-''' <summary>带?参数的查询与执行（单据编辑和数据桥共用）。</summary>
-Friend Module BillSql
-    Friend Function SelectParams(ByVal sql As String, ByVal cn As OleDbConnection, ByVal ParamArray values() As Object) As DataTable
-        Try
-            Using cmd As New OleDbCommand(sql, cn)
-                For i As Integer = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                Dim ds As New DataSet
-                Dim da As New OleDbDataAdapter(cmd)
-                da.Fill(ds)
-                Dim t As DataTable = ds.Tables(0)
-                ds.Tables.Remove(t)
-                Return t
-            End Using
-        Catch ex As Exception
-            WriteErrorLogs(ex.ToString)
-            Return Nothing
-        End Try
-    End Function
-
-    Friend Function ExecParams(ByVal sql As String, ByVal cn As OleDbConnection, ByVal ParamArray values() As Object) As Integer
-        Try
-            Using cmd As New OleDbCommand(sql, cn)
-                For i As Integer = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                If cn.State <> ConnectionState.Open Then cn.Open()
-                Return cmd.ExecuteNonQuery()
-            End Using
-        Catch ex As Exception
-            WriteErrorLogs(ex.ToString)
-            Return -1
-        End Try
-    End Function
-End Module
 
 ''' <summary>
 ''' 字段表达式求值（单据编辑和关联单据共用）：表达式中的字段名换成该字段的当前值（Fun 中各类
@@ -851,7 +814,7 @@ Friend Module BillDraw
                 Dim t As String = FrmEdit.getTables(dd.FBaseClass)
                 Dim f As String = FrmEdit.getFileds(dd.FBaseClass, dd.FBaseItem)
                 If t = "" Or f = "" Or f = "*" Then Exit Sub
-                Dim dt As DataTable = BillSql.SelectParams("Select Distinct " & f & " As FFileds From " & t & " Where " & f & " Like ?", oOlecon, "%" & EscapeLikeValue(V) & "%")
+                Dim dt As DataTable = SelectParams("Select Distinct " & f & " As FFileds From " & t & " Where " & f & " Like ?", ConnType.DATA, False, "%" & EscapeLikeValue(V) & "%")
                 If dt Is Nothing Then Exit Sub
                 For Each r As DataRow In dt.Rows
                     If Nes(r(0)) <> "" Then lst.Items.Add(Nes(r(0)))

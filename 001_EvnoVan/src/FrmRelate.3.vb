@@ -63,9 +63,9 @@ Partial Public Class FrmRelate
             Me.ClientSize = New Size(Math.Min(backWidth + 6, 900), Math.Min(backHeight + toolStrip1.Height, 630))
             drawDesigner.ActiveTool = New NControls.ToolBox.ToolSelector()
             drawDesigner.InEdit = True
-            _drawDt = BillSql.SelectParams("Select * From S_PartProperty Where FIsDel=0 And FNoteID=?", Templcn, RelateNoteID)
+            _drawDt = SelectParams("Select * From S_PartProperty Where FIsDel=0 And FNoteID=?", ConnType.Template, False, RelateNoteID)
             List_ds = New DataSet
-            List_ds.Tables.Add(BillSql.SelectParams("Select Distinct FName,FContext From S_Data Where TypeName='DropDown' And iif(FContext, FContext,'')<>'' And FNoteID=?", oOlecon, RelateNoteID))
+            List_ds.Tables.Add(SelectParams("Select Distinct FName,FContext From S_Data Where TypeName='DropDown' And iif(FContext, FContext,'')<>'' And FNoteID=?", ConnType.DATA, False, RelateNoteID))
             If _drawDt Is Nothing Then Exit Sub
             For Each r As DataRow In _drawDt.Rows
                 AddField(r)
@@ -229,7 +229,7 @@ Partial Public Class FrmRelate
     Private Sub LoadRelateData()
         Try
             If _frmEdit Is Nothing Then Exit Sub
-            mdtRelate = BillSql.SelectParams("Select FInnerFieldName,FOuterFieldName From S_RelateBridge_Mapping Where FNoteID=?", oOlecon, Fun.NoteID)
+            mdtRelate = SelectParams("Select FInnerFieldName,FOuterFieldName From S_RelateBridge_Mapping Where FNoteID=?", ConnType.DATA, False, Fun.NoteID)
             If mdtRelate Is Nothing Then Exit Sub
             For i As Integer = 0 To _frmEdit.drawDesigner.Items.Count - 1
                 Dim ctl As Control = _frmEdit.drawDesigner.Items(i).selectControls
@@ -257,7 +257,7 @@ Partial Public Class FrmRelate
     Public Sub LoadDataBridge()
         Try
             If _rs Is Nothing Then Exit Sub
-            _databridge = BillSql.SelectParams("Select FInnerFieldName,FOuterFieldName From S_DataBridge_Mapping Where FNoteID=?", oOlecon, Fun.NoteID)
+            _databridge = SelectParams("Select FInnerFieldName,FOuterFieldName From S_DataBridge_Mapping Where FNoteID=?", ConnType.DATA, False, Fun.NoteID)
             If drawDesigner.Items.Count = 0 Then Exit Sub
             For Each c As DataColumn In _rs.Row.Table.Columns
                 RelateDataBridge(c.ColumnName, Nes(_rs(c.ColumnName)))
@@ -328,7 +328,7 @@ Partial Public Class FrmRelate
 #Region "保存"
     ''' <summary>当前模板已保存单据的最大ID。</summary>
     Public Function getMaxInfoID() As Integer
-        Dim dt As DataTable = BillSql.SelectParams("Select Max(InfoID) From S_BillManager Where FNoteID=?", oOlecon, RelateNoteID)
+        Dim dt As DataTable = SelectParams("Select Max(InfoID) From S_BillManager Where FNoteID=?", ConnType.DATA, False, RelateNoteID)
         If dt Is Nothing OrElse dt.Rows.Count = 0 Then Return 0
         Return vNes(dt.Rows(0)(0))
     End Function
@@ -348,7 +348,7 @@ Partial Public Class FrmRelate
             End If
             Dim isNew As Boolean = (InfoID = 0)
             If isNew Then
-                If BillSql.ExecParams("Insert Into S_Info(FNoteID) Values (?)", oOlecon, RelateNoteID) <= 0 Then Return False
+                If ExecuteParams("Insert Into S_Info(FNoteID) Values (?)", ConnType.DATA, False, RelateNoteID) <= 0 Then Return False
                 InfoID = GetAutoID()
             End If
             Dim money As Double = 0
@@ -385,19 +385,19 @@ Partial Public Class FrmRelate
                         Continue For
                 End Select
                 If isNew Then
-                    BillSql.ExecParams("Insert Into S_Data(InfoID,FNoteID,FGuid,DataType,FName,FContext,TypeName,FIsShow,FIntContext) Values (?,?,?,?,?,?,?,?,?)", oOlecon,
+                    ExecuteParams("Insert Into S_Data(InfoID,FNoteID,FGuid,DataType,FName,FContext,TypeName,FIsShow,FIntContext) Values (?,?,?,?,?,?,?,?,?)", ConnType.DATA, False,
                                        InfoID, RelateNoteID, Nes(ctl.GID), dType, Nes(ctl.FName), v, t, show, n)
                 Else
-                    BillSql.ExecParams("Update S_Data Set FContext=?,FIntContext=? Where InfoID=? And FNoteID=? And FGuid=?", oOlecon, v, n, InfoID, RelateNoteID, Nes(ctl.GID))
+                    ExecuteParams("Update S_Data Set FContext=?,FIntContext=? Where InfoID=? And FNoteID=? And FGuid=?", ConnType.DATA, False, v, n, InfoID, RelateNoteID, Nes(ctl.GID))
                 End If
             Next
             If isNew Then
-                BillSql.ExecParams("Insert Into S_BillManager(FNoteID,InfoID,FDate,BillState,FWho,FWhoNewBill,FRJE,FRDate) Values (?,?,?,0,?,?,?,?)", oOlecon,
+                ExecuteParams("Insert Into S_BillManager(FNoteID,InfoID,FDate,BillState,FWho,FWhoNewBill,FRJE,FRDate) Values (?,?,?,0,?,?,?,?)", ConnType.DATA, False,
                                    RelateNoteID, InfoID, Now.ToString("yyyy-MM-dd"), mUserName, mUserName, money, billDate)
-                BillSql.ExecParams("Delete From S_NoteName Where FNoteID=?", oOlecon, RelateNoteID)
-                BillSql.ExecParams("Insert Into S_NoteName(FNoteID,FNoteName) Values (?,?)", oOlecon, RelateNoteID, NoteName)
+                ExecuteParams("Delete From S_NoteName Where FNoteID=?", ConnType.DATA, False, RelateNoteID)
+                ExecuteParams("Insert Into S_NoteName(FNoteID,FNoteName) Values (?,?)", ConnType.DATA, False, RelateNoteID, NoteName)
             Else
-                BillSql.ExecParams("Update S_BillManager Set FRJE=?,FRDate=? Where InfoID=? And FNoteID=?", oOlecon, money, billDate, InfoID, RelateNoteID)
+                ExecuteParams("Update S_BillManager Set FRJE=?,FRDate=? Where InfoID=? And FNoteID=?", ConnType.DATA, False, money, billDate, InfoID, RelateNoteID)
             End If
             If _sMsg Then MessageBox.Show("保存成功！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Fun.Save_Logs(Fun.LogMsgType.AddNote, Fun.eStatusType.Success)
@@ -465,7 +465,7 @@ Partial Public Class FrmRelate
         ChkSaveClk = True
         If Not saveClick(False) Then Return False
         If Not setPrint(mPrintDoc, RelateNoteID, InfoID) Then Return False
-        BillSql.ExecParams("Update S_BillManager Set BillState=1 Where BillState=0 And InfoID=? And FNoteID=?", oOlecon, InfoID, RelateNoteID)
+        ExecuteParams("Update S_BillManager Set BillState=1 Where BillState=0 And InfoID=? And FNoteID=?", ConnType.DATA, False, InfoID, RelateNoteID)
         Return True
     End Function
 

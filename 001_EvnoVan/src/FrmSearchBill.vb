@@ -57,7 +57,7 @@ Public Class FrmSearchBill
                 values.Add(mFilter.BillState)
             End If
             sql &= " order by b.FNoteID,b.FNoteNum"
-            Dim dt As DataTable = ParamSelect(sql, values.ToArray)
+            Dim dt As DataTable = SelectParams(sql, ConnType.DATA, False, values.ToArray)
             If dt Is Nothing Then Exit Sub
             dgvInfo.DataSource = dt
             dgvInfo.Columns("InfoID").Visible = False
@@ -100,40 +100,3 @@ Public Class FrmSearchBill
         End Try
     End Sub
 End Class
-
-''' <summary>
-''' 票据管理各窗体的参数化查询（? 参数按顺序对应 values）。
-''' </summary>
-Friend Module BillParamSql
-    Friend Function ParamSelect(ByVal sql As String, ByVal ParamArray values() As Object) As DataTable
-        Try
-            Using cmd As New OleDbCommand(sql, oOlecon)
-                For i As Integer = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                Dim ds As New DataSet
-                Dim adp As New OleDbDataAdapter(cmd)
-                adp.Fill(ds)
-                Return ds.Tables(0)
-            End Using
-        Catch ex As Exception
-            WriteErrorLogs(ex.ToString)
-            Return Nothing
-        End Try
-    End Function
-
-    Friend Function ParamExecute(ByVal sql As String, ByVal ParamArray values() As Object) As Boolean
-        Try
-            Using cmd As New OleDbCommand(sql, oOlecon)
-                For i As Integer = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                cmd.ExecuteNonQuery()
-            End Using
-            Return True
-        Catch ex As Exception
-            WriteErrorLogs(ex.ToString)
-            Return False
-        End Try
-    End Function
-End Module

@@ -229,7 +229,7 @@ Public Module Fun
     ''' <summary>True when the user is limited to the templates S_UserNote assigns him.</summary>
     Public Function CheckUserNote() As Boolean
         Try
-            Dim dt As DataTable = QueryTable("Select NoteID From S_UserNote Where UserID=?", ConnType.DATA, mUserID)
+            Dim dt As DataTable = SelectParams("Select NoteID From S_UserNote Where UserID=?", ConnType.DATA, Nothing, mUserID)
             Return dt.Rows.Count > 0
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
@@ -239,26 +239,6 @@ Public Module Fun
 #End Region
 
 #Region "数据库"
-    ''' <summary>Runs a parameterized select (? placeholders) on the DATA or Template connection.</summary>
-    Private Function QueryTable(ByVal sql As String, ByVal cnType As ConnType, ByVal ParamArray args() As Object) As DataTable
-        Dim cmd As New OleDbCommand(sql, IIf(cnType = ConnType.Template, Templcn, oOlecon))
-        For Each a As Object In args
-            cmd.Parameters.AddWithValue("?", a)
-        Next
-        Dim dt As New DataTable
-        Dim da As New OleDbDataAdapter(cmd)
-        da.Fill(dt)
-        Return dt
-    End Function
-
-    Private Function Execute(ByVal sql As String, ByVal cnType As ConnType, ByVal ParamArray args() As Object) As Integer
-        Dim cmd As New OleDbCommand(sql, IIf(cnType = ConnType.Template, Templcn, oOlecon))
-        For Each a As Object In args
-            cmd.Parameters.AddWithValue("?", a)
-        Next
-        Return cmd.ExecuteNonQuery()
-    End Function
-
     ''' <summary>
     ''' The data file must be one of this program's: it opens and holds its S_Version row.
     ''' </summary>
@@ -315,7 +295,7 @@ Public Module Fun
     ''' <summary>ClassID of the base-data class kept in the given table.</summary>
     Public Function getLevelClassID(ByVal tableName As String) As Integer
         Try
-            Dim dt As DataTable = QueryTable("Select ClassID From S_LevelClass Where TableName=?", ConnType.DATA, Nes(tableName))
+            Dim dt As DataTable = SelectParams("Select ClassID From S_LevelClass Where TableName=?", ConnType.DATA, Nothing, Nes(tableName))
             If dt.Rows.Count = 0 Then Return -1
             Return CInt(vNes(dt.Rows(0)(0)))
         Catch ex As Exception
@@ -327,7 +307,7 @@ Public Module Fun
     ''' <summary>Table of a base-data class (blnTable) or its caption.</summary>
     Public Function gFTables(ByVal classID As Object, ByVal blnTable As Boolean) As String
         Try
-            Dim dt As DataTable = QueryTable("Select TableName,ClassName From S_LevelClass Where ClassID=?", ConnType.DATA, CInt(vNes(classID)))
+            Dim dt As DataTable = SelectParams("Select TableName,ClassName From S_LevelClass Where ClassID=?", ConnType.DATA, Nothing, CInt(vNes(classID)))
             If dt.Rows.Count = 0 Then Return ""
             Return Nes(dt.Rows(0)(IIf(blnTable, "TableName", "ClassName")))
         Catch ex As Exception
@@ -339,7 +319,7 @@ Public Module Fun
     ''' <summary>Column of a base-data item; with blnShown only an item in use (it has a caption).</summary>
     Public Function gFFileds(ByVal classID As Object, ByVal itemID As Object, ByVal blnShown As Boolean) As String
         Try
-            Dim dt As DataTable = QueryTable("Select FieldName,FieldShowName From S_BaseFiled Where ClassID=? And FieldID=?", ConnType.DATA, CInt(vNes(classID)), CInt(vNes(itemID)))
+            Dim dt As DataTable = SelectParams("Select FieldName,FieldShowName From S_BaseFiled Where ClassID=? And FieldID=?", ConnType.DATA, Nothing, CInt(vNes(classID)), CInt(vNes(itemID)))
             If dt.Rows.Count = 0 Then Return ""
             If blnShown AndAlso Nes(dt.Rows(0)("FieldShowName")).Trim = "" Then Return ""
             Return Nes(dt.Rows(0)("FieldName"))
@@ -352,7 +332,7 @@ Public Module Fun
     ''' <summary>Keeps the number a numbered field printed last (S_AutoID holds it reversed).</summary>
     Public Sub InsertAutoID(ByVal _NoteID As String, ByVal _GID As String, ByVal _Value As String)
         Try
-            Execute("Insert Into S_AutoID(FNoteID,FGuid,sValue) Values (?,?,?)", ConnType.DATA, _NoteID, _GID, StrReverse(Nes(_Value)))
+            ExecuteParams("Insert Into S_AutoID(FNoteID,FGuid,sValue) Values (?,?,?)", ConnType.DATA, Nothing, _NoteID, _GID, StrReverse(Nes(_Value)))
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
         End Try
@@ -381,7 +361,7 @@ Public Module Fun
     ''' </summary>
     Public Function RepeatBill(ByRef _RsDate As String, ByRef _RsMoney As String, ByVal _designer As Object, ByVal _NoteID As String) As Boolean
         Try
-            Dim st As DataTable = QueryTable("Select * From S_Repeat Where FNoteID=?", ConnType.DATA, _NoteID)
+            Dim st As DataTable = SelectParams("Select * From S_Repeat Where FNoteID=?", ConnType.DATA, Nothing, _NoteID)
             If st.Rows.Count = 0 Then Return False
             Dim dGuid As String = Nes(st.Rows(0)("FDateGuid")), mGuid As String = Nes(st.Rows(0)("FMoneyGuid"))
             Dim bDate As Date = CDate(st.Rows(0)("FBegDate")).Date, eDate As Date = CDate(st.Rows(0)("FEndDate")).Date
@@ -398,7 +378,7 @@ Public Module Fun
             Next
             If Not found OrElse money = 0 OrElse money < vNes(st.Rows(0)("FMoney")) Then Return False
             If billDate < bDate OrElse billDate > eDate Then Return False
-            Dim dt As DataTable = QueryTable("Select FRDate,FRJE From S_BillManager Where FNoteID=? And FRJE=? And FRDate>=? And FRDate<=?", ConnType.DATA, _NoteID, money, bDate.ToString("yyyy-MM-dd"), eDate.ToString("yyyy-MM-dd"))
+            Dim dt As DataTable = SelectParams("Select FRDate,FRJE From S_BillManager Where FNoteID=? And FRJE=? And FRDate>=? And FRDate<=?", ConnType.DATA, Nothing, _NoteID, money, bDate.ToString("yyyy-MM-dd"), eDate.ToString("yyyy-MM-dd"))
             If dt.Rows.Count = 0 Then Return False
             _RsDate = billDate.ToString("yyyy-MM-dd")
             _RsMoney = money.ToString
@@ -413,7 +393,7 @@ Public Module Fun
     Public Function getBackImage(ByVal _ImgID As Object) As Image
         Try
             If vNes(_ImgID) <= 0 Then Return Nothing
-            Dim dt As DataTable = QueryTable("Select FImg From S_Img Where ID=?", ConnType.Template, CInt(vNes(_ImgID)))
+            Dim dt As DataTable = SelectParams("Select FImg From S_Img Where ID=?", ConnType.Template, Nothing, CInt(vNes(_ImgID)))
             If dt.Rows.Count = 0 OrElse IsDBNull(dt.Rows(0)(0)) Then Return Nothing
             Using ms As New MemoryStream(CType(dt.Rows(0)(0), Byte()))
                 Return New Bitmap(Image.FromStream(ms))
@@ -427,7 +407,7 @@ Public Module Fun
 
 #Region "出纳"
     Private Function AcctValue(ByVal acctID As Integer, ByVal field As String) As Object
-        Dim dt As DataTable = QueryTable("Select " & field & " From S_CNAcct Where FID=?", ConnType.DATA, acctID)
+        Dim dt As DataTable = SelectParams("Select " & field & " From S_CNAcct Where FID=?", ConnType.DATA, Nothing, acctID)
         If dt.Rows.Count = 0 Then Return DBNull.Value
         Return dt.Rows(0)(0)
     End Function
@@ -469,7 +449,7 @@ Public Module Fun
     ''' <summary>Loads the cashier settings (S_CNDBSet).</summary>
     Public Sub loadDBSet()
         Try
-            Dim dt As DataTable = QueryTable("Select * From S_CNDBSet", ConnType.DATA)
+            Dim dt As DataTable = SelectParams("Select * From S_CNDBSet", ConnType.DATA, Nothing)
             mDBSet = If(dt.Rows.Count > 0, dt.Rows(0), Nothing)
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
@@ -580,7 +560,7 @@ Public Module Fun
     ''' <summary>Writes one operator-log row (S_Log) for the logged-in user on this computer.</summary>
     Public Sub Save_Logs(ByVal _type As LogMsgType, ByVal _status As eStatusType)
         Try
-            Execute("Insert Into S_Log(FDate,FUser,FAction,FStatus,FComputer,FSystem) Values (?,?,?,?,?,?)", ConnType.DATA, _
+            ExecuteParams("Insert Into S_Log(FDate,FUser,FAction,FStatus,FComputer,FSystem) Values (?,?,?,?,?,?)", ConnType.DATA, Nothing, _
                     Now.ToString("yyyy-MM-dd HH:mm:ss"), mUserName, LogAction(_type), CInt(_status), Environment.MachineName, Environment.OSVersion.ToString)
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
@@ -597,9 +577,9 @@ Public Module Fun
         Try
             Dim ds As New DataSet
             If CheckUserNote() Then
-                ds.Tables.Add(QueryTable("Select L.FCaption,L.FFileName,L.FGuid,L.FImage,L.FOrderID,L.FParent,U.FState,L.FType From S_NoteLink L,S_UserNote U Where L.FGuid=U.NoteID And U.UserID=? And U.FState<>'0' Order By L.FOrderID", ConnType.DATA, mUserID))
+                ds.Tables.Add(SelectParams("Select L.FCaption,L.FFileName,L.FGuid,L.FImage,L.FOrderID,L.FParent,U.FState,L.FType From S_NoteLink L,S_UserNote U Where L.FGuid=U.NoteID And U.UserID=? And U.FState<>'0' Order By L.FOrderID", ConnType.DATA, Nothing, mUserID))
             Else
-                ds.Tables.Add(QueryTable("Select * From S_NoteLink Where FState<>'0' Order By FOrderID", ConnType.DATA))
+                ds.Tables.Add(SelectParams("Select * From S_NoteLink Where FState<>'0' Order By FOrderID", ConnType.DATA, Nothing))
             End If
             Return ds
         Catch ex As Exception
@@ -612,7 +592,7 @@ Public Module Fun
     ''' <summary>File of a template by its FGuid, with the "MainPath\" prefix resolved.</summary>
     Public Function ReadLinkIni_NotePath(ByVal _FGuid As String) As String
         Try
-            Dim dt As DataTable = QueryTable("Select FFileName From S_NoteLink Where FGuid=?", ConnType.DATA, Nes(_FGuid))
+            Dim dt As DataTable = SelectParams("Select FFileName From S_NoteLink Where FGuid=?", ConnType.DATA, Nothing, Nes(_FGuid))
             If dt.Rows.Count = 0 Then Return ""
             Dim p As String = Replace(Nes(dt.Rows(0)(0)), "MainPath\", _dbPath(), , , CompareMethod.Binary)
             If Not File.Exists(p) Then p = Replace(Nes(dt.Rows(0)(0)), "MainPath\", MainPath, , , CompareMethod.Binary)
@@ -626,7 +606,7 @@ Public Module Fun
     ''' <summary>FGuid of the template with the given caption.</summary>
     Public Function ReadLinkIni_GID(ByVal _Name As String) As String
         Try
-            Dim dt As DataTable = QueryTable("Select FGuid From S_NoteLink Where FType=-1 And FCaption=?", ConnType.DATA, Nes(_Name))
+            Dim dt As DataTable = SelectParams("Select FGuid From S_NoteLink Where FType=-1 And FCaption=?", ConnType.DATA, Nothing, Nes(_Name))
             If dt.Rows.Count = 0 Then Return ""
             Return Nes(dt.Rows(0)(0))
         Catch ex As Exception
@@ -637,7 +617,7 @@ Public Module Fun
 
     Public Function getNotesName(ByVal _FGuid As String) As String
         Try
-            Dim dt As DataTable = QueryTable("Select FCaption From S_NoteLink Where FGuid=?", ConnType.DATA, Nes(_FGuid))
+            Dim dt As DataTable = SelectParams("Select FCaption From S_NoteLink Where FGuid=?", ConnType.DATA, Nothing, Nes(_FGuid))
             If dt.Rows.Count = 0 Then Return ""
             Return Nes(dt.Rows(0)(0))
         Catch ex As Exception
@@ -655,12 +635,12 @@ Public Module Fun
     Public Function WriteLinkIni(ByVal _FGuid As String, ByVal _Name As String, ByVal _ImgType As Integer) As Boolean
         Try
             Dim parent As String = "-1"
-            Dim dt As DataTable = QueryTable("Select FGuid From S_NoteLink Where FType=0 And FCaption=?", ConnType.DATA, "常用票据")
+            Dim dt As DataTable = SelectParams("Select FGuid From S_NoteLink Where FType=0 And FCaption=?", ConnType.DATA, Nothing, "常用票据")
             ' 还没有"常用票据"类型时先建它(如同下载模板时建"新下载模板")，新模板才列在主界面上。
             If dt.Rows.Count > 0 Then parent = Nes(dt.Rows(0)(0)) Else parent = frmBills.AddType("常用票据", "-1")
-            dt = QueryTable("Select Max(FOrderID) From S_NoteLink Where FParent=?", ConnType.DATA, parent)
+            dt = SelectParams("Select Max(FOrderID) From S_NoteLink Where FParent=?", ConnType.DATA, Nothing, parent)
             Dim order As Integer = If(dt.Rows.Count > 0, CInt(vNes(dt.Rows(0)(0))) + 1, 0)
-            Return Execute("Insert Into S_NoteLink(FGuid,FFileName,FCaption,FParent,FType,FOrderID,FImage) Values (?,?,?,?,-1,?,?)", ConnType.DATA, _
+            Return ExecuteParams("Insert Into S_NoteLink(FGuid,FFileName,FCaption,FParent,FType,FOrderID,FImage) Values (?,?,?,?,-1,?,?)", ConnType.DATA, Nothing, _
                            _FGuid, "MainPath\files\常用票据\" & _Name & ".EvnoVan", _Name, parent, order, _ImgType) > 0
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)

@@ -17,48 +17,27 @@ Public Class frmBills
     End Sub
 
 #Region "S_NoteLink"
-    Private Shared Function Query(ByVal sql As String, ByVal ParamArray v() As Object) As DataTable
-        Using cmd As New OleDbCommand(sql, oOlecon)
-            For i As Integer = 0 To v.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, v(i))
-            Next
-            Dim ds As New DataSet
-            Dim da As New OleDbDataAdapter(cmd)
-            da.Fill(ds)
-            Return ds.Tables(0)
-        End Using
-    End Function
-
-    Private Shared Sub Exec(ByVal sql As String, ByVal ParamArray v() As Object)
-        Using cmd As New OleDbCommand(sql, oOlecon)
-            For i As Integer = 0 To v.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, v(i))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
     ''' <summary>
     ''' Adds a type under parentGuid ('-1' for the root) after its last sibling and returns its FGuid.
     ''' </summary>
     Public Shared Function AddType(ByVal name As String, ByVal parentGuid As String) As String
         Dim guid As String = (New MyGuid).NewGuid
-        Dim dt As DataTable = Query("select max(FOrderID) from S_NoteLink where FType=0 And FParent=?", parentGuid)
+        Dim dt As DataTable = SelectParams("select max(FOrderID) from S_NoteLink where FType=0 And FParent=?", ConnType.DATA, Nothing, parentGuid)
         Dim order As Integer = CInt(Fun.vNes(dt.Rows(0)(0))) + 1
-        Exec("insert into S_NoteLink(FGuid,FCaption,FParent,FType,FOrderID,FImage,FState) values (?,?,?,0,?,-1,?)", guid, name, parentGuid, order, Fun.sNes(True))
+        ExecuteParams("insert into S_NoteLink(FGuid,FCaption,FParent,FType,FOrderID,FImage,FState) values (?,?,?,0,?,-1,?)", ConnType.DATA, Nothing, guid, name, parentGuid, order, Fun.sNes(True))
         Return guid
     End Function
 
     Public Shared Sub RenameType(ByVal guid As String, ByVal name As String)
-        Exec("update S_NoteLink set FCaption=? where FGuid=? And FType=0", name, guid)
+        ExecuteParams("update S_NoteLink set FCaption=? where FGuid=? And FType=0", ConnType.DATA, Nothing, name, guid)
     End Sub
 
     ''' <summary>
     ''' A type that still holds types or templates is not deleted; returns whether it was.
     ''' </summary>
     Public Shared Function DeleteType(ByVal guid As String) As Boolean
-        If Query("select FGuid from S_NoteLink where FParent=?", guid).Rows.Count > 0 Then Return False
-        Exec("delete from S_NoteLink where FGuid=? And FType=0", guid)
+        If SelectParams("select FGuid from S_NoteLink where FParent=?", ConnType.DATA, Nothing, guid).Rows.Count > 0 Then Return False
+        ExecuteParams("delete from S_NoteLink where FGuid=? And FType=0", ConnType.DATA, Nothing, guid)
         Return True
     End Function
 
@@ -67,9 +46,9 @@ Public Class frmBills
     ''' renumbered 0, 1, 2... in their new order. Returns False at either end.
     ''' </summary>
     Public Shared Function MoveOrder(ByVal guid As String, ByVal direction As TypeMove) As Boolean
-        Dim row As DataTable = Query("select FParent,FType from S_NoteLink where FGuid=?", guid)
+        Dim row As DataTable = SelectParams("select FParent,FType from S_NoteLink where FGuid=?", ConnType.DATA, Nothing, guid)
         If row.Rows.Count = 0 Then Return False
-        Dim sibs As DataTable = Query("select FGuid from S_NoteLink where FParent=? And FType=? order by FOrderID", row.Rows(0)("FParent"), row.Rows(0)("FType"))
+        Dim sibs As DataTable = SelectParams("select FGuid from S_NoteLink where FParent=? And FType=? order by FOrderID", ConnType.DATA, Nothing, row.Rows(0)("FParent"), row.Rows(0)("FType"))
         Dim list As New List(Of String)
         For Each r As DataRow In sibs.Rows
             list.Add(Fun.Nes(r(0)))
@@ -79,7 +58,7 @@ Public Class frmBills
         If i < 0 Or j < 0 Or j >= list.Count Then Return False
         list(i) = list(j) : list(j) = guid
         For k As Integer = 0 To list.Count - 1
-            Exec("update S_NoteLink set FOrderID=? where FGuid=?", k, list(k))
+            ExecuteParams("update S_NoteLink set FOrderID=? where FGuid=?", ConnType.DATA, Nothing, k, list(k))
         Next
         Return True
     End Function
@@ -88,12 +67,12 @@ Public Class frmBills
     ''' Puts a template under another type, after that type's last template.
     ''' </summary>
     Public Shared Sub MoveToType(ByVal guid As String, ByVal typeGuid As String)
-        Dim dt As DataTable = Query("select max(FOrderID) from S_NoteLink where FType=-1 And FParent=?", typeGuid)
-        Exec("update S_NoteLink set FParent=?,FOrderID=? where FGuid=? And FType=-1", typeGuid, CInt(Fun.vNes(dt.Rows(0)(0))) + 1, guid)
+        Dim dt As DataTable = SelectParams("select max(FOrderID) from S_NoteLink where FType=-1 And FParent=?", ConnType.DATA, Nothing, typeGuid)
+        ExecuteParams("update S_NoteLink set FParent=?,FOrderID=? where FGuid=? And FType=-1", ConnType.DATA, Nothing, typeGuid, CInt(Fun.vNes(dt.Rows(0)(0))) + 1, guid)
     End Sub
 
     Public Shared Sub SetIcon(ByVal guid As String, ByVal image As Integer)
-        Exec("update S_NoteLink set FImage=? where FGuid=? And FType=-1", image, guid)
+        ExecuteParams("update S_NoteLink set FImage=? where FGuid=? And FType=-1", ConnType.DATA, Nothing, image, guid)
     End Sub
 #End Region
 
@@ -147,7 +126,7 @@ Public Class frmBills
     ''' </summary>
     Private Sub LoadTree(ByVal selGuid As String)
         Try
-            mLink = Query("select * from S_NoteLink")
+            mLink = SelectParams("select * from S_NoteLink", ConnType.DATA, Nothing)
             tvNote.BeginUpdate()
             tvNote.Nodes.Clear()
             AddNodes(tvNote.Nodes, "-1")

@@ -63,7 +63,7 @@ Partial Public Class frmDemand
             If Not OpenConnections(ReadLinkIni_NotePath(sNote), ConnType.Template) Then Exit Sub
             PrintSetingVH(ev, _ImgWidth, _ImgHeight, _PrintView, "")
             Dim dt As DataTable = SelectRecord("Select * From S_PartProperty where FIsDel=0 And FNoteID ='" & Replace(sNote, "'", "''") & "'", ConnType.Template, True).Tables(0)
-            Dim dtVal As DataTable = ParamSelect("select FGuid,FContext from S_Data where InfoID=? and FNoteID=?", pd, sNote)
+            Dim dtVal As DataTable = SelectParams("select FGuid,FContext from S_Data where InfoID=? and FNoteID=?", ConnType.DATA, False, pd, sNote)
             If dt Is Nothing OrElse dtVal Is Nothing Then Exit Sub
             Dim vals As New Dictionary(Of String, String)
             For Each dr As DataRow In dtVal.Rows

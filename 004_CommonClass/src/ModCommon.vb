@@ -353,6 +353,52 @@ Public Module ModCommon
     End Function
 #End Region
 
+#Region "  参数查询函数 SelectParams / ExecuteParams "
+    '*******************************************************************
+    '程序说明：? 参数按顺序取 values。出错时 ShowError 为 Nothing 则抛出，
+    '          否则记日志（True 时再提示）并返回 Nothing / -1。
+    '*********************************************************************
+    Public Function SelectParams(ByVal selectCommand As String, ByVal _cnType As ConnType, ByVal ShowError As Boolean? _
+                                 , ByVal ParamArray values() As Object) As DataTable
+        Try
+            Using cmd As New OleDbCommand(selectCommand, If(_cnType = ConnType.Template, Templcn, oOlecon))
+                For Each v As Object In values
+                    cmd.Parameters.AddWithValue("?", v)
+                Next
+                Dim dt As New DataTable
+                Using adp As New OleDbDataAdapter(cmd)
+                    adp.Fill(dt)
+                End Using
+                Return dt
+            End Using
+        Catch ex As Exception
+            If Not ShowError.HasValue Then Throw
+            WriteErrorLogs(ex.ToString())
+            If ShowError Then MsgShow(ex, "43001", "查询出现异常！")
+            Return Nothing
+        End Try
+    End Function
+
+    Public Function ExecuteParams(ByVal selectCommand As String, ByVal _cnType As ConnType, ByVal ShowError As Boolean? _
+                                  , ByVal ParamArray values() As Object) As Integer
+        Try
+            Dim cn As OleDbConnection = If(_cnType = ConnType.Template, Templcn, oOlecon)
+            Using cmd As New OleDbCommand(selectCommand, cn)
+                For Each v As Object In values
+                    cmd.Parameters.AddWithValue("?", v)
+                Next
+                If cn.State <> ConnectionState.Open Then cn.Open()
+                Return cmd.ExecuteNonQuery()
+            End Using
+        Catch ex As Exception
+            If Not ShowError.HasValue Then Throw
+            WriteErrorLogs(ex.ToString())
+            If ShowError Then MsgShow(ex, "43002", "执行出现异常！")
+            Return -1
+        End Try
+    End Function
+#End Region
+
 #Region "  字符串处理函数  CheckSQL "
     '*******************************************************************
     '程序名称：处理在SQL语句中产生特殊符号'的函数

@@ -245,20 +245,6 @@ Namespace NControls
 
 #Region "读取和保存"
 
-        ''' <summary>带 ? 参数在模板文件上查询。</summary>
-        Private Shared Function QueryTemplate(ByVal sql As String, ByVal ParamArray args() As Object) As DataTable
-            Dim cmd As New CommonClass.OleDbCommand(sql, Templcn)
-            For Each a As Object In args
-                cmd.Parameters.AddWithValue("?", a)
-            Next
-            Dim adp As New CommonClass.OleDbDataAdapter(cmd)
-            Dim dt As New DataTable
-            adp.Fill(dt)
-            cmd.Dispose()
-            adp.Dispose()
-            Return dt
-        End Function
-
         Private Shared Function ExecTemplate(ByVal sql As String, ByVal args As List(Of Object)) As Integer
             Dim cmd As New CommonClass.OleDbCommand(sql, Templcn)
             For Each a As Object In args
@@ -277,7 +263,7 @@ Namespace NControls
             Try
                 designer1.ClearItems()
                 NControls.Designer.Current = designer1
-                Dim dtBase As DataTable = QueryTemplate("Select * From S_Base")
+                Dim dtBase As DataTable = SelectParams("Select * From S_Base", ConnType.Template, Nothing)
                 If dtBase.Rows.Count > 0 Then
                     Dim r As DataRow = dtBase.Rows(0)
                     NoteID = Nes(r("FNoteID"))
@@ -295,7 +281,7 @@ Namespace NControls
                         designer1.BackgroundImageLayout = ImageLayout.Stretch
                     End If
                 End If
-                Dim dt As DataTable = QueryTemplate("Select * From S_PartProperty Where FIsDel=0 And FNoteID=?", NoteID)
+                Dim dt As DataTable = SelectParams("Select * From S_PartProperty Where FIsDel=0 And FNoteID=?", ConnType.Template, Nothing, NoteID)
                 For i As Integer = dt.Rows.Count - 1 To 0 Step -1
                     Dim it As DrawItemBase = LoadItem(dt.Rows(i))
                     If it Is Nothing Then Continue For
@@ -614,7 +600,7 @@ Namespace NControls
                     ExecTemplate("Update " & t & " Set FNoteID=? Where FNoteID=?", New List(Of Object) From {NoteID, oldID})
                 Next
                 ExecTemplate("Update S_Base Set FNoteName=?", New List(Of Object) From {name})
-                Dim dt As DataTable = QueryTemplate("Select FImgTypeID From S_Base")
+                Dim dt As DataTable = SelectParams("Select FImgTypeID From S_Base", ConnType.Template, Nothing)
                 WriteLinkIni(NoteID, name, If(dt.Rows.Count > 0, vNes(dt.Rows(0)(0)), 1))
                 LoadControls()
                 FilePath = path
