@@ -245,17 +245,6 @@ Namespace NControls
 
 #Region "读取和保存"
 
-        Private Shared Function ExecTemplate(ByVal sql As String, ByVal args As List(Of Object)) As Integer
-            Dim cmd As New CommonClass.OleDbCommand(sql, Templcn)
-            For Each a As Object In args
-                cmd.Parameters.AddWithValue("?", a)
-            Next
-            If Templcn.State = ConnectionState.Closed Then Templcn.Open()
-            Dim n As Integer = cmd.ExecuteNonQuery()
-            cmd.Dispose()
-            Return n
-        End Function
-
         ''' <summary>
         ''' 从当前模板连接读出票面(S_Base)和全部未删除的对象(S_PartProperty)，NoteID 随之设为本模板的。
         ''' </summary>
@@ -466,7 +455,7 @@ Namespace NControls
                 Dim sql As String = "Update S_Base Set FNoteName=?,FWidth=?,FHeight=?,FType=?,FBackColor=?,FIsPBackImg=?,FUpdateTime=?"
                 If imgID >= 0 Then sql &= ",FImgID=?" : args.Add(imgID)
                 args.Add(NoteID)
-                ExecTemplate(sql & " Where FNoteID=?", args)
+                ExecuteParams(sql & " Where FNoteID=?", ConnType.Template, Nothing, args.ToArray)
 
                 For Each it As DrawItemBase In designer1.Items
                     If String.IsNullOrEmpty(it.GID) Then it.GID = New MyGuid().NewGuid
@@ -484,12 +473,12 @@ Namespace NControls
                     Next
                     vals.Add(NoteID) : vals.Add(it.GID)
                     Dim names As List(Of String) = cols.ConvertAll(Function(kv) kv.Key)
-                    If ExecTemplate("Update S_PartProperty Set " & String.Join("=?,", names.ToArray) & "=? Where FNoteID=? And FGuid=? And FIsDel=0", vals) = 0 Then
-                        ExecTemplate("Insert Into S_PartProperty (" & String.Join(",", names.ToArray) & ",FNoteID,FGuid,FIsDel) Values (" & _
-                                     Replace(Space(names.Count + 2), " ", "?,") & "0)", vals)
+                    If ExecuteParams("Update S_PartProperty Set " & String.Join("=?,", names.ToArray) & "=? Where FNoteID=? And FGuid=? And FIsDel=0", ConnType.Template, Nothing, vals.ToArray) = 0 Then
+                        ExecuteParams("Insert Into S_PartProperty (" & String.Join(",", names.ToArray) & ",FNoteID,FGuid,FIsDel) Values (" & _
+                                     Replace(Space(names.Count + 2), " ", "?,") & "0)", ConnType.Template, Nothing, vals.ToArray)
                     End If
                 Next
-                ExecTemplate("Update S_PartProperty Set FIsDel=1 Where FNoteID=? And FIsDel=-1", New List(Of Object) From {NoteID})
+                ExecuteParams("Update S_PartProperty Set FIsDel=1 Where FNoteID=? And FIsDel=-1", ConnType.Template, Nothing, NoteID)
                 designer1.ChangeFlage = False
                 _ImgChanged = False
                 Save_Logs(LogMsgType.NoteDesign, eStatusType.Success)
@@ -507,7 +496,7 @@ Namespace NControls
             Select Case MessageBox.Show("是否保存本次的修改？", "信息提示", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                 Case DialogResult.Yes : Return SaveNotes()
                 Case DialogResult.No
-                    ExecTemplate("Update S_PartProperty Set FIsDel=0 Where FNoteID=? And FIsDel=-1", New List(Of Object) From {NoteID})
+                    ExecuteParams("Update S_PartProperty Set FIsDel=0 Where FNoteID=? And FIsDel=-1", ConnType.Template, Nothing, NoteID)
                     Return True
             End Select
             Return False
@@ -562,9 +551,9 @@ Namespace NControls
                     imgID = CInt(NControls.IO.InOutPut.getImageID(NoteID))
                 End If
                 Dim tNow As String = DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss")
-                ExecTemplate("Insert Into S_Base (FNoteID,FNoteName,FWidth,FHeight,FType,FBackColor,FCreateTime,FUpdateTime,FIsSystem,FImgID,FImgTypeID,FIsPBackImg) Values (?,?,?,?,?,?,?,?,0,?,?,1)", _
-                             New List(Of Object) From {NoteID, name, CInt(CM_Pixel(CDbl(frm.txtWidth.Text.Trim), 96)), CInt(CM_Pixel(CDbl(frm.txtHeight.Text.Trim), 96)), _
-                                                       frm.cmbType.SelectedIndex, frm.txtColor.BackColor.ToArgb, tNow, tNow, imgID, frm.aIndex})
+                ExecuteParams("Insert Into S_Base (FNoteID,FNoteName,FWidth,FHeight,FType,FBackColor,FCreateTime,FUpdateTime,FIsSystem,FImgID,FImgTypeID,FIsPBackImg) Values (?,?,?,?,?,?,?,?,0,?,?,1)", ConnType.Template, Nothing, _
+                             NoteID, name, CInt(CM_Pixel(CDbl(frm.txtWidth.Text.Trim), 96)), CInt(CM_Pixel(CDbl(frm.txtHeight.Text.Trim), 96)), _
+                                                       frm.cmbType.SelectedIndex, frm.txtColor.BackColor.ToArgb, tNow, tNow, imgID, frm.aIndex)
                 WriteLinkIni(NoteID, name, frm.aIndex)
                 designer1.BackgroundImage = Nothing
                 LoadControls()
@@ -597,9 +586,9 @@ Namespace NControls
                 Dim oldID As String = NoteID
                 NoteID = New MyGuid().NewGuid
                 For Each t As String In New String() {"S_Base", "S_PartProperty", "S_Img"}
-                    ExecTemplate("Update " & t & " Set FNoteID=? Where FNoteID=?", New List(Of Object) From {NoteID, oldID})
+                    ExecuteParams("Update " & t & " Set FNoteID=? Where FNoteID=?", ConnType.Template, Nothing, NoteID, oldID)
                 Next
-                ExecTemplate("Update S_Base Set FNoteName=?", New List(Of Object) From {name})
+                ExecuteParams("Update S_Base Set FNoteName=?", ConnType.Template, Nothing, name)
                 Dim dt As DataTable = SelectParams("Select FImgTypeID From S_Base", ConnType.Template, Nothing)
                 WriteLinkIni(NoteID, name, If(dt.Rows.Count > 0, vNes(dt.Rows(0)(0)), 1))
                 LoadControls()
