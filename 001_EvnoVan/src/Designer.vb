@@ -1,7 +1,3 @@
-Imports EvnoVan.NControls.DrawItem
-Imports EvnoVan.NControls.ToolBox
-Imports CommonClass
-
 Namespace NControls
 
     ''' <summary>

@@ -1,4 +1,3 @@
-Imports CommonClass
 Public Class FrmCNAcctCashReportChoose
 
     Private m_FirstLoading As Boolean = True

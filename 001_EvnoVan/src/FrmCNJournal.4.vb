@@ -4,7 +4,6 @@ Imports System.IO
 Imports Microsoft.Win32
 Imports Microsoft.VisualBasic.DateAndTime
 Imports System.Management
-Imports CommonClass
 Imports CommonClass.ModCommon
 
 Partial Public Class FrmCNJournal

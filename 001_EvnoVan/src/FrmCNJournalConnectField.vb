@@ -1,4 +1,3 @@
-Imports CommonClass
 Public Class FrmCNJournalConnectField
     Dim cmb_Temp As New ComboBox
     Dim _mGuid As String = ""

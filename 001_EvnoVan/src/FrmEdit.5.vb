@@ -1,4 +1,3 @@
-Imports CommonClass
 Partial Public Class FrmEdit
     Inherits System.Windows.Forms.Form
 

@@ -1,4 +1,3 @@
-Imports CommonClass.ModCommon
 ''' <summary>
 ''' Lists the phrases in S_Summary; when GetValue is True, a double-click returns the chosen row's
 ''' text and ID through SetValue and ValueID instead of editing.

@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports System.Windows.Forms
 Imports CommonClass
 
@@ -64,6 +65,18 @@ Public Class BaseDataTests
             grid.Rows(0).Selected = True
             Click(s, "tsDel_Click")
             Assert.Equal(1, CInt(Scalar("select count(*) from S_Summary")))
+        End Using
+    End Sub
+
+    ' A new custom class takes the first S_LevelClass slot whose name is empty.
+    <Fact>
+    Public Sub NewCustomClassTakesTheNextFreeSlot()
+        NewDataSet()
+        Using d As New EvnoVan.FrmBasicDefType
+            Dim free As MethodInfo = GetType(EvnoVan.FrmBasicDefType).GetMethod("getMaxClassID", BindingFlags.NonPublic Or BindingFlags.Instance)
+            Assert.Equal(1, free.Invoke(d, Nothing))
+            Assert.True(ModCommon.ExecuteQuerys("Update S_LevelClass set ClassName='客户' where ClassID=1"))
+            Assert.Equal(2, free.Invoke(d, Nothing))
         End Using
     End Sub
 

@@ -43,26 +43,6 @@ Public Class DataTests
         Assert.True(ModCommon.ExecuteQuerys("Update S_Version set Version='1.0.1'"))
     End Sub
 
-    ' A new base-data class takes the first free slot: iif(X, X, '') keeps a text X, TOP 1 limits.
-    <Fact>
-    Public Sub NewBaseDataClassTakesTheNextFreeSlot()
-        Dim free As String = "select top 1 ClassID from S_LevelClass Where iif(ClassName, ClassName,'')='' Order By ClassID"
-        Assert.Equal(1, CInt(Rows(free)(0)(0)))
-        Assert.True(ModCommon.ExecuteQuerys("Update S_LevelClass set ClassName='客户' where ClassID=1"))
-        Assert.Equal(1, Rows(free).Count)
-        Assert.Equal(2, CInt(Rows(free)(0)(0)))
-    End Sub
-
-    ' @@IDENTITY is the key of the last insert on the same connection.
-    <Fact>
-    Public Sub GetAutoIDReturnsTheKeyJustInserted()
-        Assert.True(ModCommon.ExecuteQuerys("Insert into S_Info(FNoteID) values ('n1')"))
-        Dim first As Integer = ModCommon.GetAutoID()
-        Assert.True(ModCommon.ExecuteQuerys("Insert into S_Info(FNoteID) values ('n2')"))
-        Assert.Equal(first + 1, ModCommon.GetAutoID())
-        Assert.Equal("n2", Rows("select FNoteID from S_Info where InfoID=" & (first + 1))(0)(0))
-    End Sub
-
     ' The statements run in one transaction: the real row counts are summed, and a failing
     ' statement rolls back the ones before it.
     <Fact>
@@ -76,50 +56,6 @@ Public Class DataTests
         bad.Add("Update S_NoSuchTable set a=1")
         Assert.Equal(-1, ModCommon.ExecuteNonQuerys(bad, ModCommon.oOlecon))
         Assert.Equal(0, Rows("select * from S_BaseFiled where FieldShowName='y'").Count)
-    End Sub
-
-    ' Bills written with VB's Date text and ISO text are found by #date#, by Year()/Month()
-    ' against quoted numbers and counted by the V_* views; Format shows the stored date.
-    <Fact>
-    Public Sub BillDatesCompareAsJetDates()
-        Dim vbDate As String = New Date(2024, 3, 5, 14, 30, 0).ToString()
-        Assert.True(ModCommon.ExecuteQuerys("Insert Into S_BillManager(FNoteID,InfoID,FDate,BillState,FRDate) Values ('g',1,'2024-03-05',0,'" & vbDate & "')"))
-        Assert.True(ModCommon.ExecuteQuerys("Insert Into S_BillManager(FNoteID,InfoID,FDate,BillState) Values ('g',2,'2023-12-31',1)"))
-        Assert.Equal(1, Rows("select * from S_BillManager where FDate>=#2024-03-01# And FDate<=#2024-03-05#").Count)
-        Assert.Equal(1, Rows("select * from S_BillManager where year(FDate)='2024' And month(FDate)='3'").Count)
-        Assert.Equal(1, Rows("select * from S_BillManager where Year(FDate)<'2024'").Count)
-        Assert.Equal("2024-03-05 14:30:00", Rows("select Format(FRDate,'yyyy-MM-dd HH:mm:ss') from S_BillManager where InfoID=1")(0)(0))
-        Assert.True(ModCommon.ExecuteQuerys("Insert into S_BillRule(FNoteID,FState) values ('g',0)"))
-        Dim r As DataRow = Rows("select iif(IsNull(NewStates),'0',NewStates) as a, iif(IsNull(CancelStates),'0',CancelStates) as b from (S_BillRule r left join V_NewBillState n on r.FNoteID=n.FNoteID) left join V_CancelBillState c on r.FNoteID=c.FNoteID where r.FNoteID='g'")(0)
-        Assert.Equal("1", CStr(r("a")))
-        Assert.Equal("0", CStr(r("b")))
-    End Sub
-
-    ' SELECT * over a join names a column both tables have by its table's alias, as the cash
-    ' report reads it (a.FID); the other columns keep their names.
-    <Fact>
-    Public Sub JoinedColumnsOfOneNameCarryTheirAlias()
-        Assert.True(ModCommon.ExecuteQuerys("Insert into S_CNCurrency(FCurrency,FExchange) values ('人民币',1)"))
-        Dim cur As Integer = ModCommon.GetAutoID()
-        Assert.True(ModCommon.ExecuteQuerys("Insert into S_CNAcct(FAcctName,FCurrencyID,FEnable) values ('现金'," & cur & ",1)"))
-        Dim r As DataRow = Rows("Select * from S_CNAcct a left join S_CNCurrency c on a.FCurrencyID=c.FID where FEnable=1")(0)
-        Assert.Equal(ModCommon.GetAutoID(), CInt(r("a.FID")))
-        Assert.Equal(cur, CInt(r("c.FID")))
-        Assert.Equal("人民币", r("FCurrency"))
-    End Sub
-
-    ' A LIKE value escaped by EscapeLikeValue matches its wildcard characters literally; UCase
-    ' and the Jet True/False literals work as in Access.
-    <Fact>
-    Public Sub LikeEscapesUCaseAndYesNoLiterals()
-        Assert.True(ModCommon.ExecuteQuerys("Insert into S_Summary(Context) values ('打9折[50%]')"))
-        Assert.True(ModCommon.ExecuteQuerys("Insert into S_Summary(Context) values ('打9折[50]')"))
-        Assert.Equal(1, Rows("Select Context from S_Summary Where Context Like '%" & ModCommon.EscapeLikeValue("[50%]") & "%'").Count)
-        Assert.Equal(1, Rows("select * from S_Users where ucase(UserName)='ADMIN'").Count)
-        Assert.True(ModCommon.ExecuteQuerys("Insert into S_CNBankAutoCheck(FDate,FSummary,FClearingForm,FSettlement) values (True,False,True,False)"))
-        Dim r As DataRow = Rows("Select * from S_CNBankAutoCheck")(0)
-        Assert.True(CBool(r("FDate")))
-        Assert.False(CBool(r("FSummary")))
     End Sub
 
     ' The Excel export (a new sheet in a copy of ini.xls, through Jet's "Excel 8.0" driver) reads

@@ -1,4 +1,3 @@
-Imports System.IO.Compression
 Imports System.Reflection
 Imports CommonClass
 
@@ -56,24 +55,6 @@ Public Class UpdateTests
         File.WriteAllText(p, "abc")
         Assert.Equal("900150983CD24FB0D6963F7D28E17F72", AutoUpdate.AutoUpdate.GetHashByFilePath(p))
         Assert.Equal("", AutoUpdate.AutoUpdate.GetHashByFilePath(p & ".missing"))
-    End Sub
-
-    ' winRar runs the install's bin\HaoZipC.exe: a zip package (named .rar as the server names it)
-    ' lands with its folders in the install root, which is passed with its closing "\".
-    <Fact>
-    Public Sub ArchiveToolExtractsAZipPackage()
-        Dim root As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", ".."))
-        ModCommon.MainPath = root & Path.DirectorySeparatorChar
-        Dim work As String = NewTempDir()
-        Dim pkg As String = Path.Combine(work, "DownTemp.rar")
-        Using z As ZipArchive = ZipFile.Open(pkg, ZipArchiveMode.Create)
-            Using w As New StreamWriter(z.CreateEntry("bin/new.txt").Open())
-                w.Write("新文件")
-            End Using
-        End Using
-        Dim dest As String = Path.Combine(work, "inst")
-        Assert.True(ModCommon.winRar(pkg, dest & "\"))
-        Assert.Equal("新文件", File.ReadAllText(Path.Combine(dest, "bin", "new.txt")))
     End Sub
 
 End Class

@@ -3,7 +3,7 @@ Imports System.ComponentModel
 Imports System.Drawing.Drawing2D
 Imports System.Runtime.Serialization
 Imports System.Drawing.Printing
-Imports CommonClass.ModCommon
+Imports EvnoVan.CommonClass.ModCommon
 #End Region
 
 Namespace NControls.DrawItem
