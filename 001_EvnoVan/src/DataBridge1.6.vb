@@ -57,8 +57,8 @@ Partial Public Class DataBridge1
     ''' <summary>打开 mCnADO。失败时提示并返回 False。</summary>
     Private Function OpenADO(ByVal _cn As String) As Boolean
         Try
-            If _cn = "" Then Return False
             If mCnADO IsNot Nothing AndAlso mCnADO.State <> 0 Then mCnADO.Close()
+            If _cn = "" Then mCnADO = Nothing : Return False
             mCnADO = New ADODB.Connection
             mCnADO.Open(_cn)
             Return True

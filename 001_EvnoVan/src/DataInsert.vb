@@ -168,7 +168,7 @@ Public Class DataInsert
                 Exit Sub
             End If
             If Nes(dgvMap.Rows(0).Cells(1).Value) = "" Then
-                MessageBox.Show("请为“" & _fields(0).Key & "”选择对应的Excel列。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show("请为" & ChrW(&H201C) & _fields(0).Key & ChrW(&H201D) & "选择对应的Excel列。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
             Dim tMin As Date = Date.MinValue, tExchange As Double = 1

@@ -777,6 +777,9 @@ Public Module Fun
                 _doc.DefaultPageSettings.Landscape = (vNes(r("FOrient")) <> 2)
                 If vNes(r("FCopies")) > 0 Then _doc.PrinterSettings.Copies = CShort(vNes(r("FCopies")))
             End If
+            ' CreatePrintPage places each field at its designer position less the margin plus the
+            ' print-set offset, so a bill's page has no margins.
+            _doc.DefaultPageSettings.Margins = New Margins(0, 0, 0, 0)
             _doc.Print()
             Return True
         Catch ex As Exception

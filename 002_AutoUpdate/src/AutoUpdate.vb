@@ -389,7 +389,7 @@ Public Class AutoUpdate
                         FileMoves(loadPath + "bin\CommonClass(1).dll", loadPath + "bin\CommonClass.dll")
                         If MessageBox.Show("更新完成，是否重新打开票据软件？", msgTitle, MessageBoxButtons.OKCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = System.Windows.Forms.DialogResult.OK Then
                             If System.IO.File.Exists(loc) Then
-                                System.Diagnostics.Process.Start(loc)
+                                System.Diagnostics.Process.Start(loc.Replace("\", IO.Path.DirectorySeparatorChar))
                             End If
 
                             System.GC.Collect()

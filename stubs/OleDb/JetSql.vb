@@ -4,7 +4,8 @@
 '   True/False -> -1/0; IsNull(x) -> JetIsNull(x); @@IDENTITY -> last_insert_rowid() (per connection); & -> ||;
 '   "text" -> 'text'; Year()/Month() compared with a quoted number -> compared with the number;
 '   LIKE '..[x]..' (ModCommon.EscapeLikeValue) -> LIKE '..\x..' ESCAPE '\';
-'   a quoted VB date text ('2024/1/5 9:30:00', '01/05/2024') -> the ISO text the data holds.
+'   a quoted VB date text ('2024/1/5 9:30:00', '01/05/2024') -> the ISO text the data holds;
+'   a time alone ('12:00:00 AM') is that time on Jet's day zero, 1899-12-30.
 ' Functions: IsNull(x), iif(c,a,b) (Jet: text that is not a number counts as true, Null as
 ' false, and all three arguments are evaluated), Year, Month, UCase, Format(v, fmt).
 ' Results name a column that two tables of a join give as Jet does: "alias.column".
@@ -16,6 +17,7 @@ Imports Mono.Data.Sqlite
 Friend Module JetSql
 
     Private ReadOnly DateShape As New Regex("^(\d{4}[-/]\d{1,2}[-/]\d{1,2}|\d{1,2}/\d{1,2}/\d{4})( +\d{1,2}:\d{1,2}(:\d{1,2}(\.\d+)?)?( *[AP]M)?)?$", RegexOptions.IgnoreCase)
+    Private ReadOnly TimeShape As New Regex("^\d{1,2}:\d{1,2}:\d{1,2}( *[AP]M)?$", RegexOptions.IgnoreCase)
     Private ReadOnly QuotedYearMonth As New Regex("\b(year|month)(\s*\([^()]*\)\s*(?:<>|<=|>=|=|<|>)\s*)'(\d+)'", RegexOptions.IgnoreCase)
     Private ReadOnly DateFormats() As String = {"yyyy-M-d", "yyyy-M-d H:m", "yyyy-M-d H:m:s", "yyyy/M/d", "yyyy/M/d H:m", "yyyy/M/d H:m:s", "M/d/yyyy", "M/d/yyyy H:m:s", "M/d/yyyy h:m:s tt", "M/d/yyyy H:m"}
 
@@ -29,9 +31,13 @@ Friend Module JetSql
         Next
     End Sub
 
-    ''' <summary>The text as a date when it is written as one (ISO, VB's Date text of this culture, or US order).</summary>
+    ''' <summary>The text as a date when it is written as one (ISO, VB's Date text of this culture, US order, or a time alone).</summary>
     Function ParseDate(ByVal s As String, ByRef d As Date) As Boolean
         s = s.Trim()
+        If TimeShape.IsMatch(s) AndAlso Date.TryParse(s, CultureInfo.InvariantCulture, DateTimeStyles.NoCurrentDateDefault, d) Then
+            d = New Date(1899, 12, 30).Add(d.TimeOfDay)
+            Return True
+        End If
         If Not DateShape.IsMatch(s) Then Return False
         Return Date.TryParse(s, CultureInfo.CurrentCulture, DateTimeStyles.None, d) _
             OrElse Date.TryParseExact(s, DateFormats, CultureInfo.InvariantCulture, DateTimeStyles.AllowWhiteSpaces, d)

@@ -154,30 +154,34 @@ Public Class BillEntryTests
         End Using
     End Sub
 
-    ' The printed page puts a field at its place less the page margin plus the printer offset:
-    ' label 备注 at (101, 51), margin (20, 10), offset (30, 15) gives (111, 56); the preview draws at (101, 51).
+    ' A printed bill (Fun.setPrint, into a preview controller) puts each field where the preview
+    ' draws it, label 备注 at (101, 51), moved right and down by the print-set offset (38 pixels, 10 mm).
     <Fact>
     Public Sub PrintedPageMovesFieldsByTheOffset()
         OpenBlankDataSet()
         Dim f As String = OpenBillTemplate()
         ModCommon.PrintFile = Path.Combine(Path.GetTempPath(), "print_" & Guid.NewGuid().ToString("N") & ".xml")
-        Dim ds As New DataSet("Print")
-        Dim t As DataTable = ds.Tables.Add("PrintSet")
-        For Each col As String In {"FNoteID", "FPrinterName", "FAdjustX", "FAdjustY", "FPaperName", "FWidth", "FHeight", "FCopies", "FOrient"}
-            t.Columns.Add(col)
-        Next
-        t.Rows.Add(Note, "", 30, 15, "A4", 827, 1169, 1, 2)
-        ds.WriteXml(ModCommon.PrintFile, XmlWriteMode.WriteSchema)
         Using e As FrmEdit = OpenEditor(f)
-            Dim m As MethodInfo = e.GetType().GetMethod("CreatePrintPage", BindingFlags.Instance Or BindingFlags.NonPublic)
-            For Each view As Boolean In {False, True}
-                Using bmp As New Bitmap(600, 300), g As Graphics = Graphics.FromImage(bmp)
-                    g.Clear(Color.White)
-                    m.Invoke(e, New Object() {New PrintPageEventArgs(g, New Rectangle(20, 10, 500, 250), New Rectangle(0, 0, 600, 300), New PageSettings()), view})
-                    Dim x As Integer = If(view, 101, 111), y As Integer = If(view, 51, 56)
-                    Assert.True(Ink(bmp, x, y, 60, 20), "label not at " & x & "," & y)
-                    Assert.False(Ink(bmp, x + 100, y, 40, 20))
-                End Using
+            Using bmp As New Bitmap(600, 300), g As Graphics = Graphics.FromImage(bmp)
+                g.Clear(Color.White)
+                e.GetType().GetMethod("CreatePrintPage", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(e, New Object() {New PrintPageEventArgs(g, New Rectangle(100, 100, 400, 100), New Rectangle(0, 0, 600, 300), New PageSettings()), True})
+                Assert.True(Ink(bmp, 101, 51, 60, 20), "preview")
+            End Using
+            Dim doc As PrintDocument = C(e, "mPrintDoc")
+            For Each offset As Integer In {0, 38}
+                Dim ds As New DataSet("Print")
+                Dim t As DataTable = ds.Tables.Add("PrintSet")
+                For Each col As String In {"FNoteID", "FPrinterName", "FAdjustX", "FAdjustY", "FPaperName", "FWidth", "FHeight", "FCopies", "FOrient"}
+                    t.Columns.Add(col)
+                Next
+                t.Rows.Add(Note, "", offset, offset, "A4", 827, 1169, 1, 2)
+                ds.WriteXml(ModCommon.PrintFile, XmlWriteMode.WriteSchema)
+                Dim pages As New PreviewPrintController
+                doc.PrintController = pages
+                Assert.True(Fun.setPrint(doc, Note, 0))
+                Dim page As Bitmap = pages.GetPreviewPageInfo()(0).Image
+                Assert.True(Ink(page, 101 + offset, 51 + offset, 60, 20), "label not at offset " & offset)
+                Assert.False(Ink(page, 201 + offset, 51 + offset, 40, 20))
             Next
         End Using
     End Sub
