@@ -357,13 +357,12 @@ Partial Public Class DataBridge1
             Dim sel As New DataColumn("F_Selected", GetType(Boolean))
             sel.DefaultValue = False
             dt.Columns.Add(sel)
-            sel.SetOrdinal(0)
             For Each r As DataRow In dt.Rows
                 r("F_Selected") = False
             Next
-            dt.DefaultView.RowFilter = _filter
             dsData = New DataSet
             dsData.Tables.Add(dt)
+            dt.DefaultView.RowFilter = _filter
             dgData.DataSource = dt
             cmData = CType(Me.BindingContext(dt), CurrencyManager)
             Me.Cursor = Cursors.Default

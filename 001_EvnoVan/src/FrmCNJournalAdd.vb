@@ -32,10 +32,11 @@ Public Class FrmCNJournalAdd
             dt = SelectParams("Select * from S_CNDBSet", ConnType.DATA, True)
             If dt IsNot Nothing AndAlso dt.Rows.Count > 0 Then
                 Dim r As DataRow = dt.Rows(0)
-                Dim tMap() As Object = {"Fpzh", txtVoucherNum, "Fcnbh", txtCashierNum, "Fjsfs", txtSettlement, "Fjsh", txtSettlementNum, "Fzy", txtSummary, _
-                                        "Fbm", txtDepartMent, "Ffkr", txtPersonnel, "Fwldw", txtBType, "Fhsxm", txtCheckProject}
-                For k As Integer = 0 To tMap.Length - 1 Step 2
-                    If Not Fun.bNes(CInt(Fun.vNes(r(tMap(k))))) Then mMust.Add(tMap(k), tMap(k + 1))
+                ' Each setting with its text box and the box's caption, which the message names.
+                Dim tMap() As Object = {"Fpzh", txtVoucherNum, Label3, "Fcnbh", txtCashierNum, Label2, "Fjsfs", txtSettlement, Label5, "Fjsh", txtSettlementNum, Label6, _
+                                        "Fzy", txtSummary, Label14, "Fbm", txtDepartMent, Label9, "Ffkr", txtPersonnel, Label10, "Fwldw", txtBType, Label12, "Fhsxm", txtCheckProject, Label11}
+                For k As Integer = 0 To tMap.Length - 1 Step 3
+                    If Not Fun.bNes(CInt(Fun.vNes(r(tMap(k))))) Then mMust.Add(tMap(k + 2).Text.TrimEnd("："c), tMap(k + 1))
                 Next
                 mAutoNum = Not Fun.bNes(CInt(Fun.vNes(r("FcnbhAuto"))))
             End If
@@ -102,7 +103,7 @@ Public Class FrmCNJournalAdd
             End If
             For Each k As KeyValuePair(Of String, TextBox) In mMust
                 If k.Value.Text.Trim = "" Then
-                    MessageBox.Show(FieldCaption(k.Value) & "为必填项。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show(k.Key & "为必填项。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     k.Value.Focus()
                     Exit Sub
                 End If
@@ -145,14 +146,6 @@ Public Class FrmCNJournalAdd
             ModCommon.MsgShow(ex, "CN00120", "", "")
         End Try
     End Sub
-
-    ''' <summary>The caption of the label left of a text box, without its colon.</summary>
-    Private Function FieldCaption(ByVal _t As TextBox) As String
-        For Each c As Control In Me.Controls
-            If TypeOf c Is Label AndAlso c.Top = _t.Top + 4 AndAlso c.Left = _t.Left - 78 Then Return c.Text.TrimEnd("："c)
-        Next
-        Return _t.Name
-    End Function
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()

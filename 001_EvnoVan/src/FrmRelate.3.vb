@@ -262,6 +262,7 @@ Partial Public Class FrmRelate
             For Each c As DataColumn In _rs.Row.Table.Columns
                 RelateDataBridge(c.ColumnName, Nes(_rs(c.ColumnName)))
             Next
+            BillExpr.ApplyExpressions(drawDesigner)
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
         End Try

@@ -350,6 +350,8 @@ err:
             ' The SaveNoteData result codes are 0 saved, -1 failed, 1 voided, and 2 printed; any
             ' other value falls into the printed branch.
             If ss = 0 Then
+                ' The saved bill (a new one or a copy gets its id in sData) is the one 删单 deletes.
+                ifoID = InfoID
                 If _sMsg = True Then
                     MessageBox.Show("保存成功！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
