@@ -1,3 +1,4 @@
+Imports System.Linq
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports CommonClass
@@ -19,6 +20,7 @@ Public Class DataBridgeTests
         End While
         Dim f As String = Path.Combine(Path.GetTempPath(), "src_" & Guid.NewGuid().ToString("N") & ".mdb")
         File.Copy(Path.Combine(d.FullName, "ini", "tempdb.db"), f)
+        ModCommon.iniExcel = Path.Combine(d.FullName, "ini", "ini.xls")
         Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & f)
             cn.Open()
             For Each s As String In {"Create Table 付款 (收款人 TEXT, 金额 DOUBLE, 日期 TEXT)",
@@ -50,6 +52,19 @@ Public Class DataBridgeTests
         Invoke(b, "btnNext_Click", b, EventArgs.Empty)
         Return b
     End Function
+
+    ''' <summary>Runs one of the bridge's handlers, answering the dialog of that type name it opens.</summary>
+    Private Shared Sub Answer(ByVal b As DataBridge1, ByVal handler As String, ByVal dialog As String, ByVal reply As Action(Of Form))
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   For Each fm As Form In Application.OpenForms
+                                       If fm.GetType().Name = dialog Then t.Stop() : reply(fm) : Exit For
+                                   Next
+                               End Sub
+            t.Start()
+            Click(b, handler)
+        End Using
+    End Sub
 
     Private Shared Function MapOf(ByVal b As DataBridge1) As Dictionary(Of String, String)
         Dim m As New Dictionary(Of String, String)
@@ -86,8 +101,9 @@ Public Class DataBridgeTests
         End Using
     End Sub
 
-    ' Rows 1 and 2 of three selected: two bills, each with its own S_Info id, one bill manager
-    ' row and the mapped values; the third row is not imported.
+    ' 过滤 收款人 = 李四 shows that row alone. Rows 1 and 2 of three selected: two bills, each with
+    ' its own S_Info id, one bill manager row and the mapped values; the third row is not imported;
+    ' 引出 saves the two with the source's columns, the tick column left out.
     <Fact>
     Public Sub ImportMakesOneBillPerSelectedRow()
         OpenBlankDataSet()
@@ -97,6 +113,15 @@ Public Class DataBridgeTests
                 r.Cells(0).Value = If(Fun.Nes(r.Cells(1).Value) = "金额" Or Fun.Nes(r.Cells(1).Value) = "收款人", Fun.Nes(r.Cells(1).Value), "")
             Next
             Invoke(b, "btnNext1_Click", b, EventArgs.Empty)
+            Answer(b, "tsFilter_Click", "DataBridgeFilter", Sub(f)
+                                                               Field(Of ComboBox)(f, "cbxField").SelectedItem = "收款人"
+                                                               Field(Of ComboBox)(f, "cbxOp").SelectedItem = "="
+                                                               Field(Of TextBox)(f, "txtValue").Text = "李四"
+                                                               Field(Of Button)(f, "_btnOK").PerformClick()
+                                                           End Sub)
+            Assert.Equal(1, b.cmData.Count)
+            Assert.Equal("李四", CType(b.cmData.Current, DataRowView)("收款人"))
+            Click(b, "tsRefresh_Click")
             ' The rows are ticked in the data itself, with the grid let go of it first so that its
             ' cell editor does not write its own value back.
             C(b, "dgData").DataSource = Nothing
@@ -114,6 +139,20 @@ Public Class DataBridgeTests
                     t.Start()
                     Invoke(ins, "btnOK_Click", ins, EventArgs.Empty)
                 End Using
+            End Using
+            Dim xls As String = Path.Combine(Path.GetTempPath(), "bridge_" & Guid.NewGuid().ToString("N") & ".xls")
+            C(b, "dgData").DataSource = data
+            Answer(b, "tsExcel_Click", "DialogForm", Sub(f)
+                                                         Dim dlg As Object = Field(Of Object)(f, "owner")
+                                                         CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox).Text = xls
+                                                         CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), Button).PerformClick()
+                                                     End Sub)
+            Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & xls & ";Extended Properties=Excel 8.0;")
+                cn.Open()
+                Dim sheet As New DataSet
+                Call New OleDbDataAdapter(New OleDbCommand("Select * From [" & cn.GetSchema("Tables").Rows(1)("TABLE_NAME") & "]", cn)).Fill(sheet)
+                Assert.Equal({"收款人", "金额", "日期"}, sheet.Tables(0).Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).ToArray())
+                Assert.Equal(2, sheet.Tables(0).Rows.Count)
             End Using
         End Using
         Assert.Equal(2, CInt(Scalar("Select Count(*) From S_BillManager Where FNoteID='" & Note & "'")))
