@@ -167,6 +167,7 @@ Public Class BillEntryTests
                 e.GetType().GetMethod("CreatePrintPage", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(e, New Object() {New PrintPageEventArgs(g, New Rectangle(100, 100, 400, 100), New Rectangle(0, 0, 600, 300), New PageSettings()), True})
                 Assert.True(Ink(bmp, 101, 51, 60, 20), "preview")
             End Using
+            Assert.True(PrinterSettings.InstalledPrinters.Count > 0, "no printer: start cupsd with a default queue (see .ci/run)")
             Dim doc As PrintDocument = C(e, "mPrintDoc")
             For Each offset As Integer In {0, 38}
                 Dim ds As New DataSet("Print")
