@@ -780,6 +780,7 @@ Public Module Fun
             ' CreatePrintPage places each field at its designer position less the margin plus the
             ' print-set offset, so a bill's page has no margins.
             _doc.DefaultPageSettings.Margins = New Margins(0, 0, 0, 0)
+            If Not TypeOf _doc.PrintController Is PagePicturePrintController Then _doc.PrintController = New PagePicturePrintController(_doc.PrintController)
             _doc.Print()
             Return True
         Catch ex As Exception
@@ -787,6 +788,47 @@ Public Module Fun
             Return False
         End Try
     End Function
+
+    ''' <summary>
+    ''' Prints each page as a picture drawn at the printer's resolution in the same page units: Mono's
+    ''' printer surfaces (libgdiplus) place text at the wrong scale and clip text drawn in a box,
+    ''' while a picture lands where it is drawn.
+    ''' </summary>
+    Private Class PagePicturePrintController
+        Inherits PrintController
+        Private ReadOnly _printer As PrintController
+        Private _page As Graphics
+        Private _picture As Bitmap
+
+        Public Sub New(ByVal printer As PrintController)
+            _printer = printer
+        End Sub
+
+        Public Overrides Sub OnStartPrint(ByVal document As PrintDocument, ByVal e As PrintEventArgs)
+            _printer.OnStartPrint(document, e)
+        End Sub
+
+        Public Overrides Function OnStartPage(ByVal document As PrintDocument, ByVal e As PrintPageEventArgs) As Graphics
+            _page = _printer.OnStartPage(document, e)
+            Dim k As Single = _page.DpiX / 100
+            _picture = New Bitmap(CInt(e.PageBounds.Width * k), CInt(e.PageBounds.Height * k))
+            _picture.SetResolution(_page.DpiX, _page.DpiY)
+            Dim g As Graphics = Graphics.FromImage(_picture)
+            g.ScaleTransform(k, k)
+            Return g
+        End Function
+
+        Public Overrides Sub OnEndPage(ByVal document As PrintDocument, ByVal e As PrintPageEventArgs)
+            e.Graphics.Dispose()
+            _page.DrawImage(_picture, 0, 0, e.PageBounds.Width, e.PageBounds.Height)
+            _picture.Dispose()
+            _printer.OnEndPage(document, e)
+        End Sub
+
+        Public Overrides Sub OnEndPrint(ByVal document As PrintDocument, ByVal e As PrintEventArgs)
+            _printer.OnEndPrint(document, e)
+        End Sub
+    End Class
 #End Region
 
 #Region "文本"
