@@ -263,6 +263,7 @@ Partial Public Class DataBridge1
             Me.Cursor = Cursors.WaitCursor
             ' Exporting needs a bound grid. Otherwise the user is told there is nothing to export.
             If dgData.DataSource Is Nothing = False Then
+                cmData.EndCurrentEdit()
                 Dim ds As DataSet = dsData
                 ' Works on a copy, so the rows shown in the grid are left unchanged. Clone below
                 ' gives the same columns with no rows.

@@ -217,6 +217,7 @@ Partial Public Class DataBridge1
         Try
             Me.Cursor = Cursors.WaitCursor
             If dgData.DataSource Is Nothing = False Then
+                cmData.EndCurrentEdit()
                 Dim dt As DataTable, _dsData As DataSet, _dtCopy As DataTable
                 _dsData = dsData
                 dt = _dsData.Tables(0).Copy

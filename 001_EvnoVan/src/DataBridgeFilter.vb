@@ -7,6 +7,7 @@ Public Class DataBridgeFilter
     Inherits System.Windows.Forms.Form
 
     Private ReadOnly mBridge As DataBridge1
+    Private ReadOnly mData As DataTable
     Private ReadOnly cbxField As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Point(12, 12), .Width = 150}
     Private ReadOnly cbxOp As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Point(170, 12), .Width = 70}
     Private ReadOnly txtValue As New TextBox With {.Location = New Point(248, 12), .Width = 150}
@@ -15,6 +16,7 @@ Public Class DataBridgeFilter
 
     Public Sub New(ByVal _dt As DataTable, ByVal _bridge As DataBridge1)
         mBridge = _bridge
+        mData = _dt
         Me.Text = "过滤"
         Me.Icon = GetIcon()
         Me.FormBorderStyle = FormBorderStyle.FixedDialog
@@ -38,6 +40,12 @@ Public Class DataBridgeFilter
         Dim col As String = "[" & cbxField.Text.Replace("]", "\]") & "]"
         Dim v As String = txtValue.Text.Replace("'", "''")
         If cbxOp.Text = "包含" Then Return "Convert(" & col & ",'System.String') Like '%" & v.Replace("[", "[[]").Replace("%", "[%]").Replace("*", "[*]") & "%'"
+        '比较大小：值和该列各行都是数字时按数字比较
+        Dim num As Boolean = cbxOp.SelectedIndex > 2 AndAlso IsNumeric(txtValue.Text)
+        For Each r As DataRow In mData.Rows
+            If Not IsDBNull(r(cbxField.Text)) AndAlso Not IsNumeric(r(cbxField.Text)) Then num = False
+        Next
+        If num Then Return "Convert(" & col & ",'System.Double') " & cbxOp.Text & " " & CDbl(txtValue.Text).ToString(Globalization.CultureInfo.InvariantCulture)
         Return "Convert(" & col & ",'System.String') " & cbxOp.Text & " '" & v & "'"
     End Function
 

@@ -42,8 +42,14 @@ Partial Public Class Dates
         Me.BorderStyle = IIf(val, BorderStyle.FixedSingle, BorderStyle.None)
     End Sub
 
-    ''' <summary>显示或隐藏分隔标签(datechoose 按 showtag 处理)。</summary>
+    ''' <summary>显示或隐藏分隔标签(datechoose 按 showtag 处理)，各段保持已设好的宽度和位置(如模板保存的宽度)。</summary>
     Private Sub stag(ByVal val As Boolean)
-        If Not dateval Is Nothing Then datechoose(dateval)
+        If dateval Is Nothing Then Exit Sub
+        Dim lbls() As Label = {lblShowYear, lblYear, lblShowMonth, lblMonth, lblShowDay, lblDay}
+        Dim keep() As Rectangle = Array.ConvertAll(lbls, Function(l) l.Bounds)
+        datechoose(dateval)
+        For i As Integer = 0 To lbls.Length - 1
+            lbls(i).Bounds = keep(i)
+        Next
     End Sub
 End Class

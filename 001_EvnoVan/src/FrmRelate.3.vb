@@ -510,7 +510,7 @@ Partial Public Class FrmRelate
     Private Sub CreatePrintPage(ByVal ev As PrintPageEventArgs, ByVal _PrintView As Boolean)
         Try
             Dim g As Graphics = ev.Graphics
-            PrintSetingVH(ev, drawDesigner.Width, drawDesigner.Height, _PrintView, "")
+            PrintSetingVH(ev, drawDesigner.Width, drawDesigner.Height, _PrintView, RelateNoteID)
             Dim xx As Integer = 0, yy As Integer = 0
             If Not _PrintView Then
                 xx = ev.MarginBounds.Left - _X

@@ -63,11 +63,12 @@ Partial Public Class frmDemand
             If Not OpenConnections(ReadLinkIni_NotePath(sNote), ConnType.Template) Then Exit Sub
             PrintSetingVH(ev, _ImgWidth, _ImgHeight, _PrintView, "")
             Dim dt As DataTable = SelectRecord("Select * From S_PartProperty where FIsDel=0 And FNoteID ='" & Replace(sNote, "'", "''") & "'", ConnType.Template, True).Tables(0)
-            Dim dtVal As DataTable = SelectParams("select FGuid,FContext from S_Data where InfoID=? and FNoteID=?", ConnType.DATA, False, pd, sNote)
+            Dim dtVal As DataTable = SelectParams("select FGuid,FContext,FIntContext from S_Data where InfoID=? and FNoteID=?", ConnType.DATA, False, pd, sNote)
             If dt Is Nothing OrElse dtVal Is Nothing Then Exit Sub
-            Dim vals As New Dictionary(Of String, String)
+            Dim vals As New Dictionary(Of String, String), amounts As New Dictionary(Of String, Double)
             For Each dr As DataRow In dtVal.Rows
                 vals(Nes(dr("FGuid"))) = Nes(dr("FContext"))
+                amounts(Nes(dr("FGuid"))) = vNes(dr("FIntContext"))
             Next
             Dim g As Graphics = ev.Graphics
             Dim mx As Integer = 0, my As Integer = 0
@@ -100,6 +101,13 @@ Partial Public Class frmDemand
                 Select Case sType
                     Case "Edit", "DropDown"
                         If sType = "Edit" AndAlso text = "" Then text = Nes(dr("FLabText"))
+                        If sType = "Edit" AndAlso text.Trim <> "" Then
+                            '金额转换、前缀和后缀与录入界面的 mEdits 相同
+                            Dim ed As New mEdits With {.showMode = vNes(dr("FTextMode")), .moneyChangeMode = vNes(dr("FCuyChange")), .BigNumPara = vNes(dr("FPara")), .haveWord = iNes(dr("FWords")), .prefix = vNes(dr("FPre")), .postfix = Nes(dr("FSuf")), .context = text}
+                            ed.gChanges()
+                            ed.choosePre()
+                            text = ed.lblmyHideLabel.Text & ed.getPostfix
+                        End If
                         If PartFlag(dr("FIsFontAutoZoom")) Then
                             font = setFont(font, w, h, text)
                         ElseIf PartFlag(dr("FIsFontAutoFit")) Then
@@ -150,14 +158,15 @@ Partial Public Class frmDemand
                         If cells <= 0 Then Continue For
                         Dim digits As String = text
                         If sType = "Currency" AndAlso text.Trim <> "" Then
-                            Dim v As Double = Val(text.Replace(",", ""))
+                            '金额存在 FIntContext，FContext 是金额格的数字
+                            Dim v As Double = amounts(Nes(dr("FGuid")))
                             digits = Replace(Format(v, IIf(nUp = 13, "###0.00", IIf(nUp = 12, "###0.0", "###0"))), ".", "")
                             If v = 0 Then digits = "0"
                             digits = Nes(dr("FMoneySymbol")) & digits
                         End If
                         Dim border As Boolean = PartFlag(dr("FIsPrintBorder"))
                         Dim showLab As Boolean = sType = "Currency" AndAlso PartFlag(dr("FIsMoneyCol"))
-                        Dim cw As Integer = w \ cells
+                        Dim cw As Integer = w / cells
                         Dim labH As Integer = IIf(showLab, 15, 0)
                         Dim sf As New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
                         Dim cuy() As String = AcctStr.Split(","c)

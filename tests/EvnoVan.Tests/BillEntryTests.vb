@@ -1,4 +1,4 @@
-Imports System.Drawing
+﻿Imports System.Drawing
 Imports System.Drawing.Printing
 Imports System.Reflection
 Imports System.Windows.Forms
@@ -55,7 +55,7 @@ Public Class BillEntryTests
         Throw New Xunit.Sdk.XunitException("no field " & name)
     End Function
 
-    Private Shared Function OpenEditor(ByVal file As String) As FrmEdit
+    Friend Shared Function OpenEditor(ByVal file As String) As FrmEdit
         Dim e As New FrmEdit(0, "", False, "测试票据", "", Nothing, -1, "", "")
         e.FilePath = file
         e.NoteName = "测试票据"
@@ -65,7 +65,7 @@ Public Class BillEntryTests
     End Function
 
     ''' <summary>Amount 1,234.56, 5 Mar 2026, payee 张三 from the pick list, 加急 ticked.</summary>
-    Private Shared Sub Fill(ByVal e As FrmEdit)
+    Friend Shared Sub Fill(ByVal e As FrmEdit)
         Ctl(Of AcctCuy)(e, "金额").FormatString("1,234.56")
         Dim d As Dates = Ctl(Of Dates)(e, "日期")
         d.year = 2026 : d.month = 3 : d.day = 5
@@ -134,8 +134,9 @@ Public Class BillEntryTests
     End Sub
 
     ' The amount grid keeps the figure in 分 (two decimals) and its value, and a non-number is 0; the
-    ' capitals field turns the same amount into Chinese capitals; the date field in capitals pads
-    ' month and day with 零 (5 Mar 2026 shows 贰零贰陆 / 零叁 / 零伍).
+    ' capitals field turns the same amount into Chinese capitals; the date field keeps the widths the
+    ' template saved (60/30/30) and in capitals pads month and day with 零 (5 Mar 2026 shows
+    ' 贰零贰陆 / 零叁 / 零伍).
     <Fact>
     Public Sub AmountAndDateConvertAsTheFieldsShowThem()
         OpenBlankDataSet()
@@ -149,6 +150,7 @@ Public Class BillEntryTests
             cu.FormatString("abc")
             Assert.Equal(0, cu.gIntVal, 2)
             Dim d As Dates = Ctl(Of Dates)(e, "日期")
+            Assert.Equal({60, 30, 30}, {C(d, "lblShowYear").Width, C(d, "lblShowMonth").Width, C(d, "lblShowDay").Width})
             d.dateformat = d.dateformat
             Assert.Equal({"贰零贰陆", "零叁", "零伍"}, {C(d, "lblShowYear").Text, C(d, "lblShowMonth").Text, C(d, "lblShowDay").Text})
         End Using

@@ -1,3 +1,4 @@
+﻿Imports System.Drawing
 Imports System.Drawing.Printing
 Imports System.Reflection
 Imports System.Windows.Forms
@@ -127,6 +128,55 @@ Public Class BillLookupTests
         Dim printed As Integer = If(PrinterSettings.InstalledPrinters.Count > 0, 1, 0)
         Assert.Equal({printed, 0, 2}, (From id In b Select CInt(Scalar("Select BillState from S_BillManager where InfoID=" & id))).ToArray)
     End Sub
+
+    ' The lookup's preview of a saved bill of 1,234.56 draws the amount grid and the capitals field
+    ' 大写 where and as wide as the bill form's preview does: the stored amount's digits, and
+    ' 壹仟贰佰叁拾肆元伍角陆分 rather than the typed 1234.56. 备注 and 大写 (top left aligned) are
+    ' moved out of the grid's cells and the 未授权 stamp.
+    <Fact>
+    Public Sub PreviewDrawsTheValuesAsTheBillFormDoes()
+        OpenBlankDataSet()
+        Dim f As String = BillEntryTests.OpenBillTemplate()
+        Sql("Insert into S_NoteLink(FGuid,FFileName,FCaption,FParent,FType,FOrderID,FImage) values ('" & Note & "','" & f & "','测试票据','-1',-1,0,-1)")
+        Assert.True(ModCommon.ExecuteQuerys("Update S_PartProperty Set FTop=iif(FName='大写',250,200), FAlignType='00' Where FName In ('备注','大写')", ModCommon.ConnType.Template, False))
+        Dim pages As New List(Of Bitmap)
+        Using e As FrmEdit = BillEntryTests.OpenEditor(f)
+            BillEntryTests.Fill(e)
+            e.CheckIsSaveClick = True
+            Assert.True(e.saveClick(False))
+            pages.Add(Preview(e))
+        End Using
+        Using d As frmDemand = Query(#1/1/2000#, #12/31/2099#)
+            d.GetType().GetField("pd", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(d, Ids(d)(0))
+            pages.Add(Preview(d))
+        End Using
+        For Each area As Rectangle In {New Rectangle(41, 41, 280, 40), New Rectangle(41, 251, 300, 40)}
+            Dim form() As Integer = InkSpan(pages(0), area), lookup() As Integer = InkSpan(pages(1), area)
+            Assert.InRange(lookup(0), form(0) - 4, form(0) + 4)
+            Assert.InRange(lookup(1), form(1) - 4, form(1) + 4)
+        Next
+    End Sub
+
+    Private Shared Function Preview(ByVal fm As Form) As Bitmap
+        Dim b As New Bitmap(600, 300)
+        Using g As Graphics = Graphics.FromImage(b)
+            g.Clear(Color.White)
+            fm.GetType().GetMethod("CreatePrintPage", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(fm, New Object() {New PrintPageEventArgs(g, New Rectangle(0, 0, 600, 300), New Rectangle(0, 0, 600, 300), New PageSettings()), True})
+        End Using
+        Return b
+    End Function
+
+    ''' <summary>The first and last columns of the area with a dark pixel.</summary>
+    Private Shared Function InkSpan(ByVal b As Bitmap, ByVal area As Rectangle) As Integer()
+        Dim cols As New List(Of Integer)
+        For x As Integer = area.Left To area.Right - 1
+            For y As Integer = area.Top To area.Bottom - 1
+                If b.GetPixel(x, y).GetBrightness() < 0.5 Then cols.Add(x) : Exit For
+            Next
+        Next
+        Assert.NotEmpty(cols)
+        Return {cols.First, cols.Last}
+    End Function
 
     ' The cross-template lookup's row for a bill with an amount: the amount shows grouped with two
     ' decimals under the join's d.InfoID (a non-zero amount used to throw and leave the list empty).

@@ -1,4 +1,4 @@
-Imports System.Linq
+﻿Imports System.Linq
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports CommonClass
@@ -101,9 +101,10 @@ Public Class DataBridgeTests
         End Using
     End Sub
 
-    ' 过滤 收款人 = 李四 shows that row alone. Rows 1 and 2 of three selected: two bills, each with
+    ' 过滤 收款人 = 李四 shows that row alone, 金额 >= 200.0 the two rows from 200. Rows 1 and 2 of three selected: two bills, each with
     ' its own S_Info id, one bill manager row and the mapped values; the third row is not imported;
-    ' 引出 saves the two with the source's columns, the tick column left out.
+    ' 引出 saves the two, the last one ticked in the grid, with the source's columns, the tick
+    ' column left out.
     <Fact>
     Public Sub ImportMakesOneBillPerSelectedRow()
         OpenBlankDataSet()
@@ -113,14 +114,20 @@ Public Class DataBridgeTests
                 r.Cells(0).Value = If(Fun.Nes(r.Cells(1).Value) = "金额" Or Fun.Nes(r.Cells(1).Value) = "收款人", Fun.Nes(r.Cells(1).Value), "")
             Next
             Invoke(b, "btnNext1_Click", b, EventArgs.Empty)
-            Answer(b, "tsFilter_Click", "DataBridgeFilter", Sub(f)
-                                                               Field(Of ComboBox)(f, "cbxField").SelectedItem = "收款人"
-                                                               Field(Of ComboBox)(f, "cbxOp").SelectedItem = "="
-                                                               Field(Of TextBox)(f, "txtValue").Text = "李四"
-                                                               Field(Of Button)(f, "_btnOK").PerformClick()
-                                                           End Sub)
+            Dim filter = Sub(column As String, op As String, value As String)
+                             Answer(b, "tsFilter_Click", "DataBridgeFilter", Sub(f)
+                                                                                Field(Of ComboBox)(f, "cbxField").SelectedItem = column
+                                                                                Field(Of ComboBox)(f, "cbxOp").SelectedItem = op
+                                                                                Field(Of TextBox)(f, "txtValue").Text = value
+                                                                                Field(Of Button)(f, "_btnOK").PerformClick()
+                                                                            End Sub)
+                         End Sub
+            filter("收款人", "=", "李四")
             Assert.Equal(1, b.cmData.Count)
             Assert.Equal("李四", CType(b.cmData.Current, DataRowView)("收款人"))
+            ' Numbers compare as numbers: as text, "200" would come before "200.0".
+            filter("金额", ">=", "200.0")
+            Assert.Equal(2, b.cmData.Count)
             Click(b, "tsRefresh_Click")
             ' The rows are ticked in the data itself, with the grid let go of it first so that its
             ' cell editor does not write its own value back.
@@ -141,7 +148,12 @@ Public Class DataBridgeTests
                 End Using
             End Using
             Dim xls As String = Path.Combine(Path.GetTempPath(), "bridge_" & Guid.NewGuid().ToString("N") & ".xls")
-            C(b, "dgData").DataSource = data
+            ' The second tick is given through the grid and still being edited when 引出 is pressed.
+            data.Rows(1)("F_Selected") = False
+            Dim g As DataGrid = C(b, "dgData")
+            g.DataSource = data
+            g.CurrentCell = New DataGridCell(1, data.Columns.IndexOf("F_Selected"))
+            g(g.CurrentCell) = True
             Answer(b, "tsExcel_Click", "DialogForm", Sub(f)
                                                          Dim dlg As Object = Field(Of Object)(f, "owner")
                                                          CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox).Text = xls
