@@ -260,7 +260,7 @@ Partial Public Class FrmEdit
                         Else
                             d.year = 0 : d.month = 0 : d.day = 0
                         End If
-                        dateAllSet(d)
+                        d.dateformat = d.dateformat
                         If d.year = 0 Then
                             d.lblShowYear.Text = "" : d.lblShowMonth.Text = "" : d.lblShowDay.Text = ""
                         End If

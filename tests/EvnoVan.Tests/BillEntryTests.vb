@@ -77,7 +77,8 @@ Public Class BillEntryTests
     End Sub
 
     ' One bill: its S_Info id, one S_Data row per field with the typed values, the bill manager row
-    ' with the amount and date, and the template's name; a second editor reads it back.
+    ' with the amount and date, and the template's name; a second editor reads it back, the date at
+    ' its saved widths.
     <Fact>
     Public Sub SavedBillHasItsRowsAndReadsBack()
         OpenBlankDataSet()
@@ -108,6 +109,7 @@ Public Class BillEntryTests
             e2.LoadData(id)
             Assert.Equal(1234.56, Ctl(Of AcctCuy)(e2, "金额").gIntVal, 2)
             Assert.Equal(5, Ctl(Of Dates)(e2, "日期").day)
+            Assert.Equal(60, C(Ctl(Of Dates)(e2, "日期"), "lblShowYear").Width)
             Assert.Equal("张三", C(Ctl(Of myDropDown)(e2, "收款人"), "lblHideShow").Text)
             Assert.True(Ctl(Of myCheck)(e2, "加急").signStyle)
         End Using

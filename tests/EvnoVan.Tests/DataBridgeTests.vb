@@ -103,8 +103,8 @@ Public Class DataBridgeTests
 
     ' 过滤 收款人 = 李四 shows that row alone, 金额 >= 200.0 the two rows from 200. Rows 1 and 2 of three selected: two bills, each with
     ' its own S_Info id, one bill manager row and the mapped values; the third row is not imported;
-    ' 引出 saves the two, the last one ticked in the grid, with the source's columns, the tick
-    ' column left out.
+    ' 引出 saves the two, the last one ticked by two clicks in the grid, with the source's columns,
+    ' the tick column left out.
     <Fact>
     Public Sub ImportMakesOneBillPerSelectedRow()
         OpenBlankDataSet()
@@ -152,8 +152,10 @@ Public Class DataBridgeTests
             data.Rows(1)("F_Selected") = False
             Dim g As DataGrid = C(b, "dgData")
             g.DataSource = data
-            g.CurrentCell = New DataGridCell(1, data.Columns.IndexOf("F_Selected"))
-            g(g.CurrentCell) = True
+            Dim box As Drawing.Rectangle = g.GetCellBounds(1, data.Columns.IndexOf("F_Selected"))
+            For k As Integer = 1 To 2
+                Invoke(g, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, box.X + box.Width \ 2, box.Y + box.Height \ 2, 0))
+            Next
             Answer(b, "tsExcel_Click", "DialogForm", Sub(f)
                                                          Dim dlg As Object = Field(Of Object)(f, "owner")
                                                          CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox).Text = xls
