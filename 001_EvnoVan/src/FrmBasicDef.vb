@@ -148,10 +148,7 @@ Public Class FrmBasicDef
             If mTable = "" Or SelectedID() = 0 Then Exit Sub
             If MessageBox.Show("确定要删除所选记录吗？", "信息提示", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) <> Windows.Forms.DialogResult.OK Then Exit Sub
             For Each r As DataGridViewRow In dgvInfo.SelectedRows
-                Using cmd As New OleDbCommand("Delete from " & mTable & " where ID=?", oOlecon)
-                    cmd.Parameters.AddWithValue("@ID", CInt(r.Cells(0).Value))
-                    cmd.ExecuteNonQuery()
-                End Using
+                ExecuteParams("Delete from " & mTable & " where ID=?", ConnType.DATA, Nothing, CInt(r.Cells(0).Value))
                 If mTable = "S_Payee" Then Fun.Save_Logs(Fun.LogMsgType.BaseDelPayee, Fun.eStatusType.Success)
             Next
         Catch ex As Exception

@@ -53,11 +53,11 @@ Public Class FrmBillUse
                 MessageBox.Show("存在相同的票据用途。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
-            Using cmd As New OleDbCommand(IIf(_id = 0, "insert into S_BillUse (Context) values (?)", "update S_BillUse set Context=? where ID=?"), oOlecon)
-                cmd.Parameters.AddWithValue("@Context", sText)
-                If _id <> 0 Then cmd.Parameters.AddWithValue("@ID", _id)
-                cmd.ExecuteNonQuery()
-            End Using
+            If _id = 0 Then
+                ExecuteParams("insert into S_BillUse (Context) values (?)", ConnType.DATA, Nothing, sText)
+            Else
+                ExecuteParams("update S_BillUse set Context=? where ID=?", ConnType.DATA, Nothing, sText, _id)
+            End If
             BillLoadInfo()
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
@@ -81,10 +81,7 @@ Public Class FrmBillUse
             If dgvInfo.SelectedRows.Count = 0 Then Exit Sub
             If MessageBox.Show("确定要删除所选票据用途吗？", "信息提示", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) <> Windows.Forms.DialogResult.OK Then Exit Sub
             For Each r As DataGridViewRow In dgvInfo.SelectedRows
-                Using cmd As New OleDbCommand("delete from S_BillUse where ID=?", oOlecon)
-                    cmd.Parameters.AddWithValue("@ID", CInt(r.Cells(0).Value))
-                    cmd.ExecuteNonQuery()
-                End Using
+                ExecuteParams("delete from S_BillUse where ID=?", ConnType.DATA, Nothing, CInt(r.Cells(0).Value))
             Next
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)

@@ -43,10 +43,7 @@ Public Class FrmUpdatePwd : Inherits Form
                 txtConfirm.SelectAll() : txtConfirm.Focus()
                 Exit Sub
             End If
-            Dim cmd As New OleDbCommand("Update S_Users Set UserPwd=? Where ID=?", oOlecon)
-            cmd.Parameters.AddWithValue("?", mdlBase64.Encode(txtNew.Text, key))
-            cmd.Parameters.AddWithValue("?", Fun.mUserID)
-            If cmd.ExecuteNonQuery() > 0 Then
+            If ExecuteParams("Update S_Users Set UserPwd=? Where ID=?", ConnType.DATA, Nothing, mdlBase64.Encode(txtNew.Text, key), Fun.mUserID) > 0 Then
                 MessageBox.Show("密码修改成功。", msgTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.DialogResult = DialogResult.OK
             End If

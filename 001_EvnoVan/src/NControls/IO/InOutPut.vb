@@ -24,10 +24,7 @@ Namespace NControls.IO
                     End Using
                     bytes = ms.ToArray
                 End Using
-                Dim cmd As New OleDbCommand("Insert Into S_Img(FNoteID,FImg) Values (?,?)", Templcn)
-                cmd.Parameters.AddWithValue("?", _FNoteID)
-                cmd.Parameters.AddWithValue("?", bytes)
-                Return cmd.ExecuteNonQuery() > 0
+                Return ExecuteParams("Insert Into S_Img(FNoteID,FImg) Values (?,?)", ConnType.Template, Nothing, _FNoteID, bytes) > 0
             Catch ex As Exception
                 WriteErrorLogs(ex.ToString)
                 Return False
@@ -37,11 +34,7 @@ Namespace NControls.IO
         ''' <summary>ID of the image last stored for the owner id; 0 when none.</summary>
         Public Shared Function getImageID(ByVal _FNoteID As String) As Integer
             Try
-                Dim cmd As New OleDbCommand("Select Max(ID) From S_Img Where FNoteID=?", Templcn)
-                cmd.Parameters.AddWithValue("?", _FNoteID)
-                Dim dt As New DataTable
-                Dim da As New OleDbDataAdapter(cmd)
-                da.Fill(dt)
+                Dim dt As DataTable = SelectParams("Select Max(ID) From S_Img Where FNoteID=?", ConnType.Template, Nothing, _FNoteID)
                 If dt.Rows.Count = 0 OrElse IsDBNull(dt.Rows(0)(0)) Then Return 0
                 Return CInt(dt.Rows(0)(0))
             Catch ex As Exception
