@@ -264,7 +264,7 @@ Partial Public Class DataBridge1
             ' Exporting needs a bound grid. Otherwise the user is told there is nothing to export.
             If dgData.DataSource Is Nothing = False Then
                 '离开当前格，表格中正在编辑的勾选写入数据
-                dgData.CurrentCell = New DataGridCell(dgData.CurrentCell.RowNumber, 0)
+                If cmData.Count > 0 Then dgData.CurrentCell = New DataGridCell(dgData.CurrentCell.RowNumber, 0)
                 cmData.EndCurrentEdit()
                 Dim ds As DataSet = dsData
                 ' Works on a copy, so the rows shown in the grid are left unchanged. Clone below

@@ -218,7 +218,7 @@ Partial Public Class DataBridge1
             Me.Cursor = Cursors.WaitCursor
             If dgData.DataSource Is Nothing = False Then
                 '离开当前格，表格中正在编辑的勾选写入数据
-                dgData.CurrentCell = New DataGridCell(dgData.CurrentCell.RowNumber, 0)
+                If cmData.Count > 0 Then dgData.CurrentCell = New DataGridCell(dgData.CurrentCell.RowNumber, 0)
                 cmData.EndCurrentEdit()
                 Dim dt As DataTable, _dsData As DataSet, _dtCopy As DataTable
                 _dsData = dsData

@@ -116,6 +116,11 @@ Namespace NControls
         Public Sub AttachControl(ByVal it As DrawItemBase)
             If InEdit OrElse Not TypeOf it Is DrawDate OrElse it.selectControls IsNot Nothing Then Exit Sub
             Dim c As New Dates
+            ' Mono 按字体放大 Dates 的各段时不放大其最小宽度；最小宽度随之取放大后的宽度，
+            ' Resize 才认得出处在最小宽度的段，把多出的宽度分给月段。
+            For Each l As System.Windows.Forms.Control In c.Controls
+                l.MinimumSize = New Size(l.Width, l.MinimumSize.Height)
+            Next
             Dim o As Object = it
             Dim r As Rectangle = it.RectObject()
             o.FLeft = Pixel_CM(r.X, 96) : o.FTop = Pixel_CM(r.Y, 96) : o.FWidth = Pixel_CM(r.Width, 96) : o.FHeight = Pixel_CM(r.Height, 96)

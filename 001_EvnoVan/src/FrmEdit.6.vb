@@ -40,8 +40,9 @@ Partial Public Class FrmEdit
                 ' The dialog opens 80 pixels right of and below this form's top-left corner.
                 mfrm.Location = New Drawing.Point(Me.Location.X + 80, Me.Location.Y + 80)
                 mfrm.ShowDialog()
-                ' 关联单据用过模板连接，关闭后连回本单的模板。
+                ' 关联单据用过模板连接和Fun中的名称/值数组，关闭后连回本单的模板，数组按本单重建。
                 ModCommon.OpenConnections(_FilePath, ConnType.Template)
+                ActionExpr()
             Else
                 MessageBox.Show("请先选择要关联的单据。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Stop)
             End If

@@ -158,6 +158,33 @@ Public Class BillEntryTests
         End Using
     End Sub
 
+    ' 生成 opens the related template's bill (here one with the label 备注 alone) and is closed:
+    ' the bill form's capitals still follow a new amount.
+    <Fact>
+    Public Sub CapitalsFollowTheAmountAfterARelatedBill()
+        OpenBlankDataSet()
+        Dim f As String = OpenBillTemplate()
+        Sql("Insert Into S_NoteLink(FGuid,FCaption,FFileName) Values ('{REL}','关联票据','" & f & "')")
+        Sql("Insert Into S_BillRelate(FNoteID,FChildNoteID) Values ('" & Note & "','{REL}')")
+        Using e As FrmEdit = OpenEditor(f)
+            Fill(e)
+            T("Insert Into S_Base(FNoteID,FNoteName,FWidth,FHeight,FType,FBackColor,FIsPBackImg,FImgID) Values ('{REL}','关联票据',600,300,0,-1,0,0)")
+            T("Update S_PartProperty Set FNoteID='{REL}' Where FName='备注'")
+            Using t As New Timer With {.Interval = 100}
+                AddHandler t.Tick, Sub()
+                                       For Each fm As Form In Application.OpenForms
+                                           If TypeOf fm Is FrmRelate Then t.Stop() : fm.Close() : Exit For
+                                       Next
+                                   End Sub
+                t.Start()
+                Invoke(e, "tsRelate_Click", e, EventArgs.Empty)
+            End Using
+            Click(Ctl(Of AcctCuy)(e, "金额"), "FormatString", "321.45")
+            Click(e, "sSum")
+            Assert.Equal("叁佰贰拾壹元肆角伍分", C(Ctl(Of mEdits)(e, "大写"), "lblmyHideLabel").Text)
+        End Using
+    End Sub
+
     ' A printed bill (Fun.setPrint, into a preview controller) puts each field where the preview
     ' draws it, label 备注 at (101, 51), moved right and down by the print-set offset (38 pixels, 10 mm).
     <Fact>

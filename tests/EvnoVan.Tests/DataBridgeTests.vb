@@ -156,11 +156,14 @@ Public Class DataBridgeTests
             For k As Integer = 1 To 2
                 Invoke(g, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, box.X + box.Width \ 2, box.Y + box.Height \ 2, 0))
             Next
-            Answer(b, "tsExcel_Click", "DialogForm", Sub(f)
-                                                         Dim dlg As Object = Field(Of Object)(f, "owner")
-                                                         CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox).Text = xls
-                                                         CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), Button).PerformClick()
-                                                     End Sub)
+            Dim export = Sub(file As String)
+                             Answer(b, "tsExcel_Click", "DialogForm", Sub(f)
+                                                                          Dim dlg As Object = Field(Of Object)(f, "owner")
+                                                                          CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox).Text = file
+                                                                          CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), Button).PerformClick()
+                                                                      End Sub)
+                         End Sub
+            export(xls)
             Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & xls & ";Extended Properties=Excel 8.0;")
                 cn.Open()
                 Dim sheet As New DataSet
@@ -168,6 +171,10 @@ Public Class DataBridgeTests
                 Assert.Equal({"收款人", "金额", "日期"}, sheet.Tables(0).Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).ToArray())
                 Assert.Equal(2, sheet.Tables(0).Rows.Count)
             End Using
+            ' 引出 from a grid that a filter left empty adds no row to the data.
+            filter("收款人", "=", "赵六")
+            export(Path.ChangeExtension(xls, ".2.xls"))
+            Assert.Equal(3, Field(Of DataSet)(b, "dsData").Tables(0).Rows.Count)
         End Using
         Assert.Equal(2, CInt(Scalar("Select Count(*) From S_BillManager Where FNoteID='" & Note & "'")))
         ' The bill lookup (frmDemand) lists only fields with FIsShow=0.

@@ -1,4 +1,5 @@
 Imports System.Drawing
+Imports System.Linq
 Imports System.Windows.Forms
 Imports CommonClass
 Imports EvnoVan.NControls
@@ -56,7 +57,9 @@ Public Class DesignerTests
         System.IO.File.Copy(Path.Combine(root, "ini", "ini.db"), file)
         Assert.True(ModCommon.OpenConnections(file, ModCommon.ConnType.Template))
         ModCommon.ExecuteQuerys("Insert Into S_Base (FNoteID,FNoteName,FWidth,FHeight,FType,FBackColor,FIsSystem,FImgID,FImgTypeID,FIsPBackImg) Values ('T1','测试',600,300,0,-1,0,0,1,1)", ModCommon.ConnType.Template, False)
-        Using ds As New DocumentSpace
+        Using host As New Form, ds As New DocumentSpace
+            host.Controls.Add(ds)
+            host.Show()
             ds.LoadControls()
             Mouse(New ToolText, ds.designer1, 10, 20, 110, 60)
             CType(ds.designer1.Items(0), DrawText).StrText = "收款人"
@@ -64,6 +67,9 @@ Public Class DesignerTests
             CType(ds.designer1.Items(0), DrawCurrency).MinDigit = 13
             Mouse(New ToolCheck, ds.designer1, 10, 100, 30, 120)
             Mouse(New ToolDate, ds.designer1, 250, 100, 450, 130)
+            ' The date's three parts and their captions fill the drawn width.
+            Dim dc As Control = ds.designer1.FindItem("Date1").selectControls
+            Assert.Equal(200, {"lblShowYear", "lblYear", "lblShowMonth", "lblMonth", "lblShowDay", "lblDay"}.Sum(Function(n) dc.Controls(n).Width))
             Assert.True(ds.SaveNotes())
         End Using
         Using ds As New DocumentSpace
