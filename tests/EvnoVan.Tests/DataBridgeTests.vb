@@ -1,4 +1,4 @@
-﻿Imports System.Linq
+Imports System.Linq
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports CommonClass
