@@ -60,7 +60,7 @@ Module API
                 ' bit.
                 SetWindowLong(c.Handle, GWL_STYLE, Not (WS_DISABLED) And GetWindowLong(c.Handle, GWL_STYLE))
             Else
-                SetWindowLong(c.Handle, GWL_STYLE, WS_DISABLED + GetWindowLong(c.Handle, GWL_STYLE))
+                SetWindowLong(c.Handle, GWL_STYLE, WS_DISABLED Or GetWindowLong(c.Handle, GWL_STYLE))
             End If
         Catch ex As Exception When TypeOf ex Is EntryPointNotFoundException OrElse TypeOf ex Is DllNotFoundException
             ' No user32 (Mono): the control's own Enabled does the same, a disabled child window
