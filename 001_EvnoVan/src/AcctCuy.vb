@@ -432,9 +432,11 @@ ZHUANG:  '////////////////////////////////////////
                             Next
                             str = String.Format(jArr(m))
 
-                            g.DrawString(str, _Fonts, _
-                                            New SolidBrush(Me._ForeColors), _
-                                            cBounds, fmt)
+                            Using br As New SolidBrush(Me._ForeColors)
+                                g.DrawString(str, _Fonts, _
+                                                br, _
+                                                cBounds, fmt)
+                            End Using
                         End If
                     Next
                 Else
@@ -450,7 +452,7 @@ ZHUANG:  '////////////////////////////////////////
                             n = New System.Drawing.Point(m * Ht, 0)
                             cBounds = New System.Drawing.Rectangle(n.X, n.Y, Ht, h + w)
                         Else
-                            n = New System.Drawing.Point(m * Ht, k * h)
+                            n = New System.Drawing.Point(m * Ht, h + (k - 1) * w)
                             cBounds = New System.Drawing.Rectangle(n.X, n.Y, Ht, w)
                         End If
 
@@ -462,9 +464,11 @@ ZHUANG:  '////////////////////////////////////////
                                 ' columns, "12345" and symbol "¥" give MyArr = 5,4,3,2,1,¥;
                                 ' columns 13 down to 8 draw "5" to "¥" and columns 0 to 7 stay
                                 ' empty. Characters beyond the column count are never drawn.
-                                g.DrawString(MyArr(j - m - 1), _Fonts, _
-                                                             New SolidBrush(Me._ForeColors), _
-                                                             cBounds, fmt)
+                                Using br As New SolidBrush(Me._ForeColors)
+                                    g.DrawString(MyArr(j - m - 1), _Fonts, _
+                                                                 br, _
+                                                                 cBounds, fmt)
+                                End Using
                             Catch ex As Exception
                             End Try
                         End If
@@ -732,7 +736,7 @@ EIF_JUMP:
             ' insert lengthens the string, so the k-th comma goes at 4k+3. Example: "1234567"
             ' reversed is "7654321", which becomes "765,4321", then "765,432,1", and reverses to
             ' "1,234,567". The strict > 0 keeps a comma off the end, so "123456" gives "123,456".
-            While txt.Length - ((t + 1) * 3 + t) > 0
+            While txt.TrimEnd("-"c).Length - ((t + 1) * 3 + t) > 0
                 txt = txt.Insert((t + 1) * 3 + t, ",")
                 t = t + 1
             End While
@@ -777,6 +781,7 @@ EIF_JUMP:
         If Me.txtEnterNum.SelectionLength > 0 Then
             If MessageBox.Show("是否覆盖选中的文本?", "覆盖", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then
                 txtEnterNum.SelectionStart = txtEnterNum.SelectionStart + txtEnterNum.SelectionLength
+                txtEnterNum.SelectionLength = 0
             End If
         End If
 
