@@ -319,13 +319,13 @@ Public Class AcctSplit
     '格式化字符串
     Public Sub FormatString(ByVal Value As String)
         Try
-            ' Empty input clears the amount and exits before Fun.tActSplit is written, so the
-            ' shared slot keeps its last value.
+            ' Empty input clears the amount and skips the formatting, going straight to the
+            ' Fun.tActSplit write below.
             If Value = "" Then
                 AcctString = ""
                 IntVal = 0
                 CuyValue = ""
-                Exit Sub
+                GoTo WriteSlot
             End If
             If Not UserDefineChage Then
                 If Not Value.Trim = "" Then
@@ -364,6 +364,7 @@ Public Class AcctSplit
             End If
 
 
+WriteSlot:
             ' A control with no Tag writes to slot 0. ReDim without Preserve replaces the shared
             ' array, dropping every other entry.
             If Me.Tag Is Nothing Then
@@ -470,6 +471,7 @@ Public Class AcctSplit
                 Dim nWidth2 As Rectangle = New Rectangle(TextStartUp.X, TextStartUp.Y, nWidth, nHeight)
                 ' Only cells touching the invalidated area are redrawn.
                 If nWidth2.IntersectsWith(e.ClipRectangle) Then
+                    Using backBrush As New SolidBrush(BackColors), foreBrush As New SolidBrush(ForeColors), mBackBrush As New SolidBrush(MBackColors), mForeBrush As New SolidBrush(MForeColors)
                     Dim acsplit As New ArrayList
                     Dim acctStr2(), fillStr As String
                     If UserDefineChage = True Then
@@ -513,10 +515,10 @@ Public Class AcctSplit
                     ' gets half the cell plus Fun.CM_Pixel(AcctWidth, 96), and the label part gets
                     ' the remainder, so AcctWidth moves the boundary between them.
                     Dim S3 As Rectangle = New Rectangle(nWidth2.X + System.Convert.ToInt16((nWidth2.Width / 2) + Fun.CM_Pixel(AcctWidth, 96)), nWidth2.Y, CInt(System.Convert.ToInt16(((nWidth2.Width / 2) - (Fun.CM_Pixel(AcctWidth, 96))))), nWidth2.Height)
-                    myg.FillRectangle(New SolidBrush(BackColors), S3)
-                    myg.DrawString(rd, Me.Font, New SolidBrush(ForeColors), S3, FormatString)
+                    myg.FillRectangle(backBrush, S3)
+                    myg.DrawString(rd, Me.Font, foreBrush, S3, FormatString)
                     sF = New Rectangle(nWidth2.X, nWidth2.Y, System.Convert.ToInt16((nWidth2.Width / 2) + Fun.CM_Pixel(AcctWidth, 96)), nWidth2.Height)
-                    myg.FillRectangle(New SolidBrush(MBackColors), sF)
+                    myg.FillRectangle(mBackBrush, sF)
 
                     ' Cell sC reads index lenAll - sC - 1 of the reversed arrays. With "123" in
                     ' five cells, cells 0 and 1 index past the array. This empty Catch swallows
@@ -541,7 +543,7 @@ Public Class AcctSplit
                                 If sC <= lenAll - arrChar.Length Then
                                     myg.DrawString(pList1(lenAll - sC - 1), PrefixFont, Brushes.Black, sF, FormatString)
                                 Else
-                                    myg.DrawString(pList(lenAll - sC - 1), Fonts, New SolidBrush(MForeColors), sF, FormatString)
+                                    myg.DrawString(pList(lenAll - sC - 1), Fonts, mForeBrush, sF, FormatString)
                                 End If
                             Else
                                 ' Only cell lenAll - arrChar.Length gets the prefix. When the
@@ -550,14 +552,15 @@ Public Class AcctSplit
                                 If sC = lenAll - arrChar.Length Then
                                     myg.DrawString(arrChar(arrChar.Length - 1), PrefixFont, Brushes.Black, sF, FormatString)
                                 Else
-                                    myg.DrawString(arrChar(lenAll - sC - 1), Fonts, New SolidBrush(MForeColors), sF, FormatString)
+                                    myg.DrawString(arrChar(lenAll - sC - 1), Fonts, mForeBrush, sF, FormatString)
                                 End If
                             End If
                         Else
-                            myg.DrawString(arrCharCopy(lenAll - sC - 1), Fonts, New SolidBrush(MForeColors), sF, FormatString)
+                            myg.DrawString(arrCharCopy(lenAll - sC - 1), Fonts, mForeBrush, sF, FormatString)
                         End If
                     Catch ex As Exception
                     End Try
+                    End Using
 
                 End If
                 System.Math.Max(System.Threading.Interlocked.Increment(sC), sC - 1)
@@ -739,6 +742,7 @@ Public Class AcctSplit
         If Me.txtEnterNum.SelectionLength > 0 Then
             If MessageBox.Show("是否覆盖选中的文本?", "覆盖", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then
                 Me.txtEnterNum.SelectionStart = txtEnterNum.SelectionStart + txtEnterNum.SelectionLength
+                Me.txtEnterNum.SelectionLength = 0
             End If
         End If
         Me.txtEnterNum.Paste()
