@@ -195,6 +195,7 @@ Public Class BaseData
             End Select
 
             _f.ShowDialog()
+            _f.Dispose()
             _f = Nothing
             GC.Collect()
         Catch ex As Exception
