@@ -105,6 +105,7 @@ Public Class BillManager
                 ' here.
                 rep.Dispose()
             End If
+            r.Dispose()
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "62003", "", "")
