@@ -24,16 +24,17 @@ Public Class BillManager
             Dim Sql As String = "SELECT count(BillState) AS CountStates FROM S_BillManager Where " & _
                                 "FNoteID='" & Replace(_NoteID, "'", "''") & "' And FRuleID=" & rID & ""
             If vstate <> "" Then
-                ' A non-numeric vstate throws here, and the caller gets "0".
+                ' A non-numeric vstate throws here, and the caller gets an empty string.
                 Sql = Sql & " And BillState=" & CInt(vstate)
             End If
             ds = SelectRecord(Sql, ConnType.DATA, True)
-            If ds Is Nothing Then Return "0"
+            If ds Is Nothing Then Return ""
             If ds.Tables(0).Rows.Count = 0 Then Return "0"
             Return Fun.Nes(ds.Tables(0).Rows(0).Item("CountStates"))
         Catch ex As Exception
-            ' Any failure, including a failed query, shows as a zero count, not an error.
-            Return "0"
+            ' Any failure, including a failed query, is logged and shows as an empty cell.
+            WriteErrorLogs(ex.ToString)
+            Return ""
         End Try
     End Function
 
@@ -172,6 +173,7 @@ Public Class BillManager
                 ' ShowDialog does not dispose the form, so it is freed here after it closes.
                 f.Dispose()
             End If
+            fs.Dispose()
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "62003", "", "")
