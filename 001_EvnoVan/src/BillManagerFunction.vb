@@ -135,6 +135,7 @@ Public Class BillManagerFunction
                 frmSearchBill.ShowDialog()
                 frmSearchBill.Dispose()
             End If
+            fltBill.Dispose()
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "61006", "", "")
