@@ -13,9 +13,8 @@ Public Class CNLdg
     ''' Opens the bank reconciliation statement after permission and filter checks.
     ''' </summary>
     Private Sub lklFilter_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lklFilter.LinkClicked
-        ' Any runtime error skips to the next statement, so a failure does not stop the remaining
-        ' steps.
-        On Error Resume Next
+        ' Any runtime error stops the remaining steps and is reported to the user.
+        On Error GoTo ErrHandler
         Dim tFrmChoose As FrmCNReconciliationChoose
 
         ' Managers skip the report's own permission check; others without it get a message and
@@ -27,7 +26,7 @@ Public Class CNLdg
             End If
         End If
 
-        If _FrmRecl Is Nothing Then
+        If _FrmRecl Is Nothing OrElse _FrmRecl.IsDisposed Then
             tFrmChoose = New FrmCNReconciliationChoose
             _FrmRecl = New FrmCNReconciliation(tFrmChoose)
         End If
@@ -57,10 +56,13 @@ Public Class CNLdg
             ' Maximized after Show, filling the main window.
             _FrmRecl.WindowState = FormWindowState.Maximized
         End If
+        Exit Sub
+ErrHandler:
+        MsgBox(Err.Description)
     End Sub
 
     Private Sub lklNew_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lklNew.LinkClicked
-        On Error Resume Next
+        On Error GoTo ErrHandler
         Dim tFrmChoose As FrmCNDayJournalReportChoose
         If Not Managers() Then
             If Not cnDayNoteCheck() Then
@@ -94,13 +96,16 @@ Public Class CNLdg
             _FrmDayJnlRep.Show()
             _FrmDayJnlRep.WindowState = FormWindowState.Maximized
         End If
+        Exit Sub
+ErrHandler:
+        MsgBox(Err.Description)
     End Sub
 
     ''' <summary>
     ''' Same flow as the cash daily report on the shared form; only mAType differs.
     ''' </summary>
     Private Sub lklUpdate_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lklUpdate.LinkClicked
-        On Error Resume Next
+        On Error GoTo ErrHandler
         Dim tFrmChoose As FrmCNDayJournalReportChoose
         If Not Managers() Then
             If Not cnDayNoteCheck() Then
@@ -136,10 +141,13 @@ Public Class CNLdg
             _FrmDayJnlRep.Show()
             _FrmDayJnlRep.WindowState = FormWindowState.Maximized
         End If
+        Exit Sub
+ErrHandler:
+        MsgBox(Err.Description)
     End Sub
 
     Private Sub lklDel_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lklDel.LinkClicked
-        On Error Resume Next
+        On Error GoTo ErrHandler
         Dim tFrmChoose As FrmCNAcctCashReportChoose
 
         If Not Managers() Then
@@ -173,10 +181,13 @@ Public Class CNLdg
             _FrmAcctCashReport.Show()
             _FrmAcctCashReport.WindowState = FormWindowState.Maximized
         End If
+        Exit Sub
+ErrHandler:
+        MsgBox(Err.Description)
     End Sub
 
     Private Sub lklNewBill_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lklNewBill.LinkClicked
-        On Error Resume Next
+        On Error GoTo ErrHandler
         Dim tFrmChoose As FrmCNAccountInTransitChoose
 
         If Not Managers() Then
@@ -224,6 +235,9 @@ Public Class CNLdg
         End If
 
 
+        Exit Sub
+ErrHandler:
+        MsgBox(Err.Description)
     End Sub
 
 End Class
