@@ -187,10 +187,10 @@ Partial Public Class DataBridge1
                                 _tempFS = New StringFormat
                                 Dim dateArr() As String
                                 ' Values must be year-month-day separated by "-". An empty value,
-                                ' or one with no dash, draws nothing.
+                                ' or one without both dashes, draws nothing.
                                 If edit_value = "" Then Continue For
                                 dateArr = edit_value.Split("-")
-                                If dateArr.Length > 1 Then
+                                If dateArr.Length > 2 Then
                                     With myDate
                                         .year = dateArr(0)
                                         .month = dateArr(1)
@@ -228,7 +228,7 @@ Partial Public Class DataBridge1
                                             lblDLeft = lblMLeft + .lblShowDay.Width
                                         Else
                                             lblMLeft = leftMonth + .lblMonth.Width
-                                            lblDLeft = leftDay + .lblShowDay.Width
+                                            lblDLeft = lblMLeft + .lblShowDay.Width
                                         End If
 
                                         ' Each part is centred in its own rectangle, so the widths
@@ -529,7 +529,7 @@ Partial Public Class DataBridge1
                                     .SetUp = Fun.vNes(_textView(k)("FMinDigit"))
                                     ' The currency colour is read from FForeColor, not from the
                                     ' FForeColors column used for the font colour above.
-                                    .ForeColors = Color.FromArgb(Fun.vNes(_textView(k)("FForeColor")))
+                                    .ForeColors = If(Fun.vNes(_textView(k)("FForeColor")) = 0, Color.Black, Color.FromArgb(Fun.vNes(_textView(k)("FForeColor"))))
                                     .ShowLabel = _textView(k)("FIsMoneyCol")
                                     .MoneySymbol = Fun.Nes(_textView(k)("FMoneySymbol"))
                                     .PrintBorderStyle = _textView(k)("FIsPrintBorder")
@@ -902,6 +902,7 @@ Partial Public Class DataBridge1
 
                                 If Not bm Is Nothing Then
                                     ev.Graphics.DrawImage(bm, _leftString - offsetX, textTop - offsetY, textWidth, textHeight)
+                                    bm.Dispose()
                                 End If
                         End Select
                     End If
@@ -1018,6 +1019,7 @@ Partial Public Class DataBridge1
                             Dim back As Bitmap
                             back = New Bitmap(BackgroundImage)
                             ev.Graphics.DrawImage(back, _leftString - offsetX, textTop - offsetY, textWidth, textHeight)
+                            back.Dispose()
                         End If
                     Case "Line"
                         '------------------------------------线条类型---------------------------------------------------
