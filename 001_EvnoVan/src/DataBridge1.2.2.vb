@@ -279,8 +279,8 @@ Partial Public Class DataBridge1
                         cmbDataBase.Focus()
                         Return ""
                     End If
-                    ' A user name is required only when Radsqlserver is checked. Otherwise UID and
-                    ' PWD are still appended, possibly empty.
+                    ' A user name is required only when Radsqlserver is checked. Otherwise a
+                    ' trusted connection is used instead of UID and PWD.
                     If Radsqlserver.Checked Then
                         If txtUserS.Text.Trim = "" Then
                             MessageBox.Show("请输入用户名。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -292,8 +292,12 @@ Partial Public Class DataBridge1
                     ' This is ODBC driver syntax, not an OLE DB provider string.
                     mConnectString = "Driver={SQL Server};"
                     mConnectString &= "Server=" & txtServerS.Text.Trim & ";"
-                    mConnectString &= "UID=" & txtUserS.Text.Trim & ";"
-                    mConnectString &= "PWD=" & txtPassWordS.Text & ";"
+                    If Radsqlserver.Checked Then
+                        mConnectString &= "UID=" & txtUserS.Text.Trim & ";"
+                        mConnectString &= "PWD=" & txtPassWordS.Text & ";"
+                    Else
+                        mConnectString &= "Trusted_Connection=Yes;"
+                    End If
                     mConnectString &= "database=" & cmbDataBase.Text.Trim & ";"
                 Case eDataBaseType.Oracle
                     If txtServerO.Text.Trim = "" Then
