@@ -50,6 +50,7 @@ Partial Public Class DataBridge1
             End If
             Dim g As System.Drawing.Graphics = Me.CreateGraphics()
             Dim sizef As SizeF = g.MeasureString(_value, _font)
+            g.Dispose()
             _i = _font.SizeInPoints
             If CInt(sizef.Width) + 5 > _len Or CInt(sizef.Height) + 5 >= _hei Then
                 _i = _font.SizeInPoints
@@ -99,6 +100,7 @@ Partial Public Class DataBridge1
             _sf = _font
             _str = ResetString(_str, _outcontrol).Trim()
             Dim sizef As SizeF = g.MeasureString(_str, _sf)
+            g.Dispose()
             ' Only the height is checked here. Text that fits in height is never shrunk, even if
             ' it is wide.
             If (CInt(sizef.Height) > _outcontrol.Height) Then
@@ -292,6 +294,7 @@ Partial Public Class DataBridge1
             Me.Cursor = Cursors.Default
         Catch ex As Exception
             WriteErrorLogs(ex.ToString())
+            Me.Cursor = Cursors.Default
             ModCommon.MsgShow(ex, "89030", "", "")
         End Try
     End Sub
