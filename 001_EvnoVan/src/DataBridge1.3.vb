@@ -176,7 +176,7 @@ Partial Public Class DataBridge1
                                     With datedate
                                         .year = CInt(datestr(0))
                                         .month = CInt(datestr(1))
-                                        .day = CInt(datestr(2))
+                                        If datestr.Length > 2 Then .day = CInt(datestr(2))
                                         .Width = width
                                         .Height = height
                                         .FFonts = font
@@ -350,9 +350,9 @@ Partial Public Class DataBridge1
                                                 ed.lblmyHideLabel.Text = Str
                                             End If
                                         End If
-                                        ' This runs on every render of the page, preview included,
+                                        ' This runs on every printed render of the page, not in preview,
                                         ' and adds a row even when none existed before.
-                                        InsertAutoID(NoteID, .GID, ed.context)
+                                        If Not _PrintView Then InsertAutoID(NoteID, .GID, ed.context)
                                     End If
 
                                     Dim rect As New Rectangle(x - nMarginLeft, y - nMarginTop, width + 3, height + 3)
@@ -485,7 +485,7 @@ Partial Public Class DataBridge1
                                     .Fonts = font
                                     .SetTop = vNes(rowsL(i).Item("FMaxDigit"))     '组起始日
                                     .SetUp = vNes(rowsL(i).Item("FMinDigit"))      '组截止日
-                                    .ForeColors = Color.FromArgb(vNes(rowsL(i).Item("FForeColor")))
+                                    .ForeColors = If(vNes(rowsL(i).Item("FForeColor")) = 0, Color.Black, Color.FromArgb(vNes(rowsL(i).Item("FForeColor"))))
                                     .ShowLabel = rowsL(i).Item("FIsMoneyCol")      '标签
                                     .MoneySymbol = Nes(rowsL(i).Item("FMoneySymbol"))  '货币符号
                                     .PrintBorderStyle = rowsL(i).Item("FIsPrintBorder")    '边框边线
@@ -875,6 +875,7 @@ Partial Public Class DataBridge1
                                 If imges Is Nothing Then
                                 Else
                                     ev.Graphics.DrawImage(imges, x - nMarginLeft, y - nMarginTop, width, height)
+                                    imges.Dispose()
                                 End If
                         End Select
                     End If
@@ -963,6 +964,7 @@ Partial Public Class DataBridge1
                             ' The image is copied into a new Bitmap before drawing.
                             Dim ott As New Bitmap(img)
                             ev.Graphics.DrawImage(ott, x - nMarginLeft, y - nMarginTop, width, height)
+                            ott.Dispose()
                         End If
 
 
