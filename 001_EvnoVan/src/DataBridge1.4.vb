@@ -41,6 +41,7 @@ Partial Public Class DataBridge1
             Dim f As SizeF
             g = CreateGraphics()
             f = g.MeasureString(_value, _font)
+            g.Dispose()
             _i = _font.SizeInPoints
             If f.Width + 5 > _len Or f.Height + 5 >= _hei Then
                 _i = _font.SizeInPoints
@@ -74,6 +75,7 @@ Partial Public Class DataBridge1
             _sf = _font
             str = ResetString(str, _outcontrol).Trim
             s = g.MeasureString(str, _sf)
+            g.Dispose()
             If s.Height > _outcontrol.Height Then
                 _i = _font.SizeInPoints
                 _i = _i - 0.1
@@ -244,6 +246,7 @@ Partial Public Class DataBridge1
             Me.Cursor = Cursors.Default
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
+            Me.Cursor = Cursors.Default
             MsgShow(ex, "89030")
         End Try
     End Sub
