@@ -67,6 +67,7 @@ Public Class DataSet_Excel
                 OleCon = New OleDbConnection
                 OleCon.ConnectionString = StrConn
                 OleCon.Open()
+                Try
                 Dim sqllist As New Collection
                 ' The timestamp suffix gives each export its own sheet, so repeated exports into
                 ' the same workbook add sheets instead of colliding, as long as they fall in
@@ -171,7 +172,9 @@ Public Class DataSet_Excel
                     MessageBox.Show(ExcelFileName + "文件已经打开！", "引出Excel出错", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Save = False
                 End If
-                OleCon.Close()
+                Finally
+                    OleCon.Close()
+                End Try
 
             End If
         Catch ex As Exception
