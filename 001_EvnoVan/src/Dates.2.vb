@@ -428,9 +428,7 @@ Partial Public Class Dates
                     Me.lblShowYear.Text = uppercase(fyear)
                     '初始化值Month
                     If fmonth <= 10 Then
-                        ' With a single m both arms write the month bare, so months 1 to 10 get no
-                        ' "零".
-                        Me.lblShowDay.Text = uppercase(fmonth)
+                        Me.lblShowDay.Text = "零" + uppercase(fmonth)
                     Else
                         Me.lblShowDay.Text = uppercase(fmonth)
                     End If
@@ -443,7 +441,7 @@ Partial Public Class Dates
                     Me.lblShowYear.Text = uppercase(fyear)
                     '初始化值Month
                     If fmonth <= 10 Then
-                        Me.lblShowDay.Text = "零" + uppercase(fmonth)
+                        Me.lblShowDay.Text = uppercase(fmonth)
                     Else
                         Me.lblShowDay.Text = uppercase(fmonth)
                     End If
@@ -459,7 +457,7 @@ Partial Public Class Dates
                 ElseIf dateformatsign = "yyyymmd" Then
                     Me.lblShowYear.Text = fyear
                     If fmonth < 10 Then
-                        Me.lblShowDay.Text = fmonth
+                        Me.lblShowDay.Text = "0" & fmonth
                     Else
                         Me.lblShowDay.Text = fmonth
                     End If
@@ -469,7 +467,7 @@ Partial Public Class Dates
                 ElseIf dateformatsign = "yyyymdd" Then
                     Me.lblShowYear.Text = fyear
                     If fmonth < 10 Then
-                        Me.lblShowDay.Text = "0" & fmonth
+                        Me.lblShowDay.Text = fmonth
                     Else
                         Me.lblShowDay.Text = fmonth
                     End If
@@ -487,7 +485,7 @@ Partial Public Class Dates
                     Me.lblShowYear.Text = upperChineseSimple(fyear)
                     '初始化值Month
                     If fmonth <= 10 Then
-                        Me.lblShowDay.Text = upperChineseSimple(fmonth)
+                        Me.lblShowDay.Text = "○" + upperChineseSimple(fmonth)
                     Else
                         Me.lblShowDay.Text = upperChineseSimple(fmonth)
                     End If
@@ -500,7 +498,7 @@ Partial Public Class Dates
                     Me.lblShowYear.Text = upperChineseSimple(fyear)
                     '初始化值Month
                     If fmonth <= 10 Then
-                        Me.lblShowDay.Text = "○" + upperChineseSimple(fmonth)
+                        Me.lblShowDay.Text = upperChineseSimple(fmonth)
                     Else
                         Me.lblShowDay.Text = upperChineseSimple(fmonth)
                     End If
@@ -519,7 +517,7 @@ Partial Public Class Dates
                         Me.lblShowYear.Text = CStr(fyear).Substring(2, 2)
                     End If
                     If fmonth < 10 Then
-                        Me.lblShowDay.Text = fmonth
+                        Me.lblShowDay.Text = "0" & fmonth
                     Else
                         Me.lblShowDay.Text = fmonth
                     End If
@@ -533,7 +531,7 @@ Partial Public Class Dates
                         Me.lblShowYear.Text = CStr(fyear).Substring(2, 2)
                     End If
                     If fmonth < 10 Then
-                        Me.lblShowDay.Text = "0" & fmonth
+                        Me.lblShowDay.Text = fmonth
                     Else
                         Me.lblShowDay.Text = fmonth
                     End If
