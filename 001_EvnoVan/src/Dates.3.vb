@@ -17,6 +17,7 @@ Partial Public Class Dates
             Me.lblMonth.BackColor = Color.Transparent
             Me.lblDay.BackColor = Color.Transparent
         Else
+            Me.BackColor = Color.FromArgb(60, Color.Transparent)
             Me.lblShowDay.BackColor = Color.White
             Me.lblShowMonth.BackColor = Color.White
             Me.lblShowYear.BackColor = Color.White
