@@ -15,7 +15,7 @@ Public Module EditImagefun
                 ImageEdit = img
                 Exit Function
             End If
-            Dim grabImage As New frmEditImage(img, Nothing)
+            Using grabImage As New frmEditImage(img, Nothing)
 
             Select Case grabImage.ShowDialog()
                 Case DialogResult.OK
@@ -30,6 +30,7 @@ Public Module EditImagefun
                 Case Else
                     ImageEdit = img
             End Select
+            End Using
         Catch ex As Exception
             CommonClass.ModCommon.WriteErrorLogs(ex.ToString)
             MsgBox(ex.Message, , "信息提示")
@@ -54,13 +55,13 @@ Public Module EditImagefun
         ' Any exception in the rotate helpers leaves imgPic as Nothing, so Nothing is returned.
         Try
             Select Case degree
-                Case 0 To 89.9F
+                Case Is < 90
                     imgPic = Rotate0_90(imgSource, degree)
-                Case 90 To 179.9F
+                Case Is < 180
                     imgPic = Rotate90_180(imgSource, degree)
-                Case 180 To 269.9F
+                Case Is < 270
                     imgPic = Rotate180_270(imgSource, degree)
-                Case 270 To 359.9F
+                Case Is < 360
                     imgPic = Rotate270_360(imgSource, degree)
                 Case Else
                     Return imgSource
@@ -92,6 +93,7 @@ Public Module EditImagefun
 
         g.DrawImage(img, New Rectangle(0, 0, img.Width, img.Height))
 
+        g.Dispose()
         Return imgPic
     End Function
 
@@ -111,6 +113,7 @@ Public Module EditImagefun
         g.RotateTransform(degree)
         g.DrawImage(img, New Rectangle(0, 0, img.Width, img.Height))
 
+        g.Dispose()
         Return imgPic
     End Function
 
@@ -127,6 +130,7 @@ Public Module EditImagefun
         g.RotateTransform(degree)
         g.DrawImage(img, New Rectangle(0, 0, img.Width, img.Height))
 
+        g.Dispose()
         Return imgPic
     End Function
 
@@ -143,6 +147,7 @@ Public Module EditImagefun
         g.RotateTransform(degree)
         g.DrawImage(img, New Rectangle(0, 0, img.Width, img.Height))
 
+        g.Dispose()
         Return imgPic
     End Function
 
