@@ -252,6 +252,7 @@ Public Class FrmBasicDefType
                 End If
             ElseIf dgvType.Focused = True Then
                 If dgvType.Rows.Count <= 0 Then Exit Sub
+                If dgvType.CurrentCell.RowIndex <= 1 Then Exit Sub
                 ' The property is found by its shown name rather than by the hidden ID; if names
                 ' repeat, the first match is used.
                 Dim _PropName As String = CStr(dgvType.Rows(dgvType.CurrentCell.RowIndex).Cells(1).Value)
