@@ -203,6 +203,7 @@ Public Class FrmBillDemand
             _sFrm.Dispose()
             _sFrm = Nothing
             GC.Collect()
+            If tagALList Is Nothing Then Exit Sub
 
             Dim _index As Integer
 
@@ -295,9 +296,9 @@ Public Class FrmBillDemand
             dgvInfo.Rows(_index).Cells(0).Value = cbBillName.Text
             dgvInfo.Rows(_index).Cells(0).Tag = cbBillName.SelectedValue
 
-            If cbChooseALL.Checked Then
+            If cbChooseALL.Checked AndAlso OpenConnections(ReadLinkIni_NotePath(cbBillName.SelectedValue.ToString), ConnType.Template) Then
                 Dim _colName As String
-                ' TempDt reads through ConnType.Temp, the template currently open there, and one
+                ' TempDt reads through ConnType.Template, the added bill's template opened above, and one
                 ' placeholder column is added per property row.
                 For i = 0 To TempDt.Rows.Count - 1
                     ' The name is built from the current column count: with 3 columns the next one
@@ -357,10 +358,10 @@ Public Class FrmBillDemand
             cmb_Temp.DataSource = dtTemp
             cmb_Temp.DropDownStyle = ComboBoxStyle.DropDownList
 
-            ' This puts the stored text back after rebinding. FindString is a case-insensitive
-            ' prefix match, so the first item starting with _value is picked, and -1 leaves
+            ' This puts the stored text back after rebinding. FindStringExact is a case-insensitive
+            ' whole-name match, so the item named _value is picked, and -1 leaves
             ' nothing selected.
-            If _value <> "" Then cmb_Temp.SelectedIndex = cmb_Temp.FindString(_value)
+            If _value <> "" Then cmb_Temp.SelectedIndex = cmb_Temp.FindStringExact(_value)
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "98009", "", "")
@@ -428,9 +429,9 @@ Public Class FrmBillDemand
             _Frm.lblShowText.Text = "方案名称："
             If _Frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 _name = _Frm.txtInput.Text.Trim
-                ' FindString is a case-insensitive prefix match, so a new name is also rejected
-                ' when an existing name starts with it.
-                If cbChooseSolution.FindString(_name) > -1 Then
+                ' FindStringExact is a case-insensitive whole-name match, so a new name is rejected
+                ' only when an existing name equals it.
+                If cbChooseSolution.FindStringExact(_name) > -1 Then
                     MessageBox.Show("已存在相同名称的方案。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Return False
                 End If
@@ -442,7 +443,7 @@ Public Class FrmBillDemand
                     ' content not yet saved would be gone afterwards.
                     If IsNullName Then SaveSolution(_SID)
                     loadSolution()
-                    cbChooseSolution.SelectedIndex = cbChooseSolution.FindString(_name)
+                    cbChooseSolution.SelectedIndex = cbChooseSolution.FindStringExact(_name)
                 End If
                 Return True
             Else
@@ -544,7 +545,7 @@ Public Class FrmBillDemand
                 ' select returning the columns in the order they were just inserted.
                 For j As Integer = 0 To dt.Rows.Count - 1
                     _NoteID = dgvInfo.Rows(i).Cells(j + 1).Tag
-                    _ColumnValueID = dgvInfo.Rows(i).Cells(j + 1).Value
+                    _ColumnValueID = Convert.ToString(dgvInfo.Rows(i).Cells(j + 1).Value)
                     _ColumnID = dt.Rows(j)("FColumnID")
 
                     If Not ExecuteQuerys("Insert into S_Solution_ColumnValue(FRowID,FColumnID,FGuidID,FName,SolutionID) values (" & _index & "," & _ColumnID & ",'" & _NoteID & "','" & _ColumnValueID.Replace("'", "''") & "'," & _SID & ")", ConnType.DATA, True) Then Exit Sub
@@ -565,7 +566,7 @@ Public Class FrmBillDemand
     ''' <remarks></remarks>
     Private Sub btnDelSolution_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelSolution.Click
         Try
-            If cbChooseSolution.Text = "" Then Exit Sub
+            If cbChooseSolution.Text.Trim = "" Then Exit Sub
             If cbChooseSolution.Items.Count = 0 Then Exit Sub
             Dim _SolutionID As Object = cbChooseSolution.SelectedValue
             If MessageBox.Show("确定要删除该方案吗？", "信息提示", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = Windows.Forms.DialogResult.OK Then
@@ -652,9 +653,9 @@ Public Class FrmBillDemand
     Private Sub dgvInfo_CellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvInfo.CellClick
         On Error Resume Next
         cmb_Temp.Visible = False
-        ' The editor is hidden first and reopens only from row 2 and column 2 onward.
-        If dgvInfo.CurrentCell.RowIndex > 1 Then
-            If dgvInfo.CurrentCell.ColumnIndex > 1 Then
+        ' The editor is hidden first and reopens only from row 1 and column 1 onward.
+        If dgvInfo.CurrentCell.RowIndex > 0 Then
+            If dgvInfo.CurrentCell.ColumnIndex > 0 Then
                 loadClickCombox()
                 cmb_Temp.Visible = True
             End If
