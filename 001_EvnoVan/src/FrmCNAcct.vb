@@ -207,14 +207,14 @@ Public Class FrmCNAcct
         Try
             Dim _Sql As String = ""
             _Sql = "Update S_CNAcct Set FFreeze=" & _freeze & " where FID=" & _fid & ""
-            ' Any exception is swallowed as False without logging, so the user sees no message.
+            ' Any exception is passed to the caller, which logs it and shows a message.
             If ExecuteQuerys(_Sql, ModCommon.ConnType.DATA, True) Then
                 Return True
             Else
                 Return False
             End If
         Catch ex As Exception
-            Return False
+            Throw
         End Try
     End Function
 #End Region
@@ -248,8 +248,9 @@ Public Class FrmCNAcct
                 Return False
             End If
         Catch ex As Exception
-            ' Errors, including a failed balance check query, return False silently.
-            Return False
+            ' Errors, including a failed balance check query, are passed to the caller, which logs
+            ' them and shows a message.
+            Throw
         End Try
     End Function
 #End Region
