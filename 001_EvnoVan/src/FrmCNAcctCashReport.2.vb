@@ -83,6 +83,9 @@ Public Class FrmCNAcctCashReport
             Dim AllBalance As Double = 0
             Dim AllCAC As Double = 0
             Dim AllDAC As Double = 0
+            Dim AllBalanceM As Double = 0
+            Dim AllCACM As Double = 0
+            Dim AllDACM As Double = 0
             Dim mdr As DataRow = Nothing
             Dim mAccountName As String = ""
             Dim mAcctID As Integer = -1
@@ -132,6 +135,7 @@ Public Class FrmCNAcctCashReport
 
                     mDAC += vNes(mPridt.Compute("SUM(DebitMoney)", "true"))
                     mCAC += vNes(mPridt.Compute("SUM(CreditMoney)", "true"))
+                    mBalance += mDAC - mCAC
 
                     ' The opening row appears only in detail mode. The subtotal row is always
                     ' added.
@@ -144,8 +148,7 @@ Public Class FrmCNAcctCashReport
                         mdt.Rows.Add(mdr)
                     End If
                     If Jdt IsNot Nothing Then
-                        ' Loops over every journal row of the account. AllDAC and AllCAC are
-                        ' summed here whether or not the detail rows are added to the table.
+                        ' Loops over every journal row of the account.
                         For j As Integer = 0 To Jdt.Rows.Count - 1
                             mdr = mdt.NewRow
                             mdr.Item("账户") = mAcctName
@@ -155,10 +158,6 @@ Public Class FrmCNAcctCashReport
                             mdr.Item("借方金额(本币)") = Format(Math.Abs(vNes(Jdt.Rows(j)("DebitMoney")) * mExchange), idsCurFmt)
                             mdr.Item("贷方金额(原币)") = Format(vNes(Jdt.Rows(j)("CreditMoney")), idsCurFmt)
                             mdr.Item("贷方金额(本币)") = Format(vNes(Jdt.Rows(j)("CreditMoney")) * mExchange, idsCurFmt)
-                            ' Reads back the value after Format, so the grand totals add up
-                            ' figures already rounded by idsCurFmt.
-                            AllDAC += CType(mdr.Item("借方金额(原币)"), Double)
-                            AllCAC += CType(mdr.Item("贷方金额(原币)"), Double)
                             If mShowDetail Then mdt.Rows.Add(mdr)
                         Next
                     End If
@@ -168,8 +167,13 @@ Public Class FrmCNAcctCashReport
                     mPridt = getDrReturnDt(Jdt.Select(CurSQL), Jdt)
                     mDAC = vNes(mPridt.Compute("SUM(DebitMoney)", "true"))
                     mCAC = vNes(mPridt.Compute("SUM(CreditMoney)", "true"))
+                    AllDAC += mDAC
+                    AllCAC += mCAC
+                    AllDACM += mDAC * mExchange
+                    AllCACM += mCAC * mExchange
                     ' Adds the opening balances of all accounts in their own currencies.
                     AllBalance += mBalance
+                    AllBalanceM += mBalance * mExchange
                     mdr = mdt.NewRow
                     mdr.Item("账户") = mAcctName
                     mdr.Item("摘要") = "小计"
@@ -193,16 +197,16 @@ Public Class FrmCNAcctCashReport
             mdr = mdt.NewRow
             mdr.Item("账户") = "总计"
             mdr.Item("Currency1") = Format(AllBalance, idsCurFmt)
-            mdr.Item("Currency2") = Format(AllBalance * mExchange, idsCurFmt)
+            mdr.Item("Currency2") = Format(AllBalanceM, idsCurFmt)
             mdr.Item("借方金额(原币)") = Format(AllDAC, idsCurFmt)
-            mdr.Item("借方金额(本币)") = Format(AllDAC * mExchange, idsCurFmt)
+            mdr.Item("借方金额(本币)") = Format(AllDACM, idsCurFmt)
 
             mdr.Item("贷方金额(原币)") = Format(AllCAC, idsCurFmt)
-            mdr.Item("贷方金额(本币)") = Format(AllCAC * mExchange, idsCurFmt)
+            mdr.Item("贷方金额(本币)") = Format(AllCACM, idsCurFmt)
 
 
             mdr.Item("Balance1") = Format(AllBalance + AllDAC - AllCAC, idsCurFmt)
-            mdr.Item("Balance2") = Format((AllBalance + AllDAC - AllCAC) * mExchange, idsCurFmt)
+            mdr.Item("Balance2") = Format(AllBalanceM + AllDACM - AllCACM, idsCurFmt)
             mdt.Rows.Add(mdr)
             dgvInfo.DataSource = mdt
             ' A kind not listed here leaves the balance headers empty. "Year" gets the quarter
@@ -286,6 +290,7 @@ Public Class FrmCNAcctCashReport
     ''' reused on the next show.
     ''' </summary>
     Private Sub FrmCNJournal_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         e.Cancel = True
         Me.Hide()
     End Sub
@@ -418,6 +423,7 @@ Public Class FrmCNAcctCashReport
                 If TypeOf PrintPreviewDialog1.Controls(i) Is ToolStrip Then
                     Dim ts As ToolStrip = CType(PrintPreviewDialog1.Controls(i), ToolStrip)
                     ts.Items(0).ToolTipText = "打印"
+                    ts.Items(0).Visible = Managers() OrElse cCanPrint()
                     ts.Items(1).ToolTipText = "缩放"
                     Dim tssb As ToolStripSplitButton = CType(ts.Items(1), ToolStripSplitButton)
                     tssb.DropDown.Items(0).Text = "自动"
@@ -438,7 +444,7 @@ Public Class FrmCNAcctCashReport
         End Try
     End Sub
     Private Sub tsPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsPrint.Click
-        On Error Resume Next
+        Try
         ' The print permission check runs only when Managers() returns False.
         If (Managers() = False) Then
             If (cCanPrint() = False) Then
@@ -449,6 +455,10 @@ Public Class FrmCNAcctCashReport
         If (CheckPrinter() = False) Then Return
         If (SetupThePrinting(False) = False) Then Return
         MyPrintDocument.Print()
+        Catch ex As Exception
+            WriteErrorLogs(ex.ToString())
+            MsgShow(ex, "CN00120", "", "")
+        End Try
     End Sub
 
     Private Sub DataGridViewNoSort()
