@@ -162,9 +162,9 @@ Public Class FrmCNAcctCashReport
                     dtTempForDeatil = getDrReturnDt(dtTempEntity.Select(wCondition), dtTempEntity)
                     Dim DbSumTempOfMonth As Double = CDbl(vNes(dtTempForDeatil.Compute("SUM(DebitMoney)", "true")))  '指定当月的发生金额
                     Dim CbSumTempOfMonth As Double = CDbl(vNes(dtTempForDeatil.Compute("SUM(CreditMoney)", "true")))
-                    FDayBalanceAllTotal += FDayBalance
-                    FDayDbAccumulateAllTotal += DbSumTempOfMonth
-                    FDayCbAccumulateAllTotal += CbSumTempOfMonth
+                    FDayBalanceAllTotal += FDayBalance * FExchange
+                    FDayDbAccumulateAllTotal += DbSumTempOfMonth * FExchange
+                    FDayCbAccumulateAllTotal += CbSumTempOfMonth * FExchange
                     '写入小计
                     rowAcct = dt.NewRow
                     rowAcct("账户") = tempAcctName
@@ -183,10 +183,10 @@ Public Class FrmCNAcctCashReport
             '写入总计
             rowAcct = dt.NewRow
             rowAcct("账户") = "总计"
-            rowAcct("上月余额(本币)") = Format(FDayBalanceAllTotal * FExchange, idsCurFmt)
-            rowAcct("借方金额(本币)") = Format(FDayDbAccumulateAllTotal * FExchange, idsCurFmt)
-            rowAcct("贷方金额(本币)") = Format(FDayCbAccumulateAllTotal * FExchange, idsCurFmt)
-            rowAcct("本月余额(本币)") = Format((FDayBalanceAllTotal + FDayDbAccumulateAllTotal - FDayCbAccumulateAllTotal) * FExchange, idsCurFmt)
+            rowAcct("上月余额(本币)") = Format(FDayBalanceAllTotal, idsCurFmt)
+            rowAcct("借方金额(本币)") = Format(FDayDbAccumulateAllTotal, idsCurFmt)
+            rowAcct("贷方金额(本币)") = Format(FDayCbAccumulateAllTotal, idsCurFmt)
+            rowAcct("本月余额(本币)") = Format(FDayBalanceAllTotal + FDayDbAccumulateAllTotal - FDayCbAccumulateAllTotal, idsCurFmt)
             dt.Rows.Add(rowAcct)
             dgvInfo.DataSource = dt
 
@@ -218,6 +218,7 @@ Public Class FrmCNAcctCashReport
     Private Sub FrmCNJournal_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing only hides the form, so this instance and its filter dialog are kept and reused.
         ' Load therefore runs once, and the PrintPage handler is attached only once.
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         e.Cancel = True
         Me.Hide()
     End Sub
@@ -293,7 +294,7 @@ Public Class FrmCNAcctCashReport
                 Dim pgset As New Drawing.Printing.PageSettings
                 ' If applying this custom paper size fails, the catch falls back to the selected
                 ' printer's default page settings with the same margins.
-                Dim paper As New Drawing.Printing.PaperSize("A4", 1227, 1169)
+                Dim paper As New Drawing.Printing.PaperSize("A4", 827, 1169)
                 pgset.PaperSize = paper
                 pgset.Landscape = False
                 With MyPrintDocument
@@ -347,7 +348,7 @@ Public Class FrmCNAcctCashReport
             If _reportType = "Month" Then
                 pTitleHead = Date.Now.Year.ToString & "年" & Date.Now.Month.ToString & "月"
             ElseIf _reportType = "Month1" Then
-                pTitleHead = Date.Now.Year.ToString & "年" & Date.Now.AddMonths(-1).Month.ToString & "月"
+                pTitleHead = Date.Now.AddMonths(-1).Year.ToString & "年" & Date.Now.AddMonths(-1).Month.ToString & "月"
             ElseIf _reportType = "Define" Then
                 Dim tempDateTime As Date = Convert.ToDateTime(mflt.dptMonth.Value.ToString("yyyy-MM-dd"))
                 pTitleHead = tempDateTime.Year.ToString & "年" & tempDateTime.Month.ToString & "月"
@@ -388,9 +389,8 @@ Public Class FrmCNAcctCashReport
     End Function
 
     Private Sub tsPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsPrint.Click
-        On Error Resume Next
-        ' Managers skip the print permission check. Under On Error Resume Next, any error in these
-        ' steps is ignored.
+        Try
+        ' Managers skip the print permission check. Any error in these steps is logged and shown.
         If Managers() = False Then
             If cCanPrint() = False Then
                 MsgInfo()
@@ -401,6 +401,10 @@ Public Class FrmCNAcctCashReport
         If SetupThePrinting(False) Then
             MyPrintDocument.Print()
         End If
+        Catch ex As Exception
+            WriteErrorLogs(ex.ToString)
+            MsgShow(ex, "CN00120")
+        End Try
     End Sub
     Private Sub DataGridViewNoSort()
         Try
