@@ -67,6 +67,7 @@ Public Class FrmCNBankDeposit
     Private Sub FrmCNJournal_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing is cancelled and the form is only hidden, so the same instance is shown again
         ' later. Close from OK and Cancel also ends here.
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         e.Cancel = True
         Me.Hide()
     End Sub
@@ -312,6 +313,7 @@ Public Class FrmCNBankDeposit
     Private Sub cbAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbAll.CheckedChanged
         Try
             mIdentify = iNes(Not cbAll.Checked)
+            If mflt IsNot Nothing Then mflt.cbContain.Checked = cbAll.Checked
             loadInfo()
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
@@ -380,10 +382,10 @@ Public Class FrmCNBankDeposit
                     If _FD41.Trim = _FD42.Trim And _FM41.Trim = _FM42.Trim Then
                         _ifdele = True
                         If _FDate Or _FSummary Or _FClearingForm Or _FSettlement Then
-                            ' Whichever settings are on, all four fields are compared. A pair is
-                            ' cleared only when date, summary, clearing form and settlement number
-                            ' all differ, so one equal field keeps both rows ticked.
-                            If Not (_FD11 = _FD12) And Not (_FM11 = _FM12) And Not (_FD21 = _FD22) And Not (_FD31 = _FD32) Then
+                            ' Only the fields switched on in the settings are compared. A pair is
+                            ' cleared when any of those fields differs, so every enabled field
+                            ' must be equal to keep both rows ticked.
+                            If (_FDate And Not (_FD11 = _FD12)) Or (_FSummary And Not (_FM11 = _FM12)) Or (_FClearingForm And Not (_FD21 = _FD22)) Or (_FSettlement And Not (_FD31 = _FD32)) Then
                                 dgvBankDeposit.Rows(_jj).Cells("勾对").Value = ""
                                 dgvDayInfo.Rows(_ii).Cells("勾对").Value = ""
                             Else
