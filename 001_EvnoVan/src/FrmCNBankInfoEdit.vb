@@ -66,6 +66,12 @@ Public Class FrmCNBankInfoEdit
                 ' Setting DialogResult closes the modal dialog; with continuous entry checked it
                 ' stays open.
                 If cbContinue.Checked = False Then DialogResult = Windows.Forms.DialogResult.OK
+                If cbContinue.Checked = True Then
+                    ' The next entry in the open form is added as a new record.
+                    mUpdate = False
+                    mBankID = -1
+                    _PublicAcctNum = ""
+                End If
             End If
 
         Catch ex As Exception
