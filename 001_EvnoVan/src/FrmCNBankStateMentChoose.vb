@@ -55,9 +55,9 @@ Public Class FrmCNBankStateMentChoose
             Dim dt As DataTable = Nothing
             sql = "Select * from S_CNAcct where FAcctType=1 And FEnable=1"
             dt = SelectRecord(sql, ConnType.DATA, True).Tables(0)
-            cbAcct.DataSource = dt
             cbAcct.DisplayMember = "FAcctName"
             cbAcct.ValueMember = "FID"
+            cbAcct.DataSource = dt
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "CN00120", "", "")
@@ -74,6 +74,8 @@ Public Class FrmCNBankStateMentChoose
 
             If _Ds.Tables(0).Rows.Count > 0 Then
                 Me.txtCuy.Text = Fun.Nes(_Ds.Tables(0).Rows(0)("FCurrency"))
+            Else
+                Me.txtCuy.Text = ""
             End If
 
             Dim bdate As Date = Fun.GetBuildDate(CInt(Fun.vNes(cbAcct.SelectedValue)))
