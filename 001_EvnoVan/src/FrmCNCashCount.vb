@@ -151,9 +151,9 @@ Public Class FrmCNCashCount
         Try
             Dim T_sumAcct As Double = 0.0
             Dim j As Integer = 0
-            ' Clears rows 0 to 12 first, so a row whose amount works out to zero shows blank
+            ' Clears rows 0 to 13 first, so a row whose amount works out to zero shows blank
             ' instead of keeping its previous value.
-            For j = 0 To 12
+            For j = 0 To 13
                 dgvInfo.Rows(j).Cells("Sum").Value = ""
             Next
 
@@ -249,6 +249,7 @@ Public Class FrmCNCashCount
         ' Keeps the editing textbox so the key handler can set its MaxLength.
         celledit = e.Control
         celledit.SelectAll()
+        RemoveHandler celledit.KeyPress, AddressOf cells_keyPress
         AddHandler celledit.KeyPress, AddressOf cells_keyPress
     End Sub
 
@@ -425,13 +426,14 @@ Public Class FrmCNCashCount
 
     Private Sub btnChooseUser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChooseUser.Click
         Try
-            Dim f As New FrmCNPersonal()
+            Using f As New FrmCNPersonal()
             f.GetValue = True
             If f.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 ' Fills the counter name from the picker. The chosen ID goes into Tag.
                 txtUser.Text = f.SetValue
                 txtUser.Tag = f.ValueID
             End If
+            End Using
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "CN00120")
