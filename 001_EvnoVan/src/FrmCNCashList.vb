@@ -35,6 +35,7 @@ Public Class FrmCNCashList
     Private Sub FrmCNJournal_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing only hides the form, so the same instance and its grid, filter and print handler
         ' are reused when it is shown again; tsClose goes through here too.
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         e.Cancel = True
         Me.Hide()
     End Sub
@@ -289,6 +290,7 @@ Public Class FrmCNCashList
                 If TypeOf (PrintPreviewDialog1.Controls(i)) Is ToolStrip Then
                     Dim ts As ToolStrip = CType(PrintPreviewDialog1.Controls(i), ToolStrip)
                     ts.Items(0).ToolTipText = "打印"
+                    ts.Items(0).Visible = Fun.Managers() OrElse Fun.cCanPrint()
                     ts.Items(1).ToolTipText = "缩放"
                     Dim tsb As ToolStripSplitButton = CType(ts.Items(1), ToolStripSplitButton)
                     tsb.DropDown.Items(0).Text = "自动"
@@ -369,8 +371,8 @@ Public Class FrmCNCashList
         End Try
     End Sub
     Private Sub tsPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsPrint.Click
-        ' Any error while printing is skipped silently here.
-        On Error Resume Next
+        ' Any error while printing is logged and shown.
+        Try
         '-----------------------------------------------------------------------------
         '功能权限控制
         If Fun.Managers() = False Then
@@ -384,6 +386,10 @@ Public Class FrmCNCashList
         If Fun.CheckPrinter() = False Then Exit Sub
         If SetupThePrinting(False) = False Then Exit Sub
         Me.MyPrintDocument.Print()
+        Catch ex As Exception
+            Call WriteErrorLogs(ex.ToString)
+            Call MsgShow(ex, "CN00120", "", "")
+        End Try
     End Sub
 
 
