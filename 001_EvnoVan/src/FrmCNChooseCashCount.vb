@@ -43,9 +43,9 @@ Public Class FrmCNChooseCashCount
             ' Only enabled accounts with type 0 are listed.
             strSql = "Select * from S_CNAcct where FAcctType=0 And FEnable=1"
             dt = SelectRecord(strSql).Tables(0)
-            cbCashAcct.DataSource = dt
             cbCashAcct.DisplayMember = "FAcctName"
             cbCashAcct.ValueMember = "FID"
+            cbCashAcct.DataSource = dt
         Catch ex As Exception
             ModCommon.WriteErrorLogs(ex.ToString)
             ModCommon.MsgShow(ex, "CN00120")
@@ -95,13 +95,14 @@ Public Class FrmCNChooseCashCount
 
     Private Sub btnChoose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChoose.Click
         Try
-            Dim AltHF As FrmCNPersonal = New FrmCNPersonal
+            Using AltHF As FrmCNPersonal = New FrmCNPersonal
             AltHF.GetValue = True
             If AltHF.ShowDialog = Windows.Forms.DialogResult.OK Then
                 txtCountPeople.Text = AltHF.SetValue
                 ' The name is shown in the text box and the person's ID is kept in Tag.
                 txtCountPeople.Tag = AltHF.ValueID
             End If
+            End Using
 
         Catch ex As Exception
             ModCommon.WriteErrorLogs(ex.ToString)
