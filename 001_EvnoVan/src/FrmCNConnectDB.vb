@@ -336,11 +336,12 @@ Public Class FrmCNConnectDB
                 Return False
             End If
 
-            ' The opened connection is kept in mCnADO.
+            ' The opened connection is kept in mCnADO only for the test and closed again.
             mCnADO = AdoConnection(_cnString)
             If mCnADO Is Nothing Then
                 Return False
             Else
+                mCnADO.Close()
                 Return True
             End If
 
