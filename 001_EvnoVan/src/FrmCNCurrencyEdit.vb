@@ -42,7 +42,7 @@ Public Class FrmCNCurrencyEdit
                 Me.txtName.Focus()
                 Return
             End If
-            If Me.txtExchange.Text.Trim = "" Or Me.txtExchange.Text.Trim = "0" Then
+            If Me.txtExchange.Text.Trim = "" OrElse Convert.ToDouble(Me.txtExchange.Text.Trim) = 0 Then
                 MessageBox.Show("记账汇率不能为零。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.txtExchange.Focus()
                 Return
