@@ -63,8 +63,11 @@ Public Class FrmCNDBSet
                     ' retry.
                     Return
                 End If
+            Else
+                MessageBox.Show("系统设置失败。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Return
             End If
-            ' This reload also runs when the delete returned False and nothing was inserted.
+            ' This reload runs only after the delete and the insert both succeeded.
             Fun.loadDBSet()
             Me.Close()
         Catch ex As Exception
