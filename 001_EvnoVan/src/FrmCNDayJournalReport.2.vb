@@ -131,8 +131,8 @@ Public Class FrmCNDayJournalReport
         Try
             If mflt Is Nothing Then Exit Sub
             FAcctID = mflt.cbAcct.SelectedValue
-            ' This is reset on every load, so every row's direction shows as debit. Balances are
-            ' shown as absolute values, so a balance of -200 prints as 200.00.
+            ' This is reset on every load, so a non-negative balance shows as debit and a negative
+            ' one as credit. Balances are shown as absolute values, so -200 prints as 200.00.
             IsDebit = False
             If mflt.rbPeroid.Checked Then
                 fDate = mflt.dptBeg.Value.ToString("yyyy-MM") & "|" & mflt.dptEnd.Value.ToString("yyyy-MM") & "|Peroid"
@@ -272,6 +272,7 @@ Public Class FrmCNDayJournalReport
                         ' A Nothing result from ReRow means the row failed to build and is left
                         ' out.
                         If _hdt IsNot Nothing Then dgt.Rows.Add(_hdt)
+                        IsDay = True
 
                     Case Else
                         ' Day, month and year breaks compare against the next row of the whole
@@ -339,7 +340,7 @@ Public Class FrmCNDayJournalReport
             '合计
             _hdt = dgt.NewRow
             _hdt("摘要") = "合 计"
-            If _IsDebit = False Then
+            If _IsDebit = (EndBBalance < 0) Then
                 _hdt("方向") = "借"
             Else
                 _hdt("方向") = "贷"
@@ -351,8 +352,8 @@ Public Class FrmCNDayJournalReport
             _hdt("贷方金额(原币)") = Format(Math.Abs(CurdayCbMoney + EndYBalance), idsCurFmt)
             _hdt("借方金额(本币)") = Format(Math.Abs((CurdayDbMoney + EndYBalance_EV) * EndFExchange), idsCurFmt)
             _hdt("贷方金额(本币)") = Format(Math.Abs((CurdayCbMoney + EndYBalance) * EndFExchange), idsCurFmt)
-            ' The sign is dropped here as well, so a negative closing balance looks the same as a
-            ' positive one.
+            ' The sign is dropped here as well; the direction above tells a negative closing balance
+            ' from a positive one.
             _hdt("余额(原币)") = Format(Math.Abs(EndBBalance), idsCurFmt)
             _hdt("余额(本币)") = Format(Math.Abs(EndBBalance * EndFExchange), idsCurFmt)
             dgt.Rows.Add(_hdt)
@@ -410,7 +411,7 @@ Public Class FrmCNDayJournalReport
                 _rw("贷方金额(原币)") = Format(Math.Abs(_dayCb), idsCurFmt)
                 _rw("贷方金额(本币)") = Format(Math.Abs(_dayCb * _exchange), idsCurFmt)
             End If
-            If _direct = False Then '方向
+            If _direct = (_bal < 0) Then '方向
                 _rw("方向") = "借"
             Else
                 _rw("方向") = "贷"
@@ -444,7 +445,7 @@ Public Class FrmCNDayJournalReport
             End If
             If _dayDb <> 0 Then _rw("借方金额(原币)") = Format(Math.Abs(_dayDb), idsCurFmt)
             If _dayCb <> 0 Then _rw("贷方金额(原币)") = Format(Math.Abs(_dayCb), idsCurFmt)
-            If _direct = False Then
+            If _direct = (_bal < 0) Then
                 _rw("方向") = "借"
             Else
                 _rw("方向") = "贷"
@@ -503,6 +504,7 @@ Public Class FrmCNDayJournalReport
                         pBar = PrintPreviewDialog1.Controls.Item(i)
                         With pBar
                             .Items(0).ToolTipText = "打印"
+                            .Items(0).Visible = Managers() OrElse cCanPrint()
                             .Items(1).ToolTipText = "缩放"
                             pSplit = CType(.Items(1), ToolStripSplitButton)
                             pSplit.DropDown.Items(0).Text = "自动"
@@ -526,8 +528,8 @@ Public Class FrmCNDayJournalReport
     End Sub
 
     Private Sub tsPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsPrint.Click
-        ' Any error here is ignored and execution continues with the next statement.
-        On Error Resume Next
+        ' Any error here is logged and shown to the user.
+        Try
         ' Managers skip the print-permission check.
         If Not Managers() Then
             If Not cCanPrint() Then
@@ -539,6 +541,10 @@ Public Class FrmCNDayJournalReport
         If SetupThePrinting(False) Then
             MyPrintDocument.Print()
         End If
+        Catch ex As Exception
+            CommonClass.ModCommon.WriteErrorLogs(ex.ToString)
+            CommonClass.ModCommon.MsgShow(ex, "CN00120", "", "")
+        End Try
     End Sub
 
     Private Function SetupThePrinting(ByVal _IsPrintView As Boolean) As Boolean
@@ -606,6 +612,7 @@ Public Class FrmCNDayJournalReport
     Private Sub FrmCNJournal_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing only hides the form, so the same instance and its filter dialog are reused.
         ' Load, and with it the handler registration, runs once per instance.
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         e.Cancel = True
         Me.Hide()
     End Sub
