@@ -78,8 +78,8 @@ Public Class FrmCNDayJournalReport
             If mflt Is Nothing Then Exit Sub
             FAcctID = mflt.cbAcct.SelectedValue
 
-            ' Direction rows show 借 when this is False and 贷 otherwise. It is set on every load,
-            ' before any row is built.
+            ' Direction rows show 借 for a non-negative balance when this is False and the opposite
+            ' otherwise. It is set on every load, before any row is built.
             IsDebit = False
             If mflt.rbPeroid.Checked Then
                 ' fDate is "begin|end|mode". The mode token must be spelled exactly "Peroid" or
@@ -342,7 +342,7 @@ Public Class FrmCNDayJournalReport
             newRow = mdt.NewRow
             newRow.Item("摘要") = "合 计"
 
-            If _IsDebit = False Then
+            If _IsDebit = (acctBalance < 0) Then
                 newRow.Item("方向") = "借"
             Else
                 newRow.Item("方向") = "贷"
@@ -410,7 +410,7 @@ Public Class FrmCNDayJournalReport
                 newRow.Item("贷方金额(本币)") = Format(Math.Abs(_dayCb * _exchange), idsCurFmt)
             End If
 
-            If _direct = False Then
+            If _direct = (_bal < 0) Then
                 newRow.Item("方向") = "借"
             Else
                 newRow.Item("方向") = "贷"
@@ -440,7 +440,7 @@ Public Class FrmCNDayJournalReport
 
             If _dayDb <> 0 Then newRow.Item("借方金额(原币)") = Format(Math.Abs(_dayDb), idsCurFmt)
             If _dayCb <> 0 Then newRow.Item("贷方金额(原币)") = Format(Math.Abs(_dayCb), idsCurFmt)
-            If _direct = False Then
+            If _direct = (_bal < 0) Then
                 newRow.Item("方向") = "借"
             Else
                 newRow.Item("方向") = "贷"
@@ -508,21 +508,25 @@ Public Class FrmCNDayJournalReport
     End Sub
     Private Sub tsPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsPrint.Click
         '无打印权限者不能打印
-        On Error Resume Next
-        ' Managers always pass. Other users need cCanPrint.
-        If Fun.Managers = False Then
-            If Fun.cCanPrint = False Then
-                CommonClass.ModCommon.MsgInfo()
-                Exit Sub
+        Try
+            ' Managers always pass. Other users need cCanPrint.
+            If Fun.Managers = False Then
+                If Fun.cCanPrint = False Then
+                    CommonClass.ModCommon.MsgInfo()
+                    Exit Sub
+                End If
             End If
-        End If
 
-        If Fun.CheckPrinter = False Then Exit Sub
-        ' Printing runs only after the dialog returns OK and the document and printer object are
-        ' set up.
-        If SetupThePrinting(False) Then
-            MyPrintDocument.Print()
-        End If
+            If Fun.CheckPrinter = False Then Exit Sub
+            ' Printing runs only after the dialog returns OK and the document and printer object are
+            ' set up.
+            If SetupThePrinting(False) Then
+                MyPrintDocument.Print()
+            End If
+        Catch ex As Exception
+            CommonClass.ModCommon.WriteErrorLogs(ex.ToString)
+            CommonClass.ModCommon.MsgShow(ex, "CN00120", "", "")
+        End Try
     End Sub
 
     Private Function SetupThePrinting(ByVal _IsPrintView As Boolean) As Boolean
@@ -554,7 +558,7 @@ Public Class FrmCNDayJournalReport
             End If
             Try
                 Dim MyPageSettings As Printing.PageSettings = New Printing.PageSettings
-                Dim mySize As Printing.PaperSize = New Printing.PaperSize("A4", 1227, 1169)
+                Dim mySize As Printing.PaperSize = New Printing.PaperSize("A4", 827, 1169)
                 MyPageSettings.PaperSize = mySize
                 MyPageSettings.Landscape = False  '设置纵向打印 
                 With Me.MyPrintDocument
@@ -606,6 +610,7 @@ Public Class FrmCNDayJournalReport
     End Sub
     Private Sub FrmCNJournal_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Cancelling keeps the form, its filter and its printer objects alive for the next show.
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         e.Cancel = True
 
         Me.Hide()
