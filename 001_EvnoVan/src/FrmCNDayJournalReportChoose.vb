@@ -49,9 +49,9 @@ Public Class FrmCNDayJournalReportChoose
                 filter = "Select * from S_CNAcct where FAcctType=" & mAType & " And FEnable=1"
                 dt = SelectRecord(filter, ConnType.DATA, True).Tables(0)
 
-                cbAcct.DataSource = dt
                 cbAcct.DisplayMember = "FAcctName"
                 cbAcct.ValueMember = "FID"
+                cbAcct.DataSource = dt
                 ' Fills the currency and date minimums for the account the binding selects.
                 cbAcct_SelectedIndexChanged(sender, e)
             End If
@@ -98,9 +98,11 @@ Public Class FrmCNDayJournalReportChoose
         Try
             Dim ds As DataSet = SelectRecord("Select c.FCurrency from S_CNCurrency c left join S_CNAcct a on a.FCurrencyID=c.FID where a.FID=" & vNes(cbAcct.SelectedValue), ConnType.DATA, True)
             If ds Is Nothing Then Return
-            ' With no currency row, txtCuy keeps the previous account's text.
+            ' With no currency row, txtCuy is cleared.
             If ds.Tables(0).Rows.Count > 0 Then
                 txtCuy.Text = Nes(ds.Tables(0).Rows(0)("FCurrency"))
+            Else
+                txtCuy.Text = ""
             End If
 
             Dim sudggestDate As Date = GetBuildDate(CInt(vNes(cbAcct.SelectedValue)))
