@@ -114,6 +114,7 @@ Public Class FrmCNInitOutStandAccount
                 CType(FrmModal, FrmCNJournalAdd).mOutStandEntry = Me._mInitOutStandEntry   '0 银行期初未达情况，1 单位期初未达情况
                 CType(FrmModal, FrmCNJournalAdd).mFrmCNInitOutStandAccount = Me
                 CType(FrmModal, FrmCNJournalAdd).ShowDialog()
+                FrmModal.Dispose()
 
             ElseIf dgvBusiness.Focused Then
                 FrmModal = New FrmCNBankStateMentEdit
@@ -121,6 +122,7 @@ Public Class FrmCNInitOutStandAccount
                 CType(FrmModal, FrmCNBankStateMentEdit).mOutStandEntry = Me._mInitOutStandEntry   '0 银行期初未达情况，1 单位期初未达情况
                 CType(FrmModal, FrmCNBankStateMentEdit).mFrmCNInitOutStandAccount = Me
                 CType(FrmModal, FrmCNBankStateMentEdit).ShowDialog()
+                FrmModal.Dispose()
 
             End If
         Catch ex As Exception
@@ -188,6 +190,7 @@ Public Class FrmCNInitOutStandAccount
                         CType(FrmModal, FrmCNJournalAdd).mOutStandEntry = Me._mInitOutStandEntry  '0 银行期初未达情况，1 单位期初未达情况
 
                         CType(FrmModal, FrmCNJournalAdd).ShowDialog()
+                        FrmModal.Dispose()
                     End If
                 Next
             ElseIf dgvBusiness.Focused Then
@@ -201,6 +204,7 @@ Public Class FrmCNInitOutStandAccount
                         CType(FrmModal, FrmCNBankStateMentEdit).mOutStandEntry = Me._mInitOutStandEntry  '0 银行期初未达情况，1 单位期初未达情况
                         CType(FrmModal, FrmCNBankStateMentEdit).mFrmCNInitOutStandAccount = Me
                         CType(FrmModal, FrmCNBankStateMentEdit).ShowDialog()
+                        FrmModal.Dispose()
                     End If
                 Next
             End If
