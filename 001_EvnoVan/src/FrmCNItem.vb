@@ -7,10 +7,11 @@ Public Class FrmCNItem
 
     Private Sub tsAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsAdd.Click
         Try
-            Dim frm As New FrmCNItemEdit
+            Using frm As New FrmCNItemEdit
             If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
                 Call Me.loadInfo()
             End If
+            End Using
         Catch ex As Exception
             Call WriteErrorLogs(ex.ToString)
             Call MsgShow(ex, "CNI003")
@@ -22,7 +23,7 @@ Public Class FrmCNItem
             Dim i As Integer = 0
             For i = 0 To dgvInfo.Rows.Count - 1 Step 1
                 If dgvInfo.Rows(i).Selected Then
-                    Dim frm As New FrmCNItemEdit
+                    Using frm As New FrmCNItemEdit
                     '修改
                     frm.Text = "核算项目 - 修改"
                     frm.mUpdate = True
@@ -33,6 +34,7 @@ Public Class FrmCNItem
                         Call Me.loadInfo()
                         Exit Sub
                     End If
+                    End Using
                 End If
             Next
         Catch ex As Exception
