@@ -42,6 +42,7 @@ Partial Public Class FrmCNJournal
     Private Sub FrmCNJournal_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
         ' Closing is cancelled and the form is only hidden, so this instance and its grid,
         ' acctID and JourType survive until it is shown again.
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         e.Cancel = True
         Me.Hide()
     End Sub
@@ -63,19 +64,18 @@ Partial Public Class FrmCNJournal
     Private Sub FrmJournal_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             ' _IsLoadOff stays False while LoadJourInfo runs. It becomes True only if that
-            ' call returns normally; an exception leaves it False and skips the PrintPage
-            ' wiring below.
+            ' call returns normally; an exception leaves it False.
             _IsLoadOff = False
             LoadJourInfo()
             _IsLoadOff = True
-            ' Load is raised once per instance, and closing only hides the form, so these
-            ' handlers are not attached twice.
-            AddHandler iPrintDoc.PrintPage, AddressOf Me.Printdocument_PrintPage
-            AddHandler mPrintDoc.PrintPage, AddressOf Me.document_PrintPage
-            AddHandler mPreViewDoc.PrintPage, AddressOf Me.PreView_PrintPage
         Catch ex As Exception
-
+            WriteErrorLogs(ex.ToString)
         End Try
+        ' Load is raised once per instance, and closing only hides the form, so these
+        ' handlers are not attached twice.
+        AddHandler iPrintDoc.PrintPage, AddressOf Me.Printdocument_PrintPage
+        AddHandler mPrintDoc.PrintPage, AddressOf Me.document_PrintPage
+        AddHandler mPreViewDoc.PrintPage, AddressOf Me.PreView_PrintPage
     End Sub
     Private Sub FormatMoneyColumn(ByVal _dt As DataTable)
         Try
