@@ -368,6 +368,8 @@ _End:
         Catch ex As Exception
             Call WriteErrorLogs(ex.ToString)
             Cursor = Cursors.Default
+        Finally
+            Cursor = Cursors.Default
         End Try
     End Sub
     ''' <summary>
@@ -462,9 +464,15 @@ _End:
     Private Sub AddLabInfo(ByVal _Name As String)
         Try
             ' Clearing pbImage first keeps a single account label when the journal is reloaded.
+            Dim oldLab As Label = labAcctInfo
             labAcctInfo = New Label
             With labAcctInfo
                 pbImage.Controls.Clear()
+                If oldLab IsNot Nothing Then
+                    Dim oldFont As Font = oldLab.Font
+                    oldLab.Dispose()
+                    If oldFont IsNot Control.DefaultFont Then oldFont.Dispose()
+                End If
                 pbImage.Controls.Add(labAcctInfo)
                 .TextAlign = ContentAlignment.MiddleLeft
                 .Dock = DockStyle.Right
