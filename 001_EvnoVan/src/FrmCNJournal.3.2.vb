@@ -403,6 +403,8 @@ Partial Public Class FrmCNJournal
             ' On failure the error is logged and the grid keeps whatever it showed before.
             WriteErrorLogs(ex.ToString)
             Me.Cursor = Cursors.Default
+        Finally
+            Me.Cursor = Cursors.Default
         End Try
     End Sub
     ''' <summary>
@@ -477,7 +479,13 @@ Partial Public Class FrmCNJournal
             With labAcctInfo
                 ' Clearing first makes each reload replace the account label instead of stacking a
                 ' new one.
+                Dim oldLabs As Control() = New Control(pbImage.Controls.Count - 1) {}
+                pbImage.Controls.CopyTo(oldLabs, 0)
                 pbImage.Controls.Clear()
+                For Each oldLab As Control In oldLabs
+                    If oldLab.Font IsNot Control.DefaultFont Then oldLab.Font.Dispose()
+                    oldLab.Dispose()
+                Next
                 pbImage.Controls.Add(labAcctInfo)
                 .TextAlign = ContentAlignment.MiddleLeft
                 .Dock = DockStyle.Right
