@@ -200,9 +200,9 @@ Partial Public Class FrmCNJournal
                 '创建一个新的页面设置
                 Dim ps As New System.Drawing.Printing.PageSettings
 
-                ' PaperSize dimensions are in hundredths of an inch, so this is 25.69 by 16.54
+                ' PaperSize dimensions are in hundredths of an inch, so this is 11.69 by 16.54
                 ' inches. The margins below are 0.4 inch.
-                Dim newPsSize As New System.Drawing.Printing.PaperSize("A3", 2569, 1654)
+                Dim newPsSize As New System.Drawing.Printing.PaperSize("A3", 1169, 1654)
 
                 '为本次打印，指定想改变的纸张
                 ps.PaperSize = newPsSize
@@ -249,18 +249,22 @@ Partial Public Class FrmCNJournal
     End Sub
 
     Private Sub tsPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsPrint.Click
-        ' Any error from here on is skipped, and execution continues with the next statement.
-        On Error Resume Next
-        If Not Managers() Then
-            If Not cnPrint() Then
-                MsgInfo()
-                Exit Sub
+        ' Any error from here on is logged and shown to the user.
+        Try
+            If Not Managers() Then
+                If Not cnPrint() Then
+                    MsgInfo()
+                    Exit Sub
+                End If
             End If
-        End If
-        If Not CheckPrinter() Then Exit Sub
-        If SetupThePrinting(False) Then
-            iPrintDoc.Print()
-        End If
+            If Not CheckPrinter() Then Exit Sub
+            If SetupThePrinting(False) Then
+                iPrintDoc.Print()
+            End If
+        Catch ex As Exception
+            CommonClass.ModCommon.WriteErrorLogs(ex.ToString)
+            MsgShow(ex, "CN00120", "", "")
+        End Try
     End Sub
 
     Public Sub New(ByRef _mflt As FrmCNChooseJournalAcct)
@@ -313,6 +317,7 @@ Partial Public Class FrmCNJournal
                     .PrintDoc = Me.mPrintDoc
                     .PreViewDoc = Me.mPreViewDoc
                     .ShowDialog(Me)
+                    .Dispose()
                 End With
                 Me.Cursor = Cursors.Default
             End If
@@ -398,6 +403,7 @@ Partial Public Class FrmCNJournal
             End If
             Dim graphObj As Graphics = Me.CreateGraphics()
             Dim _sizef As SizeF = graphObj.MeasureString(_value, _font)
+            graphObj.Dispose()
             Dim _width As Integer = _sizef.Width
             Dim _height As Integer = _sizef.Height
             _i = _font.SizeInPoints
@@ -435,6 +441,7 @@ Partial Public Class FrmCNJournal
             _value = ResetString(_value, _outcontrol).Trim()
             Dim _sizef As SizeF
             _sizef = graphObj.MeasureString(_value, _sf)
+            graphObj.Dispose()
             If CInt(_sizef.Height) > _outcontrol.Height Then
                 _i = _font.SizeInPoints
                 _i -= 0.1
