@@ -53,6 +53,7 @@ Partial Public Class FrmCNJournal
     ''' persist until it is shown again.
     ''' </summary>
     Private Sub FrmCNJournal_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         e.Cancel = True
         Me.Hide()
     End Sub
@@ -80,13 +81,13 @@ Partial Public Class FrmCNJournal
             Me.LoadJourInfo()
             _IsLoadOff = True
             ' The print handlers are attached only after LoadJourInfo returns without throwing.
-            ' Otherwise the error is discarded and no page handlers exist.
+            ' Otherwise the error is logged and no page handlers exist.
             AddHandler iPrintDoc.PrintPage, AddressOf Printdocument_PrintPage
             AddHandler mPrintDoc.PrintPage, AddressOf document_PrintPage
             AddHandler mPreViewDoc.PrintPage, AddressOf PreView_PrintPage
 
         Catch ex As Exception
-
+            WriteErrorLogs(ex.ToString)
         End Try
     End Sub
     Private Sub FormatMoneyColumn(ByVal _dt As DataTable)
@@ -223,9 +224,9 @@ Partial Public Class FrmCNJournal
     Private Sub setSort(ByVal sorts As Integer, ByVal col As Integer)
         Try
             If sorts = 1 Then
-                dgvInfo.Sort(dgvInfo.Columns(col), ListSortDirection.Ascending)
-            ElseIf sorts = 0 Then
                 dgvInfo.Sort(dgvInfo.Columns(col), ListSortDirection.Descending)
+            ElseIf sorts = 0 Then
+                dgvInfo.Sort(dgvInfo.Columns(col), ListSortDirection.Ascending)
             End If
             dgvInfo.Refresh()
         Catch ex As Exception
