@@ -246,7 +246,7 @@ _scount & ")"
         ' The Tag holds the field GUID that btnOK_Click saves; the text is only for display.
         dgvInfo.Rows(ChooseRow).Cells(ChooseColumn).Tag = CType(sender, ComboBox).SelectedValue
         If ChooseRow = dgvInfo.Rows.Count - 1 Then
-            dgvInfo.Rows(0).Cells(ChooseColumn).Value = CType(sender, ComboBox).Text
+            dgvInfo.Rows(ChooseRow).Cells(ChooseColumn).Value = CType(sender, ComboBox).Text
         End If
     End Sub
 
