@@ -14,13 +14,14 @@ Public Class FrmCNPersonal
 
     Private Sub tsDepartment_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsDepartment.Click
         Try
-            Dim frm As New FrmCNDepartment
-            ' A form shown with ShowDialog is not disposed when closed, hence the explicit
-            ' Dispose.
-            frm.ShowDialog()
-            frm.Dispose()
+            ' A form shown with ShowDialog is not disposed when closed, hence the Using
+            ' block.
+            Using frm As New FrmCNDepartment
+                frm.ShowDialog()
+            End Using
         Catch ex As Exception
-
+            WriteErrorLogs(ex.ToString)
+            MessageBox.Show(ex.Message, "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -30,13 +31,15 @@ Public Class FrmCNPersonal
 
     Private Sub tsAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsAdd.Click
         Try
-            Dim frm As New FrmCNPersonalEdit()
-            frm.mPer = Me
-            If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                loadInfo()
-            End If
+            Using frm As New FrmCNPersonalEdit()
+                frm.mPer = Me
+                If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                    loadInfo()
+                End If
+            End Using
         Catch ex As Exception
-
+            WriteErrorLogs(ex.ToString)
+            MessageBox.Show(ex.Message, "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -72,12 +75,13 @@ Public Class FrmCNPersonal
         Try
             For i As Integer = 0 To dgvInfo.Rows.Count - 1
                 If dgvInfo.Rows(i).Selected Then
-                    Dim frm As New FrmCNPersonalEdit()
-                    frm.Text = "职员信息 - 修改"
-                    frm.pID = dgvInfo.Rows(i).Cells("部门编号").Value
-                    frm.mPer = Me
-                    frm.IsperAdd = False
-                    frm.ShowDialog()
+                    Using frm As New FrmCNPersonalEdit()
+                        frm.Text = "职员信息 - 修改"
+                        frm.pID = dgvInfo.Rows(i).Cells("部门编号").Value
+                        frm.mPer = Me
+                        frm.IsperAdd = False
+                        frm.ShowDialog()
+                    End Using
                 End If
             Next i
         Catch ex As Exception
