@@ -63,6 +63,7 @@ Public Class FrmCNReconciliation
     Private Sub FrmCNJournal_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing only hides the form, so this instance, its filter dialog and the print handler
         ' added in Load are kept for the next showing.
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         e.Cancel = True
         Me.Hide()
     End Sub
@@ -146,7 +147,7 @@ Public Class FrmCNReconciliation
             If dtAcct Is Nothing Then Exit Sub
             If dtAcct.Rows.Count > 0 Then
                 BankAloneMoney = vNes(dtAcct.Rows(0).Item("FDayBalance")) '银行日记账余额
-                DayMoney = -vNes(dtAcct.Rows(0).Item("FBankBalance")) '银行对账单余额
+                DayMoney = vNes(dtAcct.Rows(0).Item("FBankBalance")) '银行对账单余额
                 szSel = "Select * from S_CNJournal where FAcctID=" & mFID & " And IsPost=0"
                 ' Both bounds are date-only literals, so the range is inclusive by day. An entry
                 ' stamped after midnight on the end date falls outside it.
@@ -156,9 +157,9 @@ Public Class FrmCNReconciliation
                     dBankMoney = vNes(dBankJournal.Compute("Sum(DebitMoney)", "true"))
                     '期初企业未达账
                     dtUnPostMiss = getDrReturnDt(dBankJournal.Select("FOutStandEntry=0"), dBankJournal)
-                    ' Signs are dropped here as well. A journal balance of 1000 with opening
-                    ' debits 200 and credits 50 gives 1150, and so does a balance of -1000.
-                    dBankAloneMoney = Math.Abs(BankAloneMoney) + Math.Abs(vNes(dtUnPostMiss.Compute("Sum(DebitMoney)", "true"))) - Math.Abs(vNes(dtUnPostMiss.Compute("Sum(CreditMoney)", "true")))
+                    ' Signs are kept here as well. A journal balance of 1000 with opening
+                    ' debits 200 and credits 50 gives 1150, and a balance of -1000 gives -850.
+                    dBankAloneMoney = BankAloneMoney + vNes(dtUnPostMiss.Compute("Sum(DebitMoney)", "true")) - vNes(dtUnPostMiss.Compute("Sum(CreditMoney)", "true"))
                 End If
                 szSel = "Select * from S_CNBankStateMent where FAcctID=" & mFID & " And IsPost=0"
                 szSel &= " And FDate>=#" & mBegDate.ToString("yyyy-MM-dd") & "# And FDate<=#" & mEndDate.ToString("yyyy-MM-dd") & "#"
@@ -167,10 +168,9 @@ Public Class FrmCNReconciliation
                     dBankMoneys = vNes(dBankState.Compute("Sum(FDebitMoney)", "true"))
                     '期初银行未达账
                     dtUnPostMiss = getDrReturnDt(dBankState.Select("FOutStandEntry=0"), dBankState)
-                    ' Both the balance and the opening sums are taken as absolute values and the
-                    ' whole result is negated, so the stored sign of FBankBalance has no effect. A
-                    ' balance of 1000 with opening debits 200 and credits 50 gives -1150.
-                    dDayAloneMoney = -(Math.Abs(DayMoney) + Math.Abs(vNes(dtUnPostMiss.Compute("Sum(FDebitMoney)", "true"))) - Math.Abs(vNes(dtUnPostMiss.Compute("Sum(FCreditMoney)", "true"))))
+                    ' The balance keeps its stored sign; on the statement a credit is money in. A
+                    ' balance of 1000 with opening debits 200 and credits 50 gives 850.
+                    dDayAloneMoney = DayMoney - vNes(dtUnPostMiss.Compute("Sum(FDebitMoney)", "true")) + vNes(dtUnPostMiss.Compute("Sum(FCreditMoney)", "true"))
                 End If
             End If
 
@@ -251,8 +251,8 @@ Public Class FrmCNReconciliation
             dBankMoneyAdjust = Format(Convert.ToDouble(dBankAloneMoney) + Convert.ToDouble(dDayMoneys) - Convert.ToDouble(dBankMoneys), idsCurFmt)
             dr("BankMoney") = dBankMoneyAdjust
             dr("Day") = "调整后（银行对账单）余额"
-            ' The statement side is adjusted with the journal totals. Example: -1150 + journal
-            ' debits 400 - journal credits 150 = -900.
+            ' The statement side is adjusted with the journal totals. Example: 850 + journal
+            ' debits 400 - journal credits 150 = 1100.
             dDayMoneyAdjust = Format(Convert.ToDouble(dDayAloneMoney) + Convert.ToDouble(dBankMoney) - Convert.ToDouble(dDayMoney), idsCurFmt)
             dr("DayMoney") = dDayMoneyAdjust
             dt.Rows.Add(dr)
@@ -363,6 +363,7 @@ Public Class FrmCNReconciliation
                         Dim objTssplit_btn As ToolStripSplitButton
                         objTs = PrintPreviewDialog1.Controls(i)
                         objTs.Items(0).ToolTipText = "打印"
+                        objTs.Items(0).Visible = Managers() OrElse cCanPrint()
                         objTs.Items(1).ToolTipText = "缩放"
                         objTssplit_btn = objTs.Items(1)
                         objTssplit_btn.DropDown.Items(0).Text = "自动"
@@ -448,13 +449,17 @@ Public Class FrmCNReconciliation
     End Sub
 
     Private Sub tsPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsPrint.Click
-        On Error Resume Next
-        ' Managers skip the print permission check.
-        If Not Managers() Then
-            If Not cCanPrint() Then MsgInfo() : Exit Sub
-        End If
-        If CheckPrinter() = False Then Exit Sub
-        If SetupThePrinting(False) Then MyPrintDocument.Print()
+        Try
+            ' Managers skip the print permission check.
+            If Not Managers() Then
+                If Not cCanPrint() Then MsgInfo() : Exit Sub
+            End If
+            If CheckPrinter() = False Then Exit Sub
+            If SetupThePrinting(False) Then MyPrintDocument.Print()
+        Catch ex As Exception
+            WriteErrorLogs(ex.ToString)
+            MsgShow(ex, "CN00120", "", "")
+        End Try
     End Sub
 
     Public Sub New(ByRef _mflt As FrmCNReconciliationChoose)
