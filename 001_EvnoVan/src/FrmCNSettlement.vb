@@ -52,6 +52,7 @@ Public Class FrmCNSettlement
             Dim frmCNSettlementEdit As New FrmCNSettlementEdit
             Dim rs As DialogResult
             rs = frmCNSettlementEdit.ShowDialog
+            frmCNSettlementEdit.Dispose()
             If rs = Windows.Forms.DialogResult.OK Then
                 loadInfo()
             End If
@@ -73,6 +74,7 @@ Public Class FrmCNSettlement
                     frmCNSettlementEdit.mFID = CInt(dgvInfo.Rows(i).Cells("FID").Value)
                     Dim rs As DialogResult
                     rs = frmCNSettlementEdit.ShowDialog
+                    frmCNSettlementEdit.Dispose()
                     If rs = Windows.Forms.DialogResult.OK Then
                         loadInfo()
                         Exit For
