@@ -36,7 +36,9 @@ Public Class FrmCNVoucher
             Dim vFrmCNvoucher As New FrmCNvoucherEdit
 
             ' The list is reloaded only when the dialog returns OK.
-            If vFrmCNvoucher.ShowDialog = Windows.Forms.DialogResult.OK Then
+            Dim rs As DialogResult = vFrmCNvoucher.ShowDialog
+            vFrmCNvoucher.Dispose()
+            If rs = Windows.Forms.DialogResult.OK Then
                 loadInfo()
             End If
         Catch ex As Exception
@@ -54,7 +56,9 @@ Public Class FrmCNVoucher
                     vFrmCNVoucher.Text = "凭证字 - 修改"
                     vFrmCNVoucher.mUpdate = True
                     vFrmCNVoucher.mFID = dgvInfo.Rows(iInt).Cells("FID").Value
-                    If vFrmCNVoucher.ShowDialog = Windows.Forms.DialogResult.OK Then
+                    Dim rs As DialogResult = vFrmCNVoucher.ShowDialog
+                    vFrmCNVoucher.Dispose()
+                    If rs = Windows.Forms.DialogResult.OK Then
                         loadInfo()
                     End If
                     ' Only the first selected row is edited, even when several are selected. With
@@ -113,6 +117,7 @@ Public Class FrmCNVoucher
             vDataInsert.Dispose()
         Catch ex As Exception
             Call WriteErrorLogs(ex.ToString)
+            Call MsgShow(ex, "CNV007")
         End Try
     End Sub
 
