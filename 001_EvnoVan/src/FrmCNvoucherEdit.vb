@@ -57,6 +57,10 @@ Public Class FrmCNvoucherEdit
         Try
             Dim strSQL As String = ""
             Dim dt As DataTable = Nothing
+            If txtVoucher.Text.Trim = "" Then
+                MessageBox.Show("凭证字不能为空，请重新输入。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
             ' Any existing row with the trimmed name blocks saving, including the row being
             ' edited. Renaming a voucher to its current name is therefore refused.
             strSQL = "Select * from S_CNVoucher where FVoucher='" & CheckSQL(txtVoucher.Text.Trim) & "'"    '查重
