@@ -73,6 +73,7 @@ Public Class FrmComfirm
                 Else
                     .ShowDialog()
                 End If
+                .Dispose()
             End With
 
             If Me.labMsg.Text = "" Then
@@ -80,8 +81,10 @@ Public Class FrmComfirm
                 Me.Cursor = Cursors.Default
             End If
         Catch ex As Exception
-            ' Errors are only logged, with no message shown, and the form may remain disabled.
+            ' Errors are only logged, with no message shown, and the form is enabled again.
             WriteErrorLogs(ex.ToString)
+            Me.Enabled = True
+            Me.Cursor = Cursors.Default
         End Try
     End Sub
 
