@@ -72,6 +72,8 @@ Public Class FrmCompactDb
             Catch ex As Exception
                 WriteErrorLogs(ex.ToString)
                 Fun.Save_Logs(Fun.LogMsgType.DataRepair, Fun.eStatusType.Failure)
+                Me.Cursor = Cursors.Default
+                Return
             End Try
             Fun.Save_Logs(Fun.LogMsgType.DataRepair, Fun.eStatusType.Success)
             Me.Cursor = Cursors.Default
