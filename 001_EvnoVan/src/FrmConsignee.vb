@@ -18,9 +18,12 @@ Public Class FrmConsignee
         Try
             Dim strSQL As String = "select ID,UserName as 收件人,UserCompany as 单位名称,UserTel as 电话,UserMoblie as 手机,Province as 省,City as 市,District as 区,UserAddress as 收件地址 from S_Consignee"
             ds = CommonClass.ModCommon.SelectRecord(strSQL)
-            ' When no data comes back, ds becomes Nothing and the grid keeps its previous rows.
+            ' When no data comes back, ds becomes Nothing and the grid is cleared.
             ' Export then reports that there is nothing to export.
-            If ds Is Nothing Then Return
+            If ds Is Nothing Then
+                dgvInfo.DataSource = Nothing
+                Return
+            End If
             dgvInfo.DataSource = ds.Tables(0)
             ' Column 0 is the ID. Delete and edit read it from Cells(0), so it must stay first in
             ' the select.
@@ -130,6 +133,7 @@ Public Class FrmConsignee
 
     Private Sub btnFilter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFilter.Click
         Try
+            If ds Is Nothing Then Return
             Dim myDataTable As DataTable = ds.Tables(0)
             Dim dt As DataView = myDataTable.DefaultView
             ' The filter starts from the always-true "1=1" so each field below can add its clause
