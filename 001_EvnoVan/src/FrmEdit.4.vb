@@ -106,7 +106,7 @@ Partial Public Class FrmEdit
                     Try
                         ' Line breaks become spaces and then all spaces are removed, so "6222
                         ' 0000\n1234" becomes "622200001234".
-                        AcctValue = Regex.Replace(AcctValue, "\n", " ")
+                        AcctValue = Regex.Replace(AcctValue, "[\r\n]", " ")
                         '去除空格回车符
                         AcctValue = Replace(AcctValue.Trim(), " ", "")
                         Dim theRegex As New Regex("^[0-9]*$")
@@ -118,7 +118,7 @@ Partial Public Class FrmEdit
                         CommonClass.ModCommon.WriteErrorLogs(ex.ToString)
                     End Try
                     Try
-                        BillNoVaue = Regex.Replace(BillNoVaue, "\n", " ")
+                        BillNoVaue = Regex.Replace(BillNoVaue, "[\r\n]", " ")
                         '去除空格回车符
                         BillNoVaue = Replace(BillNoVaue.Trim(), " ", "")
                         Dim theRegex As New Regex("^[0-9]*$")
@@ -189,7 +189,9 @@ Partial Public Class FrmEdit
                 .PrintDoc = Me.mPrintDoc
                 .PreViewDoc = Me.mPreViewDoc
                 .ShowDialog(Me)
+                .Dispose()
             End With
+            frmView = Nothing
             Me.Cursor = System.Windows.Forms.Cursors.Default
         Catch ex As Exception
             CommonClass.ModCommon.WriteErrorLogs(ex.ToString)
