@@ -14,6 +14,7 @@ Partial Public Class FrmEdit
         ' drawn.
         Try
             Dim mCG As Graphics = Me.CreateGraphics
+            mCG.Dispose()
             ' With no page event there is nothing to draw on, so the method returns before
             ' touching anything.
             If ev Is Nothing Then
@@ -226,6 +227,7 @@ Partial Public Class FrmEdit
                                     ' Draws a copy of the image, scaled to the control's bounds.
                                     Dim bmp As Bitmap = New Bitmap(CType(.BackgroundImage, Image))
                                     myGrap.DrawImage(CType(bmp, Image), .Location.X - xx, .Location.Y - yy, .Width, .Height)
+                                    bmp.Dispose()
                                 End If
                             End If
                         End With
@@ -422,7 +424,9 @@ Partial Public Class FrmEdit
                                             ' past str and draw nothing. When it is longer, only
                                             ' its last LoopNum characters are shown.
                                             Try
-                                                myGrap.DrawString(str(LoopNum - ii - 1), .Fonts, New SolidBrush(.ForeColors), pRect, Format)
+                                                Using cellBrush As New SolidBrush(.ForeColors)
+                                                    myGrap.DrawString(str(LoopNum - ii - 1), .Fonts, cellBrush, pRect, Format)
+                                                End Using
                                             Catch
                                             End Try
                                             System.Math.Max(System.Threading.Interlocked.Increment(ii), ii - 1)
@@ -620,6 +624,7 @@ TodoTotal:
                                 If Not .pbQRCode.BackgroundImage Is Nothing Then
                                     Dim bmp As Bitmap = New Bitmap(.pbQRCode.BackgroundImage)
                                     myGrap.DrawImage(bmp, .Location.X - xx, .Location.Y - yy, .Width, .Height)
+                                    bmp.Dispose()
                                 End If
                             End If
                         End With
