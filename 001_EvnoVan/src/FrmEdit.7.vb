@@ -140,7 +140,12 @@ Partial Public Class FrmEdit
             For i As Integer = 1 To mCol.Count
                 colValue = mCol.Item(i)
 
-                aryValue = colValue.Split(",")
+                Dim iComma As Integer = colValue.LastIndexOf(",")
+                If iComma >= 0 Then
+                    aryValue = New String() {colValue.Substring(0, iComma), colValue.Substring(iComma + 1)}
+                Else
+                    aryValue = New String() {colValue}
+                End If
 
                 ' Entries with fewer than two parts have no GID, so nothing is assigned to _dCode
                 ' or _value on this pass.
@@ -149,6 +154,8 @@ Partial Public Class FrmEdit
                     _value = aryValue(0)  '值
                     If IsNumeric(_value) Then
                         dValue = Convert.ToDouble(_value)
+                    Else
+                        dValue = 0
                     End If
 
                 End If
@@ -360,6 +367,7 @@ Partial Public Class FrmEdit
         Dim dom As New FrmRepeatBill
         dom.tNoteID = Fun.NoteID
         dom.ShowDialog()
+        dom.Dispose()
     End Sub
 
     Private Sub tsmWLDBD_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmWLDBD.Click
@@ -394,7 +402,7 @@ Partial Public Class FrmEdit
             _FrmBillDemand = Nothing
 
             ' One result window is kept per editor and reused across queries.
-            If _frmShowBill Is Nothing Then
+            If _frmShowBill Is Nothing OrElse _frmShowBill.IsDisposed Then
                 _FrmBillDemand = New FrmBillDemand
 
                 _frmShowBill = New FrmShowBillDemand(_FrmBillDemand)
@@ -459,8 +467,7 @@ Partial Public Class FrmEdit
                     Me.Cursor = Cursors.Default
                 End If
 
-                ' Shown modeless as an MDI child of _Main, even if it was disposed and the load
-                ' above was skipped.
+                ' Shown modeless as an MDI child of _Main.
                 .MdiParent = _Main
                 .Show()
             End With
