@@ -47,6 +47,7 @@ Public Class FrmFiledCount
     Private Sub btnEnter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnter.Click
         Try
             Dim iCount As Integer = 0
+            Me.filed = ""
             For i As Integer = 0 To Me.chklstbField.Items.Count - 1
                 If Me.chklstbField.GetItemChecked(i) = True Then
                     iCount += 1
