@@ -69,7 +69,7 @@ Public Class FrmLogFilter
             End If
 
             Me.ValueFilter()
-            Me.DialogResult = DialogResult.OK
+            If Me.DialogResult <> DialogResult.Cancel Then Me.DialogResult = DialogResult.OK
         Catch ex As Exception
             ModCommon.WriteErrorLogs(ex.ToString)
             ModCommon.MsgShow(ex, "96002", "", "")
@@ -116,6 +116,7 @@ Public Class FrmLogFilter
         Catch ex As Exception
             ModCommon.WriteErrorLogs(ex.ToString)
             ModCommon.MsgShow(ex, "96003", "", "")
+            Me.DialogResult = DialogResult.Cancel
         End Try
     End Sub
 
