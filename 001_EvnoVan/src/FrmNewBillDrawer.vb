@@ -103,7 +103,11 @@ Public Class FrmNewBillDrawer
         Catch ee As Exception
             WriteErrorLogs(ee.ToString)
             MsgShow(ee, "75004", "", "")
-            Save_Logs(LogMsgType.BaseAddBillDrawer, eStatusType.Failure)
+            If dtype = "update" Then
+                Save_Logs(LogMsgType.BaseModBillDrawer, eStatusType.Failure)
+            Else
+                Save_Logs(LogMsgType.BaseAddBillDrawer, eStatusType.Failure)
+            End If
         End Try
     End Sub
 
