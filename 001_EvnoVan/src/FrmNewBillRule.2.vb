@@ -76,7 +76,7 @@ Public Class FrmNewBillRule
             Dim _noteID As String, _noteName As String
             Dim _Ini_FilePath As String
             Dim _FieldID As String = "", _FieldName As String = ""
-            Dim _LimitMoney As Integer = 0
+            Dim _LimitMoney As Double = 0
             Dim _IsUsing As Integer
             _noteID = cbBillName.SelectedValue
             _noteName = cbBillName.Text
@@ -91,8 +91,8 @@ Public Class FrmNewBillRule
                 MessageBox.Show(_Ini_FilePath & vbCrLf & "该模板文件已经不存在。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
-            ' Val returns a Double, and storing it in an Integer rounds half to even, so 12.5
-            ' becomes 12 and 13.5 becomes 14.
+            ' Val returns a Double, which is kept as it is, so decimal digits and large limits
+            ' are not rounded.
             If txtNum.Text.Trim <> "" Then _LimitMoney = Val(txtNum.Text.Trim)
 
             ' The list above filters by caption, while this check goes by template ID, so one ID
