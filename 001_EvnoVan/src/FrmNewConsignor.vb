@@ -62,7 +62,11 @@ Public Class FrmNewConsignor
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "77004", "", "")
-            Save_Logs(LogMsgType.BaseAddConsignor, eStatusType.Failure)
+            If ptype = "update" Then
+                Save_Logs(LogMsgType.BaseModConsignor, eStatusType.Failure)
+            Else
+                Save_Logs(LogMsgType.BaseAddConsignor, eStatusType.Failure)
+            End If
         End Try
     End Sub
 
