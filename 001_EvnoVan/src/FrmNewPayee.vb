@@ -82,7 +82,7 @@ Public Class FrmNewPayee
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "74004")
-            Fun.Save_Logs(Fun.LogMsgType.BaseAddPayee, Fun.eStatusType.Failure)
+            Fun.Save_Logs(If(ptype = "update", Fun.LogMsgType.BaseModePayee, Fun.LogMsgType.BaseAddPayee), Fun.eStatusType.Failure)
         End Try
 
     End Sub
