@@ -65,12 +65,14 @@ Public Class FrmNewSummary
                 If Not ExecuteQuerys("insert into S_Summary (Context) values ('" & CheckSQL(txtName.Text.Trim) & "')", ConnType.DATA, False) Then
                     MessageBox.Show("添加常用摘要失败。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Save_Logs(LogMsgType.BaseAddSummary, eStatusType.Failure)
+                    Exit Sub
                 End If
                 Save_Logs(LogMsgType.BaseAddSummary, eStatusType.Success)
             ElseIf billStaus = "update" And sID <> 0 Then
                 If Not ExecuteQuerys("update S_Summary set Context='" & CheckSQL(txtName.Text.Trim) & "' where ID=" & sID & "", ConnType.DATA, False) Then
                     MessageBox.Show("修改常用摘要失败。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Save_Logs(LogMsgType.BaseModSummary, eStatusType.Failure)
+                    Exit Sub
                 End If
                 Save_Logs(LogMsgType.BaseModSummary, eStatusType.Success)
             End If
@@ -89,7 +91,7 @@ Public Class FrmNewSummary
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "73004", "", "")
-            Save_Logs(LogMsgType.BaseAddSummary, eStatusType.Failure)
+            Save_Logs(If(billStaus = "update", LogMsgType.BaseModSummary, LogMsgType.BaseAddSummary), eStatusType.Failure)
         End Try
     End Sub
 
