@@ -117,7 +117,7 @@ Public Class FrmNewUser
             Dim BillN, BillD, BillU, BillC, BillP, BillO, BillA As Integer
             If Me.cbSetManager.Checked = True Then
                 strName = "管理员"
-                bIsManager = 1
+                bIsManager = If(ManagerUser = -1, -1, 1)
                 NoteN = 1
                 NoteU = 1
                 RuleN = 1
