@@ -193,6 +193,7 @@ Public Class FrmPreView
                     PrintPreviewControl1.Refresh()
 
                 End If
+                frmStyle.Dispose()
                 Me.Cursor = Cursors.Default
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
