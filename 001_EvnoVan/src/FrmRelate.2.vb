@@ -33,7 +33,7 @@ Partial Public Class FrmRelate
                             If .FName = _name Then
                                 ' The value is expected as year-month-day joined by "-".
                                 ctlStr = _value.Split("-"c)
-                                If ctlStr.Length > 0 Then
+                                If ctlStr.Length > 2 Then
                                     .year = ctlStr(0)
                                     .month = ctlStr(1)
                                     .day = ctlStr(2)
@@ -129,7 +129,7 @@ Partial Public Class FrmRelate
                 setData(_Fieldname, _value)
             Next
         Catch ex As Exception
-
+            WriteErrorLogs(ex.ToString)
         End Try
     End Sub
     ''' <summary>
@@ -149,7 +149,7 @@ Partial Public Class FrmRelate
             If row.Length > 0 Then _fieldname = Nes(row(0)("FOuterFieldName"))
             setData(_fieldname, _value)
         Catch ex As Exception
-
+            WriteErrorLogs(ex.ToString)
         End Try
 
     End Sub
