@@ -31,8 +31,13 @@ Public Class FrmSetUpdateConfig
         dlg.Filter = "xml|*.xml"
         Dim ds As New DataSet
         If dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
+            Try
+                ds.ReadXml(dlg.FileName)
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+                Return
+            End Try
             savePath = dlg.FileName
-            ds.ReadXml(savePath)
             dgvInfo.DataSource = ds.Tables("System")
         End If
     End Sub
