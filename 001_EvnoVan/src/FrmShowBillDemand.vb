@@ -300,8 +300,8 @@ Public Class FrmShowBillDemand
             Dim sCol As String
             Dim i As Integer
             Dim j As Integer
-            ' These six fixed columns must stay first and in this order. InsertIntoDt copies rows
-            ' by position, and ProcedureData builds its rows with the same six leading columns.
+            ' These six fixed columns must stay first and in this order. Pivoted rows are merged
+            ' by column name, and ProcedureData builds its rows with the same six leading columns.
             _alldt.Columns.Add("d.InfoID")
             _alldt.Columns.Add("FWhoNewBill")
             _alldt.Columns.Add("FWho")
@@ -310,9 +310,8 @@ Public Class FrmShowBillDemand
             _alldt.Columns.Add("Dates")
 
 
-            ' One extra column per caption, in grid order. ProcedureData adds field columns in the
-            ' order they first appear, so its values line up with these only while that order
-            ' matches.
+            ' One extra column per caption, in grid order. ProcedureData names its field columns
+            ' after these captions, and its values are matched to them by name.
             For i = 1 To _sdv.Columns.Count - 1
                 sCol = _sdv.Rows(0).Cells(i).Value
                 _alldt.Columns.Add(sCol)
@@ -320,6 +319,7 @@ Public Class FrmShowBillDemand
 
             For i = 1 To _sdv.Rows.Count - 1
                 InfoID = _sdv.Rows(i).Cells(0).Tag
+                _dataDt = New DataTable()
                 For j = 1 To _sdv.Columns.Count - 1
 
                     NoteID = _sdv.Rows(i).Cells(j).Tag
@@ -339,7 +339,7 @@ Public Class FrmShowBillDemand
                     _dtFlag = SelectRecord(sSql).Tables(0)
                     ' The first column of each row sets the shape of _dataDt. Every later query of
                     ' that row is appended to it before the row is pivoted.
-                    If j = 1 Then _dataDt = _dtFlag.Clone
+                    If _dataDt.Columns.Count = 0 Then _dataDt = _dtFlag.Clone
                     ' The caption from row 0 replaces the stored FName. The pivot in ProcedureData
                     ' therefore names columns after the grid header, not the database field name.
                     Call setColumnName(_dtFlag, _sdv.Rows(0).Cells(j).Value)
@@ -349,7 +349,7 @@ Public Class FrmShowBillDemand
                 ' Turns the collected entries into one row per d.InfoID and appends it to the
                 ' result.
                 _dtFlag = ProcedureData(_dataDt)
-                InsertIntoDt(_dtFlag, _alldt)
+                If _dtFlag IsNot Nothing Then _alldt.Merge(_dtFlag, False, MissingSchemaAction.Ignore)
             Next
             Me.Cursor = Cursors.Default
             MainUI.ShowBillCount(_alldt.Rows.Count)
@@ -528,6 +528,7 @@ Public Class FrmShowBillDemand
     ''' for the next time it is shown.
     ''' </summary>
     Private Sub FrmShowBillDemand_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         e.Cancel = True
         Me.Hide()
 
@@ -693,7 +694,9 @@ Public Class FrmShowBillDemand
     Public Sub showCount(Optional ByVal _strDt As DataTable = Nothing)
         Try
             Me.Panel1.Visible = False
-            Me.Panel1.Controls.Clear()
+            Do While Me.Panel1.Controls.Count > 0
+                Me.Panel1.Controls(0).Dispose()
+            Loop
             Dim i As Integer
             Dim j As Integer
 
@@ -751,8 +754,8 @@ Public Class FrmShowBillDemand
                         ' Placement uses the index within fStr, not the number of columns matched.
                         ' A name with no matching column therefore leaves a gap in the bar.
                         PanelX = i Mod IntPerLine
-                        If PanelX = 0 And i > 0 Then
-                            PanelY += 1
+                        If i \ IntPerLine > PanelY Then
+                            PanelY = i \ IntPerLine
                             ' Panel height is 30 px per line plus 5. For example, a third line
                             ' gives 30 * 3 + 5 = 95.
                             Me.Panel1.Height = height * (PanelY + 1) + 5
@@ -939,6 +942,7 @@ Public Class FrmShowBillDemand
                     If TypeOf PrintPreviewDialog1.Controls(i) Is ToolStrip Then
                         tmpTs = CType(PrintPreviewDialog1.Controls(i), ToolStrip)
                         tmpTs.Items(0).ToolTipText = "打印"
+                        tmpTs.Items(0).Visible = Managers() OrElse cCanPrint()
                         tmpTs.Items(1).ToolTipText = "缩放"
                         tmpTs1 = CType(tmpTs.Items(1), ToolStripSplitButton)
                         tmpTs1.DropDown.Items(0).Text = "自动"
@@ -965,7 +969,7 @@ Public Class FrmShowBillDemand
     End Sub
 
     Private Sub tsPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsPrint.Click
-        On Error Resume Next
+        Try
 
 
         ' Users who are not managers also need print permission before the printer is checked.
@@ -980,6 +984,10 @@ Public Class FrmShowBillDemand
             MyPrintDocument.Print()
 
         End If
+        Catch ex As Exception
+            WriteErrorLogs(ex.ToString)
+            MsgShow(ex, "99013", "", "")
+        End Try
     End Sub
 
 
