@@ -52,7 +52,7 @@ Public Class FrmShowBillProperty
                 Exit Sub
             End If
             Dim dt As DataTable = Me.showdt
-            dt = dt.DefaultView.ToTable()
+            If dt IsNot Nothing Then dt = dt.DefaultView.ToTable()
             ' The columns are added on every call, so loadInfo expects to run once per form
             ' instance.
             dgt.Columns.Add("字段名称")
@@ -153,7 +153,14 @@ Public Class FrmShowBillProperty
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub btnInverse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInverse.Click
-        dgInfoSelectAll(False)
+        Try
+            dgvInfo.EndEdit()
+            For i As Integer = 0 To dgvInfo.Rows.Count - 1
+                dgvInfo.Rows(i).Cells(0).Value = Not (dgvInfo.Rows(i).Cells(0).Value = True)
+            Next
+        Catch ex As Exception
+
+        End Try
     End Sub
 
     ''' <summary>
