@@ -32,10 +32,10 @@ Public Class FrmShowUserLimit
         If cNewBillData() = True Then Me.cbBillNew.Checked = True
         ' The summary boxes are derived from the detail boxes and must run after the detail checks
         ' above.
-        Call AllSet()
         Call setNote()
         Call setRule()
         Call setBill()
+        Call AllSet()
 
         Try
             Dim sSql As String = ""
