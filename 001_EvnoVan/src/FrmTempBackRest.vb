@@ -167,6 +167,8 @@ Public Class FrmTempBackRest
     End Sub
 
     Private Sub StopCopy_Click(ByVal sender As Object, ByVal e As EventArgs) Handles StopCopy.Click
+        If CopyThread IsNot Nothing AndAlso CopyThread.IsAlive Then CopyThread.Abort()
+        If CountThread IsNot Nothing AndAlso CountThread.IsAlive Then CountThread.Abort()
         Me.Close()
     End Sub
 
@@ -181,9 +183,9 @@ Public Class FrmTempBackRest
                 StopCopy.Text = "退出(&E)"
                 Exit Sub
             End If
-            ' This reduces to CopiedFiles, e.g. 40 total and 15 copied gives 15. The label waits
-            ' until counting has set _totalFiles.
-            If ProgressBar1.Maximum <> 0 Then ProgressBar1.Value = _totalFiles - (_totalFiles - CopiedFiles)
+            ' This reduces to CopiedFiles, e.g. 40 total and 15 copied gives 15. The bar and the
+            ' label wait until counting has set _totalFiles.
+            If _totalFiles <> 0 Then ProgressBar1.Value = _totalFiles - (_totalFiles - CopiedFiles)
             If _totalFiles <> 0 Then lblStatus.Text = CopiedFiles & "/" & _totalFiles.ToString & "个文件，" & _totalFolders.ToString & "个文件夹。"
             ' Kept so CountThreadMessage can place the bar if counting finishes after some files
             ' are already copied.
