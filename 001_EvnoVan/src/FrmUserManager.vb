@@ -212,6 +212,7 @@ Public Class FrmUserManager
                     Dim frm As New FrmCNManager
                     frm.mFAcctID = dgvUsers.Rows(j).Cells.Item(0).Value
                     frm.ShowDialog()
+                    frm.Dispose()
                 End If
             Next
         Catch ex As Exception
