@@ -212,7 +212,8 @@ Namespace NControls.DrawItem
                                     Else
                                         Pts = New Point(Me.Rectangle.X + 2, Me.Rectangle.Y - h - 5)
                                     End If
-                                    g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", Fun.Pixel_CM(Me.Rectangle.X, 96), Fun.Pixel_CM(Me.Rectangle.Y, 96), Fun.Pixel_CM(Me.Rectangle.Width, 96), Fun.Pixel_CM(Me.Rectangle.Height, 96)), New Font("Verdana", 7), Brushes.Blue, Pts)
+                                    g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", Fun.Pixel_CM(Me.Rectangle.X, 96), Fun.Pixel_CM(Me.Rectangle.Y, 96), Fun.Pixel_CM(Me.Rectangle.Width, 96), Fun.Pixel_CM(Me.Rectangle.Height, 96)), fn, Brushes.Blue, Pts)
+                                    fn.Dispose()
                                     ' The centimetre fields are refreshed from the pixel rectangle
                                     ' only here, inside the selected and transparent-fill branch.
                                     ' FLeft, FTop, FWidth and FHeight therefore show a move or
@@ -244,6 +245,8 @@ Namespace NControls.DrawItem
                             sf.Alignment = StringAlignment.Center
                             sf.LineAlignment = StringAlignment.Center
                             g.DrawString("√", fn, Brushes.Black, m_rectangle, sf)
+                            fn.Dispose()
+                            sf.Dispose()
                         End If
                         p.Dispose()
                     End Using
@@ -585,7 +588,7 @@ Namespace NControls.DrawItem
             g.Location = New Point(Me.Rectangle.X + 2, Me.Rectangle.Y + 2)
         End Sub
         Public Overrides Sub Normalize()
-            GetNormalizedRectangle(m_rectangle)
+            m_rectangle = GetNormalizedRectangle(m_rectangle)
         End Sub
         '//Makes sure the Rectangle has positive width and height
         Public Shared Function GetNormalizedRectangle(ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer) As Rectangle
