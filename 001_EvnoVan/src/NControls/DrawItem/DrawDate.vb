@@ -250,12 +250,11 @@ Namespace NControls.DrawItem
                     Try
                         ' The font string is read as "name,size+2-char unit,Style=...". For
                         ' example, "Arial,12pt,Style=Bold" gives size 12 and Bold. A string with
-                        ' no third part, such as the default "宋体,9pt", throws on arr(2) and takes
-                        ' the fallback below.
+                        ' no third part, such as the default "宋体,9pt", gets the Regular style.
                         arr = _Fonts.Split(",")
                         Dim FSize As Single = Mid(arr(1), 1, Len(arr(1)) - 2)
                         Dim FFStyle As FontStyle
-                        Select Case arr(2)
+                        Select Case If(arr.Length > 2, arr(2), "")
                             Case "Style=Bold"
                                 FFStyle = FontStyle.Bold
                             Case "Style=Italic"
@@ -327,7 +326,8 @@ Namespace NControls.DrawItem
                             Else
                                 p = New Point(Me.Rectangle.X + 2, Me.Rectangle.Y - fh - 5)
                             End If
-                            g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", Fun.Pixel_CM(Me.Rectangle.X, 96), Fun.Pixel_CM(Me.Rectangle.Y, 96), Fun.Pixel_CM(Me.Rectangle.Width, 96), Fun.Pixel_CM(Me.Rectangle.Height, 96)), New Font("Verdana", 7), Brushes.Blue, p)
+                            g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", Fun.Pixel_CM(Me.Rectangle.X, 96), Fun.Pixel_CM(Me.Rectangle.Y, 96), Fun.Pixel_CM(Me.Rectangle.Width, 96), Fun.Pixel_CM(Me.Rectangle.Height, 96)), f, Brushes.Blue, p)
+                            f.Dispose()
                             ' While selected, drawing writes the pixel rectangle back into the
                             ' centimetre fields, so a drag or resize shows up in FLeft, FTop,
                             ' FWidth and FHeight without a separate sync step.
@@ -662,7 +662,7 @@ Namespace NControls.DrawItem
             g.Location = New Point(Me.m_rectangle.X, Me.m_rectangle.Y)
         End Sub
         Public Overrides Sub Normalize()
-            GetNormalizedRectangle(m_rectangle)
+            m_rectangle = GetNormalizedRectangle(m_rectangle)
         End Sub
         Public Shared Function GetNormalizedRectangle(ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer) As Rectangle
             Try
