@@ -444,6 +444,7 @@ Namespace NControls.DrawItem
                     ' throws. The inner catch then resets the stored string to the default.
                     aryFonts = _Fonts.Split(","c)
                     fontsys = New Font(aryFonts(0), CType(Mid(aryFonts(1), 1, Len(aryFonts(1)) - 2), Single))
+                    fontsys.Dispose()
                 Catch ex As Exception
                     WriteErrorLogs(ex.ToString)
                     _Fonts = "宋体,9pt"
@@ -514,7 +515,8 @@ Namespace NControls.DrawItem
                                 starpoint = New Point(Rectangle.X + 2, Rectangle.Y - textsize - 5)
                             End If
 
-                            g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", Pixel_CM(Rectangle.X, 96), Pixel_CM(Rectangle.Y, 96), Pixel_CM(Rectangle.Width, 96), Pixel_CM(Rectangle.Height, 96)), New Font("Verdana", 7), Brushes.Blue, CType(starpoint, PointF))
+                            g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", Pixel_CM(Rectangle.X, 96), Pixel_CM(Rectangle.Y, 96), Pixel_CM(Rectangle.Width, 96), Pixel_CM(Rectangle.Height, 96)), fontT, Brushes.Blue, CType(starpoint, PointF))
+                            fontT.Dispose()
 
                             ' This write-back keeps the property grid in step with mouse moves and
                             ' resizes. It uses the same converted values as the label drawn above.
@@ -548,8 +550,10 @@ Namespace NControls.DrawItem
                     Dim noWrapFormat As New StringFormat
                     noWrapFormat.LineAlignment = StringAlignment.Center
                     noWrapFormat.Alignment = StringAlignment.Center
-                    g.FillRectangle(New SolidBrush(Color.Silver), newRectangle)
-                    g.DrawString("▼", New Font("宋体", 9), Brushes.Black, newRectangle, noWrapFormat)
+                    Using silverBrush As New SolidBrush(Color.Silver), arrowFont As New Font("宋体", 9)
+                        g.FillRectangle(silverBrush, newRectangle)
+                        g.DrawString("▼", arrowFont, Brushes.Black, newRectangle, noWrapFormat)
+                    End Using
                     ' The border is drawn last so it sits on top of the strip's edges.
                     g.DrawRectangle(devicePen, GetNormalizedRectangle(m_rectangle))
                 Finally
@@ -908,7 +912,7 @@ Namespace NControls.DrawItem
             g.Location = New Point(Rectangle.X + 2, Rectangle.Y + 2)
         End Sub
         Public Overrides Sub Normalize()
-            GetNormalizedRectangle(m_rectangle)
+            m_rectangle = GetNormalizedRectangle(m_rectangle)
         End Sub
 
         ''' <summary>
