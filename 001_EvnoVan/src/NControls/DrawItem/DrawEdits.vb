@@ -35,6 +35,7 @@ Partial Public Class DrawEdits
         Dim _y As Double
         Dim _width As Double
         Dim _height As Double
+        Dim _posEdited As Boolean = False
         Dim _Name As String = ""
 
         <Browsable(False)> _
@@ -53,6 +54,7 @@ Partial Public Class DrawEdits
             End Get
             Set(ByVal value As Double)
                 _x = value
+                _posEdited = True
             End Set
         End Property
         <Browsable(True), CategoryAttribute("位置"), DisplayName("上边距")> _
@@ -62,6 +64,7 @@ Partial Public Class DrawEdits
             End Get
             Set(ByVal value As Double)
                 _y = value
+                _posEdited = True
             End Set
         End Property
         <Browsable(True), CategoryAttribute("位置"), DisplayName("宽度")> _
@@ -71,6 +74,7 @@ Partial Public Class DrawEdits
             End Get
             Set(ByVal value As Double)
                 _width = value
+                _posEdited = True
             End Set
         End Property
         <Browsable(True), CategoryAttribute("位置"), DisplayName("高度")> _
@@ -80,6 +84,7 @@ Partial Public Class DrawEdits
             End Get
             Set(ByVal value As Double)
                 _height = value
+                _posEdited = True
             End Set
         End Property
         '绘制对象外观
@@ -311,12 +316,20 @@ Public Property FTab() As Integer
 
         Public Overrides Sub ControlProperty(ByVal g As System.Windows.Forms.Control)
             Try
-                ' The centimetre fields are the source of truth here. Any value typed into the
-                ' property grid overrides the current pixel rectangle.
-                m_rectangle.X = CM_Pixel(_x, 96)
-                m_rectangle.Y = CM_Pixel(_y, 96)
-                m_rectangle.Width = CM_Pixel(_width, 96)
-                m_rectangle.Height = CM_Pixel(_height, 96)
+                ' Any value typed into the property grid overrides the current pixel rectangle.
+                ' Otherwise the centimetre fields are refreshed from the pixel rectangle.
+                If _posEdited Then
+                    m_rectangle.X = CM_Pixel(_x, 96)
+                    m_rectangle.Y = CM_Pixel(_y, 96)
+                    m_rectangle.Width = CM_Pixel(_width, 96)
+                    m_rectangle.Height = CM_Pixel(_height, 96)
+                    _posEdited = False
+                Else
+                    _x = Pixel_CM(m_rectangle.X, 96)
+                    _y = Pixel_CM(m_rectangle.Y, 96)
+                    _width = Pixel_CM(m_rectangle.Width, 96)
+                    _height = Pixel_CM(m_rectangle.Height, 96)
+                End If
                 FName = ControlName
                 Me.ShowMode = _ShowMode
                 ' Money conversion, its parameter and the 角位加整 flag only apply when ShowMode is 1.
@@ -344,6 +357,7 @@ Public Property FTab() As Integer
                     ' "宋体,9pt" gives 9. A string without a comma or with a non-numeric size resets
                     ' _Fonts to the default.
                     myFont = New Font(_FontArray(0), CType(Mid(_FontArray(1), 1, Len(_FontArray(1)) - 2), Single))
+                    myFont.Dispose()
                 Catch ex As Exception
                     Call WriteErrorLogs(ex.ToString)
                     _Fonts = "宋体,9pt"
@@ -451,7 +465,7 @@ Public Property FTab() As Integer
                                 ' the item's top-left corner.
                                 g.DrawLine(p, 0, m_rectangle.Y, m_rectangle.X, m_rectangle.Y)
                                 g.DrawLine(p, m_rectangle.X, 0, m_rectangle.X, m_rectangle.Y)
-                                Dim myfnt As New Font("Verdana", 7)
+                                Using myfnt As New Font("Verdana", 7)
                                 Dim fntsize As Integer = myfnt.Height
                                 Dim strPoint As Point
                                 ' If there is no room above the item for one 7-point line, the
@@ -463,11 +477,13 @@ Public Property FTab() As Integer
                                 End If
                                 g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", _
                                                            Pixel_CM(m_rectangle.X, 96), Pixel_CM(m_rectangle.Y, 96), Pixel_CM(m_rectangle.Width, 96), Pixel_CM(m_rectangle.Height, 96)), _
-                                                                New Font("Verdana", 7), Brushes.Blue, strPoint)
+                                                                myfnt, Brushes.Blue, strPoint)
+                                End Using
                                 ' The centimetre fields are rewritten from the pixel rectangle
-                                ' only while the item is selected with a transparent fill.
-                                ' ControlProperty converts them back at the same 96 DPI, so both
-                                ' directions must keep that DPI.
+                                ' here while the item is selected with a transparent fill, and in
+                                ' ControlProperty when no position was typed. ControlProperty
+                                ' converts typed ones back at the same 96 DPI, so both directions
+                                ' must keep that DPI.
                                 _x = Pixel_CM(m_rectangle.X, 96)
                                 _y = Pixel_CM(m_rectangle.Y, 96)
                                 _width = Pixel_CM(m_rectangle.Width, 96)
@@ -486,22 +502,24 @@ Public Property FTab() As Integer
 
                     Using Pen As New Pen(LineColor, LineWidth)
                         '绘制控件外观
-                        g.FillRectangle(New SolidBrush(FBackColor), GetNormalizedRectangle(m_rectangle))
+                        Using bgBrush As New SolidBrush(FBackColor)
+                            g.FillRectangle(bgBrush, GetNormalizedRectangle(m_rectangle))
+                        End Using
                         g.DrawRectangle(Pen, GetNormalizedRectangle(m_rectangle))
                         '处理文字显示
                         If Not StrText = "" Then
 
-                            ' This is the fallback font if FFont cannot be parsed.
-                            Dim myFont As New Font("宋体", 9)
+                            ' The catch below falls back to 宋体 9 if FFont cannot be parsed.
+                            Dim myFont As Font = Nothing
                             Try
                                 Dim m_FontArray() As String
                                 Dim SplitArray() As Char = {","c}
                                 m_FontArray = FFont.Split(SplitArray)
                                 Dim sSize As Single = CType(Mid(m_FontArray(1), 1, Len(m_FontArray(1)) - 2), Single)
                                 Dim Styles As FontStyle
-                                ' A third comma part such as "Style=Bold" is required. Without it
-                                ' the index fails and the catch falls back to 宋体 9. An
-                                ' unrecognised style leaves Styles at Regular.
+                                ' A third comma part such as "Style=Bold" is optional. Without it,
+                                ' or with an unrecognised style, Styles stays Regular.
+                                If m_FontArray.Length > 2 Then
                                 Select Case m_FontArray(2)
                                     Case "Style=Bold"
                                         Styles = FontStyle.Bold
@@ -514,13 +532,14 @@ Public Property FTab() As Integer
                                     Case "Style=Underline"
                                         Styles = FontStyle.Underline
                                 End Select
+                                End If
                                 myFont = New Font(m_FontArray(0), sSize, Styles)
                             Catch ex As Exception
                                 Call WriteErrorLogs(ex.ToString)
                                 myFont = New Font("宋体", 9)
                             End Try
 
-                            Dim strFmt As New StringFormat
+                            Using strFmt As New StringFormat
                             ' 设置文本垂直对齐属性
                             Select Case AlignV
                                 Case LV.left
@@ -545,6 +564,8 @@ Public Property FTab() As Integer
                                     strFmt.Alignment = StringAlignment.Far
                             End Select
                             g.DrawString(StrText, myFont, Brushes.Black, m_rectangle, strFmt)
+                            End Using
+                            myFont.Dispose()
                         End If
                     End Using
                 End If
