@@ -177,7 +177,7 @@ Namespace NControls.DrawItem
                                     pt = New Point(Rectangle.X + 2, Rectangle.Y - fontHei - 2)
                                 End If
 
-                                g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", Fun.Pixel_CM(Rectangle.X, 96), Fun.Pixel_CM(Rectangle.Y, 96), Fun.Pixel_CM(Rectangle.Width, 96), Fun.Pixel_CM(Rectangle.Height, 96)), New Font("Verdana", 7), Brushes.Blue, pt)
+                                g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", Fun.Pixel_CM(Rectangle.X, 96), Fun.Pixel_CM(Rectangle.Y, 96), Fun.Pixel_CM(Rectangle.Width, 96), Fun.Pixel_CM(Rectangle.Height, 96)), font, Brushes.Blue, pt)
 
                                 ' These are the only writes that sync the centimetre fields with
                                 ' the rectangle. They run only while the grid is selected and its
@@ -197,6 +197,7 @@ Namespace NControls.DrawItem
 
                                 pen.Dispose()
                                 dpen.Dispose()
+                                font.Dispose()
                             End Using
                             bru.Dispose()
                         End Using
@@ -206,9 +207,12 @@ Namespace NControls.DrawItem
                 ' it.
                 Dim p As New Pen(Color.Black, 1)
                 g.DrawRectangle(p, GetNormalizedRectangle(m_rectangle))
+                p.Dispose()
                 ' FillRectangle always runs after the outline, so changing the order changes what
                 ' shows on top.
-                g.FillRectangle(New SolidBrush(Me.FillColor), GetNormalizedRectangle(m_rectangle))
+                Using fillBrush As New SolidBrush(Me.FillColor)
+                    g.FillRectangle(fillBrush, GetNormalizedRectangle(m_rectangle))
+                End Using
             Catch ex As Exception
                 WriteErrorLogs(ex.ToString)
                 MsgShow(ex, "25001", "", "")
