@@ -113,7 +113,9 @@ Category("位置")>
             ' An empty or missing path leaves newImage holding the previously loaded picture.
             If _imagepath <> "" Then
                 If System.IO.File.Exists(_imagepath) Then
-                    newImage = System.Drawing.Image.FromFile(Me.ImagePath)
+                    Dim loadedImage As Image = System.Drawing.Image.FromFile(Me.ImagePath)
+                    If Not newImage Is Nothing Then newImage.Dispose()
+                    newImage = loadedImage
                 End If
             End If
 
@@ -212,7 +214,7 @@ Category("位置")>
                                 ' edge to the rectangle's top-left corner.
                                 g.DrawLine(gp, 0, Rectangle.Y, Rectangle.X, Rectangle.Y)
                                 g.DrawLine(gp, Rectangle.X, 0, Rectangle.X, Rectangle.Y)
-                                Dim ft As New Font("Verdana", 7)
+                                Using ft As New Font("Verdana", 7)
                                 Dim h As Integer = ft.Height
                                 Dim pt As Point
                                 ' If there is no room above the rectangle for one line of text,
@@ -223,7 +225,8 @@ Category("位置")>
                                 Else
                                     pt = New Point(Rectangle.X + 2, Rectangle.Y - h - 5)
                                 End If
-                                g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", Pixel_CM(Rectangle.X, 96), Pixel_CM(Rectangle.Y, 96), Pixel_CM(Rectangle.Width, 96), Pixel_CM(Rectangle.Height, 96)), New Font("Verdana", 7), System.Drawing.Brushes.Blue, pt)
+                                g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", Pixel_CM(Rectangle.X, 96), Pixel_CM(Rectangle.Y, 96), Pixel_CM(Rectangle.Width, 96), Pixel_CM(Rectangle.Height, 96)), ft, System.Drawing.Brushes.Blue, pt)
+                                End Using
                                 ' The centimetre fields are written back from the pixel rectangle
                                 ' only here, while the item is selected and FillColor is
                                 ' Transparent. Drags and aligns change only m_rectangle, so
