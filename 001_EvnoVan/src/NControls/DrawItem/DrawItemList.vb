@@ -72,6 +72,7 @@ Namespace NControls.DrawItem
         Public Sub SendBlow()
             If Me.Count > 1 Then
                 Dim itembase As DrawItemBase = GetSelectItem(0)
+                If itembase Is Nothing Then Return
                 Me.Remove(itembase)
                 ' Inserting at Count puts the shape at the end of the list, the back, so it is
                 ' drawn first.
@@ -82,6 +83,7 @@ Namespace NControls.DrawItem
         Public Sub SendFront()
             If Me.Count > 1 Then
                 Dim itembase As DrawItemBase = GetSelectItem(0)
+                If itembase Is Nothing Then Return
                 Me.Remove(itembase)
                 Me.Insert(0, itembase)
             End If
