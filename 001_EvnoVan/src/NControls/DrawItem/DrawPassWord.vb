@@ -133,6 +133,7 @@ Namespace NControls.DrawItem
                 Try
                     Dim strtmp() As String = _Fonts.Split(",")
                     Dim newfont As New Font(strtmp(0), CSng(Mid(strtmp(1), 1, Len(strtmp(1)) - 2)))
+                    newfont.Dispose()
                 Catch ex As Exception
                     WriteErrorLogs(ex.ToString)
                     _Fonts = "宋体,9pt"
@@ -170,7 +171,8 @@ Namespace NControls.DrawItem
                                 Else
                                     ffp = New Point(Me.Rectangle.X + 2, Me.Rectangle.Y - faceW - 5)
                                 End If
-                                g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", Fun.Pixel_CM(Me.Rectangle.X, 96), Fun.Pixel_CM(Me.Rectangle.Y, 96), Fun.Pixel_CM(Me.Rectangle.Width, 96), Fun.Pixel_CM(Me.Rectangle.Height, 96)), New Font("Verdana", 7), Brushes.Blue, ffp)
+                                g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", Fun.Pixel_CM(Me.Rectangle.X, 96), Fun.Pixel_CM(Me.Rectangle.Y, 96), Fun.Pixel_CM(Me.Rectangle.Width, 96), Fun.Pixel_CM(Me.Rectangle.Height, 96)), fonts1, Brushes.Blue, ffp)
+                                fonts1.Dispose()
                                 ' The centimetre fields are refreshed from the pixel bounds only
                                 ' here, while the item is drawn selected with a transparent fill.
                                 ' Drags and alignments change only the pixel rectangle until this
@@ -571,7 +573,7 @@ Namespace NControls.DrawItem
         End Sub
 
         Public Overrides Sub Normalize()
-            Me.GetNormalizedRectangle(m_rectangle)
+            m_rectangle = DrawPassWord.GetNormalizedRectangle(m_rectangle)
         End Sub
 
         ' Return a normalized Rectangle where Width
