@@ -155,7 +155,8 @@ Namespace NControls.DrawItem
                             ' box's top-left corner.
                             g.DrawLine(pen_, 0, Rectangle.Y, Rectangle.X, Rectangle.Y)
                             g.DrawLine(pen_, Rectangle.X, 0, Rectangle.X, Rectangle.Y)
-                            Dim h As Integer = (New Font("Verdana", 7)).Height
+                            Dim lblFont As Font = New Font("Verdana", 7)
+                            Dim h As Integer = lblFont.Height
                             Dim loc As Point
                             ' When the box is nearer the top than one text line, the coordinate
                             ' label goes below the box so it stays visible.
@@ -164,7 +165,8 @@ Namespace NControls.DrawItem
                             Else
                                 loc = New Point(Rectangle.X + 2, Rectangle.Y - h - 5)
                             End If
-                            g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", Fun.Pixel_CM(Rectangle.X, 96), Fun.Pixel_CM(Rectangle.Y, 96), Fun.Pixel_CM(Rectangle.Width, 96), Fun.Pixel_CM(Rectangle.Height, 96)), New Font("Verdana", 7), Brushes.Blue, loc)
+                            g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", Fun.Pixel_CM(Rectangle.X, 96), Fun.Pixel_CM(Rectangle.Y, 96), Fun.Pixel_CM(Rectangle.Width, 96), Fun.Pixel_CM(Rectangle.Height, 96)), lblFont, Brushes.Blue, loc)
+                            lblFont.Dispose()
                             ' Drawing a selected, transparent-fill box also writes the pixel
                             ' bounds back into the centimetre fields. This is what lets the
                             ' property grid show the result of mouse moves and resizes.
@@ -356,6 +358,7 @@ Namespace NControls.DrawItem
                         Else
                             ctop = cbotton - hlimit
                         End If
+                        cright = cleft + (cbotton - ctop)
                     Case 3
                         If point.X <= cleft + wlimit Then
                             cright = cleft + wlimit
@@ -412,6 +415,7 @@ Namespace NControls.DrawItem
                         Else
                             cbotton = ctop + hlimit
                         End If
+                        cright = cleft + (cbotton - ctop)
                     Case 8
                         If point.X <= cleft + wlimit Then
                             cright = cleft + wlimit
@@ -516,7 +520,7 @@ J:
         End Sub
 
         Public Overrides Sub Normalize()
-            GetNormalizedRectangle(m_rectangle)
+            m_rectangle = GetNormalizedRectangle(m_rectangle)
         End Sub
 
         Public Shared Function GetNormalizedRectangle(ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer) As Rectangle
