@@ -260,6 +260,7 @@ Namespace NControls.DrawItem
                 Try
                     str = _Fonts.Split(",")
                     font = New Font(str(0), CSng(Mid(str(1), 1, Len(str(1)) - 2)))
+                    font.Dispose()
                 Catch ex As Exception
                     WriteErrorLogs(ex.ToString())
                     _Fonts = "宋体,9pt"
@@ -322,7 +323,7 @@ Namespace NControls.DrawItem
                                 ' surface to the box's top-left corner.
                                 g.DrawLine(p, 0, Rectangle.Y, Rectangle.X, Rectangle.Y)
                                 g.DrawLine(p, Rectangle.X, 0, Rectangle.X, Rectangle.Y)
-                                Dim f As Font = New Font("Verdana", 7)
+                                Using f As Font = New Font("Verdana", 7)
                                 Dim fHeight As Integer = f.Height
                                 Dim point As Point
                                 ' If the label would not fit above the box, it is placed 2 px
@@ -333,7 +334,8 @@ Namespace NControls.DrawItem
                                 Else
                                     point = New Point(Rectangle.X + 2, Rectangle.Y - fHeight - 5)
                                 End If
-                                g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", Pixel_CM(Rectangle.X, 96), Pixel_CM(Rectangle.Y, 96), Pixel_CM(Rectangle.Width, 96), Pixel_CM(Rectangle.Height, 96)), New Font("Verdana", 7), Brushes.Blue, point)
+                                g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", Pixel_CM(Rectangle.X, 96), Pixel_CM(Rectangle.Y, 96), Pixel_CM(Rectangle.Width, 96), Pixel_CM(Rectangle.Height, 96)), f, Brushes.Blue, point)
+                                End Using
 
                                 ' Writes the current pixel box back into the centimetre fields, so
                                 ' a box moved or resized with the mouse shows its new centimetres
@@ -394,6 +396,7 @@ Namespace NControls.DrawItem
                             Dim fs As FontStyle
                             ' The third comma-separated part picks the style; only one style is
                             ' applied, not a combination.
+                            If str.Length > 2 Then
                             Select Case str(2)
                                 Case "Style=Bold"
                                     fs = FontStyle.Bold
@@ -406,10 +409,13 @@ Namespace NControls.DrawItem
                                 Case "Style=Underline"
                                     fs = FontStyle.Underline
                             End Select
+                            End If
 
+                            Font.Dispose()
                             Font = New Font(str(0), f, fs)
                         Catch ex As Exception
                             WriteErrorLogs(ex.ToString())
+                            Font.Dispose()
                             Font = New Font("宋体", 9)
                         End Try
 
@@ -438,6 +444,8 @@ Namespace NControls.DrawItem
                                 sface.Alignment = StringAlignment.Far
                         End Select
                         g.DrawString(Me.StrText, Font, Brushes.Black, m_rectangle, sface)
+                        Font.Dispose()
+                        sface.Dispose()
                     End If
                 End Using
             Catch ex As Exception
