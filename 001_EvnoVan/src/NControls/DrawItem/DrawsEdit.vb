@@ -370,6 +370,7 @@ Partial Public Class DrawsEdit
                 strStr = Me._Fonts
                 names = strStr.Split(",")
                 Dim fontResult As New System.Drawing.Font(names(0), Mid(names(1), 1, Len(names(1)) - 2))
+                fontResult.Dispose()
             Catch ex As Exception
                 WriteErrorLogs(ex.ToString())
                 _Fonts = "宋体,9pt"
@@ -444,7 +445,8 @@ Partial Public Class DrawsEdit
                             Else
                                 pointF = New Point(Rectangle.X + 2, Rectangle.Y - SHeight - 2)
                             End If
-                            g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", Pixel_CM(Rectangle.X, 96), Pixel_CM(Rectangle.Y, 96), Pixel_CM(Rectangle.Width, 96), Pixel_CM(Rectangle.Height, 96)), New Font("Verdana", 7), Brushes.Blue, pointF)
+                            g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", Pixel_CM(Rectangle.X, 96), Pixel_CM(Rectangle.Y, 96), Pixel_CM(Rectangle.Width, 96), Pixel_CM(Rectangle.Height, 96)), font, Brushes.Blue, pointF)
+                            font.Dispose()
                             ' Writes the pixel rectangle back into the grid properties, so
                             ' dragging updates FLeft to FHeight. ControlProperty converts them
                             ' back to pixels.
@@ -479,12 +481,12 @@ Partial Public Class DrawsEdit
                     strStr = Me._Fonts
                     names = strStr.Split(",")
                     ' The size is the second part with its last two characters removed, so "9pt"
-                    ' gives 9. A style part is needed here: a two-part string such as the default
-                    ' "宋体,9pt" fails at names(2), and drawing falls back to 宋体 9.
+                    ' gives 9. The style part is optional: a two-part string such as the default
+                    ' "宋体,9pt" is drawn with the Regular style.
                     Dim sz As Single = Mid(names(1), 1, Len(names(1)) - 2)
                     ' Only these exact style texts are matched. Any other text leaves fontstyle at
                     ' its zero value, which is Regular.
-                    Select Case names(2)
+                    Select Case If(names.Length > 2, names(2), "")
                         Case "Style=Bold"
                             fontstyle = fontstyle.Bold
                         Case "Style=Italic"
@@ -496,9 +498,11 @@ Partial Public Class DrawsEdit
                         Case "Style=Underline"
                             fontstyle = fontstyle.Underline
                     End Select
+                    font2.Dispose()
                     font2 = New Font(names(0), sz, fontstyle)
                 Catch ex As Exception
                     WriteErrorLogs(ex.ToString())
+                    font2.Dispose()
                     font2 = New Font("宋体", 9)
                 End Try
 
@@ -567,16 +571,24 @@ Partial Public Class DrawsEdit
                         ' a 40 px cell with EditWidth giving 5 px has an amount area of 25 px and
                         ' a label area of 15 px starting at X+25.
                         Dim m_rect As New Rectangle(selectedRect.X + Convert.ToInt16((selectedRect.Width / 2) + CM_Pixel(EditWidth, 96)), selectedRect.Y, Convert.ToInt16((selectedRect.Width / 2) - CM_Pixel(EditWidth, 96)), selectedRect.Height)
-                        g.FillRectangle(New SolidBrush(Me.BackColors), m_rect)
-                        g.DrawString(strForm, font2, New SolidBrush(Me.ForeColors), m_rect, m_format)
+                        Using backBrush As New SolidBrush(Me.BackColors)
+                            g.FillRectangle(backBrush, m_rect)
+                        End Using
+                        Using foreBrush As New SolidBrush(Me.ForeColors)
+                            g.DrawString(strForm, font2, foreBrush, m_rect, m_format)
+                        End Using
                         Dim m_rect2 As New Rectangle(selectedRect.X, selectedRect.Y, Convert.ToInt16((selectedRect.Width / 2) + CM_Pixel(EditWidth, 96)), selectedRect.Height)
                         ' The amount background is filled after the label is drawn. The two
                         ' rectangles do not overlap, so the label stays visible.
-                        g.FillRectangle(New SolidBrush(MBackColors), m_rect2)
+                        Using mBackBrush As New SolidBrush(MBackColors)
+                            g.FillRectangle(mBackBrush, m_rect2)
+                        End Using
                     End If
                     ' Increments i by one. The Math.Max result is discarded.
                     Math.Max(System.Threading.Interlocked.Increment(i), i - 1)
                 End While
+                font2.Dispose()
+                m_format.Dispose()
             End If
         Catch ex As Exception
             WriteErrorLogs(ex.ToString())
@@ -897,7 +909,7 @@ Partial Public Class DrawsEdit
         End If
     End Sub
     Public Overrides Sub Normalize()
-        GetNormalizedRectangle(m_rectangle)
+        m_rectangle = GetNormalizedRectangle(m_rectangle)
     End Sub
     ''' <summary>
     ''' Swaps the coordinates so the width and height are never negative. For example, (10,10) to
