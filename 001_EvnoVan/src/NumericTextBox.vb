@@ -74,7 +74,7 @@ Public Class NumericTextBox
         End If
 
         If e.KeyChar = "-" Then
-            If mDigits = 0 Then
+            If Not mIsNegative Then
                 e.Handled = True
             Else
                 e.Handled = IIf(InStr(Me.Text, "-") > 0, True, False)
@@ -95,7 +95,7 @@ Public Class NumericTextBox
 
         If mDigits > 0 Then
             lvValueString = Space(mDigits)
-            lvValueString = lvValueString.Replace(" ", "00")
+            lvValueString = lvValueString.Replace(" ", "0")
             Me.Text = Format(lvValue, "#0." & lvValueString)
         Else
             ' With no decimals the value is rounded, e.g. 12.6 shows as "13".
