@@ -38,7 +38,7 @@ Public Class PrintSet
                 mNoteID = NoteID
             End If
             ckbIsApp.Checked = False
-            If NoteID = "" Then Exit Sub
+            If mNoteID = "" Then Exit Sub
             InitControls()
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
@@ -65,7 +65,10 @@ Public Class PrintSet
                     Dim dtPrintSet As DataTable = SelectRecord("Select * From S_PrinterSet Where FNoteID='" & Replace(mNoteID, "'", "''") & "'", ConnType.Template, True).Tables(0)
                     If dtPrintSet IsNot Nothing AndAlso dtPrintSet.Rows.Count > 0 Then
                         WritePrintCofig(mNoteID & "," & Nes(dtPrintSet.Rows(0)("FPrinterName")) & "," & vNes(dtPrintSet.Rows(0)("FAdjustX")) & "," & vNes(dtPrintSet.Rows(0)("FAdjustY")) & "," & Nes(dtPrintSet.Rows(0)("FPaperName")) & "," & vNes(dtPrintSet.Rows(0)("FWidth")) & "," & vNes(dtPrintSet.Rows(0)("FHeight")) & "," & vNes(dtPrintSet.Rows(0)("FCopies")) & "," & vNes(dtPrintSet.Rows(0)("FOrient")), "PrintSet")
-                        _pdrs = mds.Tables("Printset").Select("FNoteID='" & mNoteID & "'")
+                        Dim reloaded As DataSet = CommonClass.ModCommon.getdsIni(PrintFile)
+                        If reloaded IsNot Nothing AndAlso reloaded.Tables("Printset") IsNot Nothing Then
+                            _pdrs = reloaded.Tables("Printset").Select("FNoteID='" & mNoteID & "'")
+                        End If
                     End If
                 End If
             Catch ex As Exception
@@ -116,7 +119,8 @@ Public Class PrintSet
                 cbxPrinter.Items.Add(myDev)
             Next
             ' If the saved printer is not installed, a second pass looks for the system default
-            ' printer. The loop ends once a match is found or when no printers are installed.
+            ' printer. The loop ends once a match is found, when the default is not found either,
+            ' or when no printers are installed.
             Do
                 For i = 0 To cbxPrinter.Items.Count - 1
                     If m_sPrinterName = cbxPrinter.Items(i) Then
@@ -126,7 +130,7 @@ Public Class PrintSet
                         Found = True
                     End If
                 Next
-                If (Not Found) And cbxPrinter.Items.Count > 0 Then
+                If (Not Found) And cbxPrinter.Items.Count > 0 And m_sPrinterName <> gDefaultPrinter Then
                     m_sPrinterName = gDefaultPrinter
                 Else
                     Exit Do
@@ -243,7 +247,7 @@ Public Class PrintSet
                 Me.NumTxtBoxV.Focus()
                 Exit Sub
             End If
-            If NoteID = "" Then Exit Sub
+            If mNoteID = "" Then Exit Sub
             If _pdrs Is Nothing Then Exit Sub
             ' The file holds the converted values from MM_Pixel at 96, and the form converts back
             ' with Pixel_MM when loading.
