@@ -147,7 +147,9 @@ Public Class QRCode
                 ' The requested size grows with text length, e.g. a 150x150 box and 10 characters
                 ' ask for 160x160; Stretch fits it back.
                 matri = writer.encode(context, BarcodeFormat.QR_CODE, pbQRCode.Width + context.Length, pbQRCode.Height + context.Length)
+                Dim oldImage As Image = pbQRCode.BackgroundImage
                 pbQRCode.BackgroundImage = writer.toBitmap(matri)
+                If oldImage IsNot Nothing Then oldImage.Dispose()
                 pbQRCode.BorderStyle = System.Windows.Forms.BorderStyle.None
                 pbQRCode.BackColor = System.Drawing.Color.Transparent
             End If
