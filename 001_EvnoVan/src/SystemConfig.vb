@@ -222,7 +222,7 @@ Public Class SystemConfig
                         newFile = oldFile
                         IO.File.Delete(newFile)
                     Else
-                        newFile = frm.SelectedPath & "\" & mdName & Now.ToString("yyyyMMddHHmmss") & ".kdf"
+                        newFile = frm.SelectedPath & "\" & mdName & Now.ToString("yyyyMMddHHmmss") & ".EvnoVan"
                     End If
                 Else
                     newFile = oldFile
@@ -291,6 +291,7 @@ Public Class SystemConfig
             End Select
             If frm IsNot Nothing Then
                 frm.ShowDialog()
+                frm.Dispose()
                 frm = Nothing
                 GC.Collect()
             End If
