@@ -188,6 +188,7 @@ Public Class FrmCNAccountInTransit
     Private Sub FrmCNJournal_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing only hides the form, so the same instance and its filter state are reused.
         ' tsClose also ends up here.
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         e.Cancel = True
         Hide()
     End Sub
@@ -323,6 +324,7 @@ Public Class FrmCNAccountInTransit
             Return True
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
+            MsgShow(ex, "CN00120")
             Return False
         End Try
     End Function
@@ -344,6 +346,7 @@ Public Class FrmCNAccountInTransit
                     If TypeOf PrintPreviewDialog1.Controls(i) Is ToolStrip Then
                         Dim ts As ToolStrip = CType(PrintPreviewDialog1.Controls(i), ToolStrip)
                         ts.Items(0).ToolTipText = "打印"
+                        ts.Items(0).Visible = Managers() OrElse cCanPrint()
                         ts.Items(1).ToolTipText = "缩放"
                         Dim mTs As ToolStripSplitButton = CType(ts.Items(1), ToolStripSplitButton)
                         mTs.DropDown.Items(0).Text = "自动"
@@ -368,19 +371,23 @@ Public Class FrmCNAccountInTransit
     End Sub
 
     Private Sub tsPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsPrint.Click
-        ' Any error in this handler is skipped silently, including errors from Print.
-        On Error Resume Next
-        ' Managers may always print. Other users need the print permission, otherwise a message is
-        ' shown and printing stops.
-        If Managers() = False Then
-            If cCanPrint() = False Then
-                MsgInfo()
+        ' Any error in this handler, including errors from Print, is logged and shown to the user.
+        Try
+            ' Managers may always print. Other users need the print permission, otherwise a message is
+            ' shown and printing stops.
+            If Managers() = False Then
+                If cCanPrint() = False Then
+                    MsgInfo()
+                    Exit Sub
+                End If
+            End If
+            If CheckPrinter() = False Then
                 Exit Sub
             End If
-        End If
-        If CheckPrinter() = False Then
-            Exit Sub
-        End If
-        If SetupThePrinting(False) Then MyPrintDocument.Print()
+            If SetupThePrinting(False) Then MyPrintDocument.Print()
+        Catch ex As Exception
+            WriteErrorLogs(ex.ToString)
+            MsgShow(ex, "CN00120")
+        End Try
     End Sub
 End Class
