@@ -508,6 +508,7 @@ Partial Public Class frmDemand
             End If
             Dim g As Graphics = Me.CreateGraphics()  '产生 Graphics 对象
             Dim size As SizeF = g.MeasureString(_value, _font)
+            g.Dispose()
             _i = _font.SizeInPoints
 
             If CInt(size.Width) + 5 >= _len Or CInt(size.Height) + 5 >= _hei Then
@@ -540,6 +541,7 @@ Partial Public Class frmDemand
             _sf = _font
             _text = ResetString(_text, _outcontrol).Trim
             Dim size As SizeF = g.MeasureString(_text, _sf)
+            g.Dispose()
 
             ' Only height is checked here. Each step also applies the smaller font to _outcontrol
             ' before measuring again.
