@@ -82,6 +82,7 @@ Partial Public Class frmDemand
                     If TypeOf PrintPreviewDialog1.Controls.Item(i) Is ToolStrip Then
                         Dim tsa As ToolStrip = DirectCast(PrintPreviewDialog1.Controls.Item(i), ToolStrip)
                         tsa.Items(0).ToolTipText = "打印"
+                        tsa.Items(0).Visible = Managers() OrElse cCanPrint()
 
                         tsa.Items(1).ToolTipText = "缩放"
                         Dim mbtn As ToolStripSplitButton
@@ -170,8 +171,8 @@ Partial Public Class frmDemand
     End Sub
 
     Private Sub tsListPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsListPrint.Click
-        ' Any error here is skipped and the next statement runs, so no message is shown.
-        On Error Resume Next
+        ' Any error here is logged and shown to the user.
+        Try
 
         ' Managers skip the print permission check.
         If Managers() = False Then
@@ -186,6 +187,10 @@ Partial Public Class frmDemand
         If SetupThePrinting(False) Then
             MyPrintDocument.Print()
         End If
+        Catch ex As Exception
+            WriteErrorLogs(ex.ToString)
+            MsgShow(ex, "CN00120", "", "")
+        End Try
     End Sub
 
 
@@ -210,6 +215,7 @@ Partial Public Class frmDemand
                         .PrintDoc = mPrintDoc
                         .PreViewDoc = mPreViewDoc
                         .ShowDialog(Me)
+                        .Dispose()
                     End With
                     ' Only the first selected row is previewed.
                     Exit For
