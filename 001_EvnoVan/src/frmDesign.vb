@@ -183,6 +183,7 @@ Public Class FrmDesign
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "01002", "", "")
             Save_Logs(LogMsgType.NoteDesign, eStatusType.Failure)
+            Cursor = Cursors.Default
         End Try
     End Sub
 
@@ -261,9 +262,9 @@ Public Class FrmDesign
         ' form just closes.
         If Me.DocumentSpace1.designer1.ChangeFlage = True Then
             If MessageBox.Show("是否保存本次的修改？", "信息提示", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                ' A failed save still closes the form but returns at once, so the design flag
-                ' reset and the print reopen below are skipped.
-                If DocumentSpace1.SaveNotes() = False Then Me.Close() : Exit Sub
+                ' A failed save returns at once and leaves the form open with its edits, so the
+                ' design flag reset and the print reopen below are skipped.
+                If DocumentSpace1.SaveNotes() = False Then Exit Sub
             Else
                 ' Declining to save undoes pending deletions: parts of this note marked FIsDel=-1
                 ' go back to 0. Single quotes in the note ID are doubled to keep the SQL literal
