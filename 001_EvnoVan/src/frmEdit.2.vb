@@ -171,10 +171,11 @@ err:
                 ' Each entry has the form "field,text,table" as built in getMainKeyAndValue, so
                 ' the parts are read back by position.
                 strSave = _Mainkey(i).ToString.Split(",")
+                If strSave.Length > 3 Then strSave = New String() {strSave(0), String.Join(",", strSave, 1, strSave.Length - 2), strSave(strSave.Length - 1)}
                 If strSave.Length >= 3 Then
                     If tmadt.Select("Fieldname='" & strSave(0) & "' And TableName='" & strSave(2) & "'").Length > 0 Then
                         If Not strSave(1) = "" And Not (_Fileds = strSave(0)) And _Tables = strSave(2) Then
-                            strSQL = strSQL & " And " & strSave(0) & "='" & EscapeLikeValue(strSave(1)) & "'"
+                            strSQL = strSQL & " And " & strSave(0) & "='" & Replace(strSave(1), "'", "''") & "'"
                         End If
                     End If
                 End If
@@ -263,7 +264,7 @@ err:
         ' Both the system menu's Close and the title bar X are routed through closeEdit, so the
         ' search form is refreshed before the window closes. The base handler is skipped for this
         ' message only.
-        If msg.Msg = 274 AndAlso CType(msg.WParam, Integer) = 61536 Then 'WM_SYSCOMMAND, SC_CLOSE
+        If msg.Msg = 274 AndAlso (CType(msg.WParam, Integer) And &HFFF0) = 61536 Then 'WM_SYSCOMMAND, SC_CLOSE
             closeEdit()
             Exit Sub
         End If
