@@ -163,6 +163,7 @@ Friend Class frmEditImage
     Private Sub btnInit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnInit.Click
         On Error Resume Next
         If Not TempImage Is Nothing Then TempImage.Dispose()
+        TempImage = Nothing
         Me.pcb.Image.Dispose()
         ' Shows a copy, so InitImage stays intact for later restores and for closing without
         ' saving.
@@ -187,7 +188,7 @@ Friend Class frmEditImage
         Try
             If Me.sfd.ShowDialog() = DialogResult.OK Then
 
-                Dim bmpTemp As Bitmap = New Bitmap(Me.pcb.Image)
+                Using bmpTemp As Bitmap = New Bitmap(Me.pcb.Image)
                 ' The format comes from the last four characters, lower-cased. Only .jpg, .gif,
                 ' .bmp and .png are written; ".jpeg" gets the unsupported message. Exporting does
                 ' not set Saved.
@@ -204,6 +205,7 @@ Friend Class frmEditImage
                     Windows.Forms.MessageBox.Show("不支持保存的图片格式！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
+                End Using
             End If
 
         Catch myEx As Exception
@@ -256,7 +258,6 @@ Friend Class frmEditImage
             ' The undo copy must be taken before pcb.Image is disposed, because the crop is drawn
             ' from it.
             TempImage = New Bitmap(pcb.Image())
-            pcb.Image().Dispose()
             Dim bmpRtn As Bitmap = Nothing
             Dim srcRect As Rectangle
             Select Case Me.CutDirection
@@ -279,8 +280,10 @@ Friend Class frmEditImage
             End Select
 
             Dim destRect As New Rectangle(0, 0, bmpRtn.Width, bmpRtn.Height) '目标矩形
-            Dim g As Graphics = Graphics.FromImage(bmpRtn)
-            g.DrawImage(TempImage, destRect, srcRect, GraphicsUnit.Pixel)
+            Using g As Graphics = Graphics.FromImage(bmpRtn)
+                g.DrawImage(TempImage, destRect, srcRect, GraphicsUnit.Pixel)
+            End Using
+            pcb.Image().Dispose()
             pcb.Image = bmpRtn
             pcb.Size = pcb.Image.Size
             Call ShowMsg()
