@@ -62,8 +62,8 @@ Partial Public Class FrmEdit
                             Me.panel3.AutoScroll = True
                             Me.Width = fW
                             Me.Height = 630 'AutoScroll只设定宽度
-                            Me.MinimumSize = New System.Drawing.Size(fW, 600)
-                            Me.MaximumSize = New System.Drawing.Size(fW, 600)
+                            Me.MinimumSize = New System.Drawing.Size(fW, 630)
+                            Me.MaximumSize = New System.Drawing.Size(fW, 630)
                         End If
                     Else
                         Me.panel3.AutoScroll = True
