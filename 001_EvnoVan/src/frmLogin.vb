@@ -27,7 +27,7 @@ Public Class frmLogin
             dt = ds.Tables(0)
             If dt.Rows.Count <= 0 Then
                 i = i + 1
-                If i = 3 Then
+                If i >= 3 Then
                     MessageBox.Show("对不起，系统拒绝让您继续登录，且将立即自动关闭。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     For Each tmp As Process In Process.GetProcesses
                         If tmp.ProcessName.ToLower = "evnovan" Then
@@ -35,6 +35,7 @@ Public Class frmLogin
                             Exit Sub
                         End If
                     Next
+                    Me.Close()
                     Exit Sub
                 Else
                     MessageBox.Show("系统无法让您登录，请确定您的密码无误，且使用了正确的大小写。", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Question)
@@ -149,7 +150,7 @@ StartConfig:        MessageBox.Show("缺少必要的文件，请重新安装金�
     Private Function CheckNETSP2() As Boolean
         Try
             Dim regkey As Microsoft.Win32.RegistryKey
-            regkey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\NET Framework Setup\NDP\v2.0.50727", True)
+            regkey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\NET Framework Setup\NDP\v2.0.50727", False)
             If regkey Is Nothing Then          '创建子键
                 regkey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\NET Framework Setup\NDP\v2.0.50727")
             End If
@@ -180,6 +181,7 @@ StartConfig:        MessageBox.Show("缺少必要的文件，请重新安装金�
             End If
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
+            MessageBox.Show(ex.Message, "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False
         End Try
     End Function
@@ -349,13 +351,18 @@ StartConfig:        MessageBox.Show("缺少必要的文件，请重新安装金�
                 mBitmap = New Bitmap(a.GetManifestResourceStream(defaultNameSpace & ".buttonCancel3.jpg"))
             End If
 
+            Dim oldImage As Image = Nothing
             If whichButton = "openDialog" Then
+                oldImage = Me.btnOpenDialog.Image
                 Me.btnOpenDialog.Image = mBitmap
             ElseIf whichButton = "btnOK" Then
+                oldImage = Me.btnOK.Image
                 Me.btnOK.Image = mBitmap
             Else
+                oldImage = Me.btnCancel.Image
                 Me.btnCancel.Image = mBitmap
             End If
+            If oldImage IsNot Nothing AndAlso oldImage IsNot mBitmap Then oldImage.Dispose()
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
         End Try
