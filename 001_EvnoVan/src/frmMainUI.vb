@@ -290,7 +290,7 @@ Public Class frmMainUI
             End Select
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
-            Cursor.Current = Cursors.WaitCursor
+            Cursor.Current = Cursors.Default
             MsgShow(ex, "46006", "", "")
         End Try
     End Sub
