@@ -193,12 +193,13 @@ Public Class frmNewBill
             If Not System.IO.File.Exists(txtpic.Text.Trim) Then
                 Exit Sub
             End If
-            Dim img As Image = Image.FromFile(txtpic.Text.Trim)
+            Using img As Image = Image.FromFile(txtpic.Text.Trim)
             ' Chr(13) and Chr(10) put the sizes on a second line.
             labImgWH.Text = "图片大小(厘米)：" & Chr(13) & Chr(10)
             With labImgWH
                 .Text = .Text & "宽:" & ImgPixel_CM(img.Width, 96) & " 高:" & ImgPixel_CM(img.Height, 96)
             End With
+            End Using
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
         End Try
