@@ -335,7 +335,7 @@ Friend Class frmPayPassword
     End Sub
 
     Private Sub updPrepare_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles updPrepare.Validating
-        If Not (updPrepare.Text >= 1 And updPrepare.Text <= 16) Then
+        If Not (Val(updPrepare.Text) >= 1 And Val(updPrepare.Text) <= 16) Then
             updPrepare.Text = 1
             updPrepare.Select(1, 1)
             e.Cancel = True
@@ -343,7 +343,7 @@ Friend Class frmPayPassword
     End Sub
 
     Private Sub updAudit_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles updAudit.Validating
-        If Not (updAudit.Text >= 1 And updAudit.Text <= 16) Then
+        If Not (Val(updAudit.Text) >= 1 And Val(updAudit.Text) <= 16) Then
             updAudit.Text = 1
             updAudit.Select(1, 1)
             e.Cancel = True
@@ -351,7 +351,7 @@ Friend Class frmPayPassword
     End Sub
 
     Private Sub updGrant_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles updGrant.Validating
-        If Not (updGrant.Text >= 1 And updGrant.Text <= 16) Then
+        If Not (Val(updGrant.Text) >= 1 And Val(updGrant.Text) <= 16) Then
             updGrant.Text = 1
             updGrant.Select(1, 1)
             e.Cancel = True
@@ -604,7 +604,7 @@ Friend Class frmPayPassword
                 pstr = Replace(pstr, ".", "")
                 If pstr.Length = 16 Then
                     szFormatstr = pstr
-                ElseIf szAdd.Length < 16 Then
+                ElseIf pstr.Length < 16 Then
                     szAdd = Space(16 - pstr.Length)
                     szAdd = Replace(szAdd, " ", "0")
                     szFormatstr = szAdd & pstr
