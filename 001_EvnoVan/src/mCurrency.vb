@@ -162,6 +162,9 @@ Public Class mCurrency
             ' New labels get no cell position, so they fill row by row. Headings become
             ' Controls(0..ColCount-1) and digits become Controls(ColCount..2*ColCount-1), and all
             ' later indexing relies on this order.
+            Do While TableLayoutPanel.Controls.Count > 0
+                TableLayoutPanel.Controls(0).Dispose()
+            Loop
             TableLayoutPanel.Controls.Clear()
 
             TableLayoutPanel.ColumnStyles.Clear()
@@ -437,7 +440,7 @@ Public Class mCurrency
 
                     '1000.04 
                     '如果整数部分是3列或者更大_MaxDigit=10,马上给的一个标识很重要,替换显示值时只要检测这些标记控件对应的值不为空就行了
-                    If Microsoft.VisualBasic.Len(Value) = 4 And Val(TableLayoutPanel.Controls(mColCount - 2).Text) = 0 Then
+                    If ColCount > 2 AndAlso Microsoft.VisualBasic.Len(Value) = 4 And Val(TableLayoutPanel.Controls(mColCount - 2).Text) = 0 Then
 
                         ' Length 4 with a zero 元 digit means "0.xx". The leading zero is blanked,
                         ' and 角 too when it is zero, so 0.05 shows only 5 and 0.50 shows 5 and 0.
