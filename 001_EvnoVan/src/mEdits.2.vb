@@ -618,15 +618,14 @@ Public Class mEdits
         End Try
     End Function
     ''' <summary>
-    ''' Positive values round midpoints away from zero. Negative values are first raised by half a
-    ''' unit at the next decimal place. For example, -2.45 at one decimal becomes round(-2.40),
-    ''' which gives -2.4.
+    ''' Positive values round midpoints away from zero. Negative values round midpoints up, toward
+    ''' zero, and other values to the nearest unit. For example, -2.45 at one decimal gives -2.4.
     ''' </summary>
     Private Function ReturnBankRound(ByVal value As Double, ByVal decimals As Integer) As String
         Try
             If value < 0 Then
 
-                Return Math.Round(value + 5 / (10 ^ (decimals + 1)), decimals, MidpointRounding.AwayFromZero).ToString()
+                Return (Math.Floor(value * (10 ^ decimals) + 0.5) / (10 ^ decimals)).ToString()
             Else
                 Return Math.Round(value, decimals, MidpointRounding.AwayFromZero).ToString()
             End If
@@ -803,6 +802,11 @@ Public Class mEdits
                 Dim s() As String = resultString.Split(".")
                 If s.Length > 0 Then resultString = s(0)
                 Dim j As Integer = 0
+                Dim sign As String = ""
+                If resultString.StartsWith("-") Then
+                    sign = "-"
+                    resultString = resultString.Substring(1)
+                End If
                 resultString = StrReverse(resultString)
                 ' The integer part is reversed so that a comma can go after every three digits
                 ' counted from the right. Each inserted comma shifts the later slots by one, so
@@ -812,7 +816,7 @@ Public Class mEdits
                     resultString = resultString.Insert((j + 1) * 3 + j, ",")
                     j += 1
                 Loop
-                resultString = StrReverse(resultString)
+                resultString = sign & StrReverse(resultString)
                 If s.Length > 1 Then resultString = resultString & "." & s(1)
             End If
             ' Writing Text here runs TextChanged again, so this filter sees its own output. The
@@ -1073,7 +1077,9 @@ Public Class mEdits
                 ' edit the same way leaving the box does.
                 e.Handled = True
                 e.SuppressKeyPress = True
+                enterCommit = True
                 getMyTextBoxEvents()
+                enterCommit = False
                 RaiseEvent ValueChanged(sender, e)
             End If
         Catch ex As Exception
@@ -1136,8 +1142,9 @@ Public Class mEdits
             WriteErrorLogs(ex.ToString())
         End Try
     End Sub
+    Private enterCommit As Boolean = False
     Private Sub rbMyTextBox_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbMyTextBox.Leave
-
+        If enterCommit Then Exit Sub
         getMyTextBoxEvents()
         RaiseEvent ValueChanged(sender, e)
     End Sub
@@ -1176,7 +1183,7 @@ Public Class mEdits
         Try
             Dim tmp As String = _control.Text
             tmp = tmp.Replace(vbLf, "")
-            Dim graphic As System.Drawing.Graphics = Me.CreateGraphics
+            Using graphic As System.Drawing.Graphics = Me.CreateGraphics
             Dim sizes As System.Drawing.SizeF = graphic.MeasureString(tmp, _control.Font)
             _i = _control.Font.SizeInPoints
             ' This shrinks the font by 0.1 pt and recurses until the measured text plus a 5 px
@@ -1190,6 +1197,7 @@ Public Class mEdits
                 sizes = graphic.MeasureString(tmp, _control.Font)
                 setFont(_control, _len, _hei)
             End If
+            End Using
         Catch ex As Exception
             WriteErrorLogs(ex.ToString())
         End Try
@@ -1207,6 +1215,7 @@ Public Class mEdits
             Dim tmp As String = _control.Text.Trim()
             tmp = Fun.ResetString(tmp, _outControl).Trim()
             Dim size As System.Drawing.SizeF = g.MeasureString(tmp, _outControl.Font)
+            g.Dispose()
             ' Only the height is tested, and it is measured on the label's text after ResetString.
             If CInt(size.Height) > Me.Height Then
                 _i = _outControl.Font.SizeInPoints
@@ -1268,6 +1277,7 @@ Public Class mEdits
                 ' If the user answers No, the selection start is moved past the selected text
                 ' before pasting.
                 rbMyTextBox.SelectionStart = rbMyTextBox.SelectionStart + rbMyTextBox.SelectionLength
+                rbMyTextBox.SelectionLength = 0
             End If
         End If
         rbMyTextBox.Paste()
