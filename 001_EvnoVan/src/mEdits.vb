@@ -641,13 +641,13 @@ Public Class mEdits
     End Function
 
     ''' <summary>
-    ''' Rounds half away from zero. Negative values first get half a unit added at digit decimals +
-    ''' 1. So -2.5 with 0 decimals becomes -2.0 and rounds to -2, while 2.5 rounds to 3. On an
+    ''' Rounds half away from zero. Negative values round to the nearest unit with midpoints
+    ''' rounded up, so -2.5 with 0 decimals gives -2 and -2.6 gives -3, while 2.5 rounds to 3. On an
     ''' exception the input value is returned as text.
     ''' </summary>
     Private Function ReturnBankRound(ByVal value As Double, ByVal decimals As Integer) As String
         Try
-            If value < 0 Then Return Math.Round(value + (5 / (10 ^ (decimals + 1))), decimals, MidpointRounding.AwayFromZero).ToString
+            If value < 0 Then Return (Math.Floor(value * (10 ^ decimals) + 0.5) / (10 ^ decimals)).ToString
             Return Math.Round(value, decimals, MidpointRounding.AwayFromZero).ToString
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
@@ -869,6 +869,7 @@ Public Class mEdits
                 intLen1 = System.Math.Max(System.Threading.Interlocked.Increment(intLen1), intLen1 - 1)
             End While
 
+            sreturn = Fun.StringCleaner(sreturn, vbNullChar)
             ' f10 also uses grouping when formatted, but is not regrouped while typing.
             If FFormats = FormatType.f6 Or FFormats = FormatType.f7 Or FFormats = FormatType.f8 Or FFormats = FormatType.f9 Then
                 '#,##0.0 "#,##0.00","#,##0.000","#,##0.0000"
@@ -883,6 +884,11 @@ Public Class mEdits
                 ' is "7654321". Commas at 3 and 7 give "765,432,1", which reverses to "1,234,567".
                 ' Exactly 3 digits get no comma because ck is then 0.
                 Dim i As Integer = 0
+                Dim sSign As String = ""
+                If sreturn.StartsWith("-") Then
+                    sSign = "-"
+                    sreturn = sreturn.Substring(1)
+                End If
                 sreturn = StrReverse(sreturn)
                 While True
                     Dim ck As Integer = sreturn.Length - ((i + 1) * 3 + i)
@@ -892,7 +898,7 @@ Public Class mEdits
                     sreturn = sreturn.Insert((i + 1) * 3 + i, ",")
                     i += 1
                 End While
-                sreturn = StrReverse(sreturn)
+                sreturn = sSign & StrReverse(sreturn)
                 If sNum.Length > 1 Then
                     sreturn &= "." & sNum(1)
                 End If
@@ -1221,7 +1227,9 @@ Public Class mEdits
                 ' commits the value instead.
                 e.Handled = True
                 e.SuppressKeyPress = True
+                enterCommit = True
                 Call getMyTextBoxEvents()
+                enterCommit = False
                 RaiseEvent ValueChanged(sender, e)
             End If
         Catch ex As Exception
@@ -1288,7 +1296,9 @@ Public Class mEdits
         End Try
     End Sub
 
+    Private enterCommit As Boolean = False
     Private Sub rbMyTextBox_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbMyTextBox.Leave
+        If enterCommit Then Exit Sub
         Call getMyTextBoxEvents()
         RaiseEvent ValueChanged(sender, e)
 
@@ -1321,6 +1331,7 @@ Public Class mEdits
 
 #Region "字体缩放"
     Private _i As Single = 0
+    Private _autoFont As Font
     ''' <summary>
     ''' Shrinks the font by 0.1 pt per recursive call until the text plus a 5 px margin fits both
     ''' width and height. Going from 12 pt to 10 pt takes about 20 calls. If it never fits, the size
@@ -1330,16 +1341,20 @@ Public Class mEdits
         Try
             Dim _str As String = _control.Text
             _str = _str.Replace(vbLf, "")
-            Dim _g As Graphics = Me.CreateGraphics()
-            Dim _fo As SizeF = _g.MeasureString(_str, _control.Font)
-            _i = _control.Font.SizeInPoints
-            If CType(_fo.Width, Integer) + 5 >= _len Or CType(_fo.Height, Integer) + 5 >= _hei Then
+            Using _g As Graphics = Me.CreateGraphics()
+                Dim _fo As SizeF = _g.MeasureString(_str, _control.Font)
                 _i = _control.Font.SizeInPoints
-                _i = _i - 0.1
-                _control.Font = New Font(_control.Font.Name, _i, _control.Font.Style)
-                _fo = _g.MeasureString(_str, _control.Font)
-                Call setFont(_control, _len, _hei)
-            End If
+                If CType(_fo.Width, Integer) + 5 >= _len Or CType(_fo.Height, Integer) + 5 >= _hei Then
+                    _i = _control.Font.SizeInPoints
+                    _i = _i - 0.1
+                    Dim _oldFont As Font = _control.Font
+                    _control.Font = New Font(_control.Font.Name, _i, _control.Font.Style)
+                    If _oldFont Is _autoFont Then _oldFont.Dispose()
+                    _autoFont = _control.Font
+                    _fo = _g.MeasureString(_str, _control.Font)
+                    Call setFont(_control, _len, _hei)
+                End If
+            End Using
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
         End Try
@@ -1347,18 +1362,22 @@ Public Class mEdits
 
     Private Sub setFontAutoFit(ByVal _control As RichTextBox, ByVal _h As Integer, ByVal _outControl As Control)
         Try
-            Dim _g As Graphics = Me.CreateGraphics()
-            Dim _str As String = _control.Text.Trim
-            _str = Fun.ResetString(_str, _outControl).Trim
-            Dim _fo As SizeF = _g.MeasureString(_str, _outControl.Font)
-            ' Only height is compared, and against the whole control's height rather than the
-            ' label's.
-            If CType(_fo.Height, Integer) > Me.Height Then
-                _i = _outControl.Font.SizeInPoints
-                _i = _i - 0.1
-                _outControl.Font = New Font(_outControl.Font.Name, _i, _outControl.Font.Style)
-                Call setFontAutoFit(_control, _h, _outControl)
-            End If
+            Using _g As Graphics = Me.CreateGraphics()
+                Dim _str As String = _control.Text.Trim
+                _str = Fun.ResetString(_str, _outControl).Trim
+                Dim _fo As SizeF = _g.MeasureString(_str, _outControl.Font)
+                ' Only height is compared, and against the whole control's height rather than the
+                ' label's.
+                If CType(_fo.Height, Integer) > Me.Height Then
+                    _i = _outControl.Font.SizeInPoints
+                    _i = _i - 0.1
+                    Dim _oldFont As Font = _outControl.Font
+                    _outControl.Font = New Font(_outControl.Font.Name, _i, _outControl.Font.Style)
+                    If _oldFont Is _autoFont Then _oldFont.Dispose()
+                    _autoFont = _outControl.Font
+                    Call setFontAutoFit(_control, _h, _outControl)
+                End If
+            End Using
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "CN00120", "", "")
@@ -1369,7 +1388,9 @@ Public Class mEdits
         Try
             ' Resetting to mFonts first means every text change shrinks from the configured size,
             ' not from the last shrunken one.
+            Dim _oldFont As Font = lblmyHideLabel.Font
             lblmyHideLabel.Font = Me.mFonts
+            If _autoFont IsNot Nothing AndAlso _oldFont Is _autoFont Then _autoFont.Dispose() : _autoFont = Nothing
             If Me.IsFontAutoZoom Then
                 setFont(lblmyHideLabel, lblmyHideLabel.Width, lblmyHideLabel.Height)
             ElseIf Me.IsFontAutoFit Then
@@ -1409,6 +1430,7 @@ Public Class mEdits
         If rbMyTextBox.SelectionLength > 0 Then
             If MessageBox.Show("是否覆盖选中的文本?", "覆盖", MessageBoxButtons.YesNo) = System.Windows.Forms.DialogResult.No Then
                 rbMyTextBox.SelectionStart = rbMyTextBox.SelectionStart + rbMyTextBox.SelectionLength
+                rbMyTextBox.SelectionLength = 0
             End If
         End If
         rbMyTextBox.Paste()
