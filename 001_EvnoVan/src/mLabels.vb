@@ -21,7 +21,7 @@ Public Class mLabels
     ''' 2 right). "11" matches the designer's MiddleCenter.
     ''' </summary>
     Private _LAlign As String = 1 & 1
-    Private borderstype As System.Enum
+    Private borderstype As System.Enum = borders.none
     Private _IsLock As Boolean = False
     Private _GID As String = ""
 
@@ -248,11 +248,12 @@ Public Class mLabels
                     LinePen.Width = 2
                     e.Graphics.DrawRectangle(LinePen, Rect)
                 End If
-                Dim br As New SolidBrush(Color.White)
+                Using br As New SolidBrush(Color.White)
                 Rect.Width = Width - 3
                 Rect.Height = Height - 3
                 Rect.Location = New Point(1, 1)
                 e.Graphics.FillRectangle(br, Rect)
+                End Using
             End If
 
         Catch ex As Exception
