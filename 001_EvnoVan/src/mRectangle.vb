@@ -133,15 +133,14 @@ Public Class mRectangle
 
 #Region "控件初始化"
     ''' <summary>
-    ''' Load resets the pen to black and width 2. Apply LineColor or LineWidth after Load for them
-    ''' to show.
+    ''' Load applies the current LineColor and LineWidth to the pen.
     ''' </summary>
     Private Sub mRectangle_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.BackColor = Color.FromArgb(60, Color.Transparent)
-        LinePen.Color = Color.Black
-        Me.Rect.Width = Width
-        Me.Rect.Height = Height
-        Me.LinePen.Width = 2
+        LinePen.Color = _LineColor
+        Me.Rect.Width = ClientSize.Width
+        Me.Rect.Height = ClientSize.Height
+        LWidth(_LineWidth)
     End Sub
 
     Public Property IsLock() As Boolean
@@ -157,7 +156,7 @@ Public Class mRectangle
 #Region "重绘边框"
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         Try
-            ' Rect equals the control's outer Size, and the pen straddles its edges, so part of
+            ' Rect equals the control's client size, and the pen straddles its edges, so part of
             ' the stroke lies outside the painted area. For example, at width 6 about 3 pixels
             ' show.
             e.Graphics.DrawRectangle(LinePen, Rect) '上下左右拉伸改变
@@ -170,11 +169,15 @@ Public Class mRectangle
 
 #Region "重置大小"
     ''' <summary>
-    ''' Rect is kept in step with Size so the outline follows stretching in any direction.
+    ''' Rect is kept in step with the client size so the outline follows stretching in any direction.
     ''' </summary>
     Private Sub mRectangle_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
-        Rect.Size = Me.Size
+        Rect.Size = Me.ClientSize
         Refresh()
+    End Sub
+
+    Private Sub mRectangle_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        LinePen.Dispose()
     End Sub
 #End Region
 
