@@ -112,12 +112,14 @@ Public Class myCheck
         ' Clicking toggles the tick only while canEdit is False; with the default True, clicks do
         ' nothing.
         If Me.canEdit = False Then
-            ' The toggle reads and writes only the label text. StyleChoose is not updated, so
-            ' signStyle still returns its earlier value after a click.
+            ' The toggle writes the label text and StyleChoose together, so signStyle returns
+            ' the new value after a click.
             If lblmylabel.Text = "√" Then
                 lblmylabel.Text = ""
+                StyleChoose = False
             Else
                 lblmylabel.Text = "√"
+                StyleChoose = True
             End If
         End If
     End Sub
