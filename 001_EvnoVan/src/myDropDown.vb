@@ -316,10 +316,14 @@ Public Class myDropDown
             If CInt(_stringSize.Width) + 5 >= _len Or CInt(_stringSize.Height) + 5 >= _hei Then
                 _i = _control.Font.SizeInPoints
                 _i -= 0.1
+                Dim _oldFont As Font = _control.Font
                 _control.Font = New Font(_control.Font.Name, _i, _control.Font.Style)
+                If _oldFont Is _autoFont Then _oldFont.Dispose()
+                _autoFont = _control.Font
                 _stringSize = _graphics.MeasureString(_text, _control.Font)
                 setFont(_control, _len, _hei)
             End If
+            _graphics.Dispose()
         Catch ex As Exception
             WriteErrorLogs(ex.ToString())
         End Try
@@ -338,9 +342,13 @@ Public Class myDropDown
             If _stringSize.Height > Me.Height Then
                 _i = _outControl.Font.SizeInPoints
                 _i -= 0.1
+                Dim _oldFont As Font = _outControl.Font
                 _outControl.Font = New Font(_outControl.Font.Name, _i, _outControl.Font.Style)
+                If _oldFont Is _autoFont Then _oldFont.Dispose()
+                _autoFont = _outControl.Font
                 setFontAutoFit(_control, _h, _outControl)
             End If
+            _graphics.Dispose()
         Catch ex As Exception
             WriteErrorLogs(ex.ToString())
             MsgShow(ex, "CN00120")
@@ -353,7 +361,9 @@ Public Class myDropDown
             ' Resets the label to WordFont before any shrinking, so each refit starts from the
             ' configured size rather than the last shrunken one. Auto zoom wins when both flags
             ' are set.
+            Dim _oldFont As Font = Me.lblHideShow.Font
             Me.lblHideShow.Font = WordFont
+            If _autoFont IsNot Nothing AndAlso _oldFont Is _autoFont Then _autoFont.Dispose() : _autoFont = Nothing
 
             If IsFontAutoZoom = True Then
                 '字体缩放
@@ -495,14 +505,19 @@ Public Class myDropDown
             Return
         End If
     End Sub
+    Private _isLeaving As Boolean = False
     '值改变的时候以及离开的时候发生
     Private Sub txtContext_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtContext.Leave
+        If _isLeaving Then Return
+        _isLeaving = True
         Try
             sLeave()
             RaiseEvent ValueChanged(sender, e)
         Catch ex As Exception
             WriteErrorLogs(ex.ToString())
 
+        Finally
+            _isLeaving = False
         End Try
     End Sub
 
@@ -548,6 +563,7 @@ Public Class myDropDown
     ''' Scratch font size shared by both shrink routines.
     ''' </summary>
     Dim _i As Single = 0
+    Private _autoFont As Font
     Private Sub lblHideShow_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblHideShow.TextChanged
         ' Every label text change refits the font, starting from WordFont.
         setFontZoom()
@@ -575,6 +591,7 @@ Public Class myDropDown
         If txtContext.SelectionLength > 0 Then
             If MessageBox.Show("是否覆盖选中的文本?", "覆盖", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then
                 txtContext.SelectionStart = txtContext.SelectionStart + txtContext.SelectionLength
+                txtContext.SelectionLength = 0
             End If
         End If
         txtContext.Paste()
