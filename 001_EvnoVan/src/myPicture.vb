@@ -98,8 +98,10 @@ Public Class myPicture
             nimgPath = Value
             If nimgPath = "" Then Exit Property
             If IO.File.Exists(nimgPath) Then
+                Dim oldImage As Image = _Image
                 _Image = Image.FromFile(nimgPath)
                 Me.pbMypictureBox.BackgroundImage = _Image
+                If oldImage IsNot Nothing Then oldImage.Dispose()
                 ' Loading an image always resets the layout to Stretch, so set ImgLoc after
                 ' ImgPath.
                 pbMypictureBox.BackgroundImageLayout = ImageLayout.Stretch
