@@ -61,7 +61,12 @@ Public Class NoteTypes
             End If
 
             ' Drops the previous tree's controls and levels, so a reload starts again at level 1.
+            Dim oldControls(Me.Controls.Count - 1) As Control
+            Me.Controls.CopyTo(oldControls, 0)
             Me.Controls.Clear()
+            For Each oldControl As Control In oldControls
+                oldControl.Dispose()
+            Next
 
             NoteTypeLevel = New Collection
 
@@ -292,7 +297,7 @@ Public Class NoteTypes
     Public ReadOnly Property ItemHeight() As Integer
         Get
             ' 0 until a level has been loaded.
-            If NoteTypeLevel.Count <> 0 Then
+            If NoteTypeLevel IsNot Nothing AndAlso NoteTypeLevel.Count <> 0 Then
                 Dim tmpTypes As TypeCollection
                 tmpTypes = CType(NoteTypeLevel.Item(1), TypeCollection)
                 Return tmpTypes.ItemHeight
@@ -431,6 +436,9 @@ Friend Class TypeCollection
     End Function
 
     Public Sub Clear()
+        For Each itmType As NoteType In mCollection
+            itmType.Dispose()
+        Next
         Finalize()
     End Sub
 
