@@ -333,6 +333,9 @@ Partial Public Class sEditOld
                 .SuspendLayout()
                 ' Clearing and re-adding in order keeps control indexes equal to the column order
                 ' that J and O depend on.
+                Do While .Controls.Count > 0
+                    .Controls(0).Dispose()
+                Loop
                 .Controls.Clear()
                 .ColumnStyles.Clear()
                 .RowStyles.Clear()
@@ -633,7 +636,7 @@ Partial Public Class sEditOld
                 Exit Sub
             End If
             ' Prefix run plus capital digits, kept for comparison with the initial value.
-            _CuyValue = StrText.Trim & StrNum
+            _CuyValue = Trim(StrText) & StrNum
             ' Sc is the 1-based position of the decimal point; every digit below is read relative
             ' to it.
             Sc = InStr(Value, ".")
