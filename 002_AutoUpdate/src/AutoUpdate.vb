@@ -45,6 +45,8 @@ Public Class AutoUpdate
             If myWebclient.IsBusy Then
                 If MessageBox.Show("正在下载更新文件中，确定要退出？", msgTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                     myWebclient.CancelAsync()
+                Else
+                    Exit Sub
                 End If
             End If
         End If
@@ -373,12 +375,13 @@ Public Class AutoUpdate
                             Exit Sub
                         End If
                         If OpenConnections(MainPath + "ini\DATA.db") Then
-                            Dim splitStr() As String = _sql.Split(";"c)
+                            Dim splitStr() As String = If(_sql, "").Split(";"c)
                             For j As Integer = 0 To splitStr.Length - 1
                                 ExecuteQuerys(splitStr(j), False)
                             Next
                             If Not ExecuteVersionUpdate(_Version) Then
                                 MessageBox.Show("更新失败！", msgTitle, MessageBoxButtons.OK, MessageBoxIcon.Hand)
+                                CloseDataConnections()
                                 Exit Sub
                             End If
                             CloseDataConnections()
@@ -414,6 +417,7 @@ Public Class AutoUpdate
                 IO.File.Move(_s, _d)
             End If
         Catch ex As Exception
+            Throw
         End Try
     End Sub
     Private Function OpenConnections(ByVal mFileName As String) As Boolean
