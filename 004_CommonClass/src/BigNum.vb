@@ -77,7 +77,7 @@ Public Module BigNum
             ' For example, 5 with iLen 2 gives "05".
             If iLen > 0 Then
                 Sl = New String("0", iLen)
-                Lsl = Format(num, Sl)
+                Lsl = Format(Int(num), Sl)
             Else
                 Lsl = Int(num)
             End If
@@ -252,6 +252,7 @@ Public Module BigNum
                 ElseIf iLength >= 11 Then
                     '是处理亿和万的转换问题，只有连续是零超过3个时才会进行单
                     LastLen = ""
+                    Cifs = BasicWord.Substring(ii, 1)
                     ' 加上以连续是零的次数
                     i += 1
                 Else
@@ -544,13 +545,13 @@ Public Module BigNum
             str = LTrim(Replace(n2l(5) + n2l(4) + n2l(3) + n2l(2) + n2l(1) + n2l(0) + Cents, "  ", " "))
 
             If InStr(str, " the number is too large!!!") > 0 Then str = ""
-            If BigText Then str = UCase(str)
             ' Zero with no cents leaves only "Only", which is replaced by "Zero Only".
             If str.Trim = "Only" And Val(n) = 0 Then str = "Zero Only"
 
             If Microsoft.VisualBasic.Left(str, 3).Trim = "And" Then
                 str = Microsoft.VisualBasic.Right(str, Len(str) - 3)
             End If
+            If BigText Then str = UCase(str)
             EngishNumber = str
             Exit Function
         Catch ex As Exception
