@@ -19,14 +19,6 @@ Public Class Encrypto
             If Not System.IO.File.Exists(_sFile) Then
                 Return False
             End If
-            'Create an IO file stream for reading the file being encrypted'
-            Dim fsInFile As New System.IO.FileStream _
-                (_sFile, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-
-            ' Create an IO file stream for writing the encrypted data to file'
-            Dim fsOutFile As New System.IO.FileStream _
-                ("temp.dat", System.IO.FileMode.Create, System.IO.FileAccess.Write)
-
             ' Create an instance of the DES Crypto Service Provider'
             Dim d As New System.Security.Cryptography.DESCryptoServiceProvider
 
@@ -35,6 +27,14 @@ Public Class Encrypto
 
             'Set the initialization vector'
             d.IV = System.Text.Encoding.ASCII.GetBytes(_mKeys)
+
+            'Create an IO file stream for reading the file being encrypted'
+            Dim fsInFile As New System.IO.FileStream _
+                (_sFile, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+
+            ' Create an IO file stream for writing the encrypted data to file'
+            Dim fsOutFile As New System.IO.FileStream _
+                (TempName(_sFile), System.IO.FileMode.Create, System.IO.FileAccess.Write)
 
             'Create a DES encryptor based on the key and IV'
             Dim desencrypt As System.Security.Cryptography.ICryptoTransform = d.CreateEncryptor
@@ -89,14 +89,15 @@ Public Class Encrypto
             (fsInFile, desdencrypt, System.Security.Cryptography.CryptoStreamMode.Read)
 
             'Create an IO file stream for writing the file being decrypted'
-            Dim fsOutFile As New System.IO.StreamWriter("temp.dat")
+            Dim fsOutFile As New System.IO.FileStream _
+                (TempName(_sFile), System.IO.FileMode.Create, System.IO.FileAccess.Write)
             Try
-                'Copy the characters from the input file to the output file.  This '
+                'Copy the bytes from the input file to the output file.  This '
                 '  uses the Cryptostream handler to decrypt the data as it is read. '
-                fsOutFile.Write(New System.IO.StreamReader(csDecrypted).ReadToEnd)
+                csDecrypted.CopyTo(fsOutFile)
                 fsOutFile.Flush()
             Catch exCrypt As System.Security.Cryptography.CryptographicException
-                Throw New System.Security.Cryptography.CryptographicException
+                Throw
                 ' Handle bad password exception...'
             Finally
                 'Close the streams whether there is an error or not'
@@ -149,14 +150,19 @@ Public Class Encrypto
                 ' The file access must not be 'write only'...'
                 WaitForExclusiveAccess(_sFile) ' Do this before we try to copy a file...'
             End If
-            System.IO.File.Copy("temp.dat", _sFile, True)
+            System.IO.File.Copy(TempName(_sFile), _sFile, True)
 
-            System.IO.File.Delete("temp.dat")
+            System.IO.File.Delete(TempName(_sFile))
         Catch ex As Exception
             '将错误信息写入到文件中
             WriteErrorLogs(ex.ToString)
+            Throw
         End Try
     End Sub
+
+    Private Function TempName(ByVal _sFile As String) As String
+        Return _sFile & ".tmp"
+    End Function
 
     Private Sub WaitForExclusiveAccess(ByVal fullPath As String)
     End Sub
