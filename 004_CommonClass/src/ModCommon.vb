@@ -472,6 +472,7 @@ Public Module ModCommon
         Catch ex As Exception
             WriteErrorLogs(ex.ToString())
             MsgShow(ex, "43002")
+            Return -1
         End Try
     End Function
 
@@ -706,7 +707,7 @@ Public Module ModCommon
                 Return False
             End If
 
-            Dim oproUnzip As New System.Diagnostics.Process
+            Using oproUnzip As New System.Diagnostics.Process
             oproUnzip.StartInfo.FileName = _winrarStr
             oproUnzip.StartInfo.CreateNoWindow = True
             ' Both paths are wrapped in quotes so that paths with spaces stay single arguments; a
@@ -717,12 +718,11 @@ Public Module ModCommon
             oproUnzip.Start()
             Dim IsS As Boolean = False
             If Not oproUnzip Is Nothing Then
-                ' Blocks until the extractor exits. If it has already exited at the first check,
-                ' IsS stays False and the exit code is not examined.
+                ' Blocks until the extractor exits, then the exit code is examined.
                 While Not oproUnzip.HasExited
                     IsS = True
                 End While
-                If IsS Then
+                If oproUnzip.HasExited Then
                     Dim _a As Integer = oproUnzip.ExitCode
                     ' Any nonzero exit code counts as failure.
                     If _a <> 0 Then
@@ -731,6 +731,7 @@ Public Module ModCommon
                 End If
             End If
             Return True
+            End Using
         Catch ex As Exception
             WriteErrorLogs(ex.ToString())
         End Try
