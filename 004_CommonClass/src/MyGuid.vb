@@ -3,7 +3,7 @@ Public Class MyGuid
     Private Shared ID As Integer
 
     Public Sub New()
-        ID = (New Random()).Next(1, 700)
+        If ID = 0 Then ID = (New Random()).Next(1, 700)
     End Sub
 
     Public ReadOnly Property NewGuid As String
