@@ -21,7 +21,7 @@ Public Class SetControlFocus
         Select Case e.KeyCode
             Case Windows.Forms.Keys.Return, Windows.Forms.Keys.Right
                 thisIndex = Array.IndexOf(Fctrl, se)
-                thisIndex = (thisIndex + 1) Mod Fctrl.Length
+                thisIndex = (thisIndex + 1) Mod index
                 Fctrl(thisIndex).Focus()
             Case Windows.Forms.Keys.Left
                 thisIndex = Array.IndexOf(Fctrl, se)
