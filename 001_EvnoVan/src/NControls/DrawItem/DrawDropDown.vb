@@ -32,6 +32,7 @@ Public Class DrawDropDown
                 ' size "9". A value with no comma, or fewer than two characters after it, throws
                 ' here. The catch logs it and resets _Fonts to the default.
                 fo = New System.Drawing.Font(myts(0), Mid(myts(1), 1, Len(myts(1)) - 2))
+                fo.Dispose()
             Catch ex As Exception
                 Call CommonClass.ModCommon.WriteErrorLogs(ex.ToString)
                 _Fonts = "宋体,9pt"
@@ -110,7 +111,8 @@ Public Class DrawDropDown
                             Else
                                 tpCurrentpoint = New Point(Rectangle.X + 2, Rectangle.Y - tpintFontSize - 5)
                             End If
-                            g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", Fun.Pixel_CM(Rectangle.X, 96), Fun.Pixel_CM(Rectangle.Y, 96), Fun.Pixel_CM(Rectangle.Width, 96), Fun.Pixel_CM(Rectangle.Height, 96)), New Font("Verdana", 7), Brushes.Blue, tpCurrentpoint)
+                            g.DrawString(String.Format("[X:{0} Y:{1}][W:{2} H:{3}]", Fun.Pixel_CM(Rectangle.X, 96), Fun.Pixel_CM(Rectangle.Y, 96), Fun.Pixel_CM(Rectangle.Width, 96), Fun.Pixel_CM(Rectangle.Height, 96)), tplabFont, Brushes.Blue, tpCurrentpoint)
+                            tplabFont.Dispose()
 
 
                             ' The property grid values are refreshed from the dragged rectangle
@@ -143,8 +145,10 @@ Public Class DrawDropDown
                     Dim fmt As New StringFormat
                     fmt.LineAlignment = StringAlignment.Center
                     fmt.Alignment = StringAlignment.Center
-                    g.FillRectangle(New SolidBrush(Color.Silver), rect)
-                    g.DrawString("▼", New Font("宋体", 9), Brushes.Black, rect, fmt)
+                    Using silverBrush As New SolidBrush(Color.Silver), arrowFont As New Font("宋体", 9)
+                        g.FillRectangle(silverBrush, rect)
+                        g.DrawString("▼", arrowFont, Brushes.Black, rect, fmt)
+                    End Using
                     ' The border is drawn last so it stays on top of the button fill.
                     g.DrawRectangle(pen, GetNormalizedRectangle(m_rectangle))
                 End Using
@@ -957,7 +961,7 @@ Public Class DrawDropDown
 
     ' Normalize the rectangle.
     Public Overrides Sub Normalize()
-        GetNormalizedRectangle(m_rectangle)
+        m_rectangle = GetNormalizedRectangle(m_rectangle)
     End Sub
 
 
