@@ -616,6 +616,7 @@ Namespace NControls
             End If
             Dim frm As New frmEditImage(designer1.BackgroundImage, Me)
             frm.ShowDialog()
+            frm.Dispose()
             _ImgChanged = True
             designer1.ChangeFlage = True
             designer1.Refresh()
