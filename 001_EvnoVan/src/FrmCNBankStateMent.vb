@@ -416,6 +416,7 @@ Public Class FrmCNBankStateMent
                     If TypeOf Me.PrintPreviewDialog1.Controls.Item(i) Is ToolStrip Then
                         tStrip = Me.PrintPreviewDialog1.Controls.Item(i)
                         tStrip.Items.Item(0).ToolTipText = "打印"
+                        tStrip.Items.Item(0).Visible = Fun.Managers OrElse Fun.cCanPrint
                         tStrip.Items.Item(1).ToolTipText = "缩放"
                         Dim tssb As ToolStripSplitButton = tStrip.Items.Item(1)
                         tssb.DropDown.Items.Item(0).Text = "自动"
@@ -512,6 +513,7 @@ Public Class FrmCNBankStateMent
     ''' this, Load and the PrintPage handler hookup run only once.
     ''' </summary>
     Private Sub FrmCNJournal_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         e.Cancel = True
         Me.Hide()
     End Sub
@@ -546,19 +548,22 @@ Public Class FrmCNBankStateMent
     End Sub
 
     Private Sub tsPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsPrint.Click
-        On Error Resume Next
-        ' Managers can always print. Other users need the print permission.
-        If (Fun.Managers = False) Then
-            If (Fun.cCanPrint = False) Then
-                CommonClass.ModCommon.MsgInfo()
-                Exit Sub
+        Try
+            ' Managers can always print. Other users need the print permission.
+            If (Fun.Managers = False) Then
+                If (Fun.cCanPrint = False) Then
+                    CommonClass.ModCommon.MsgInfo()
+                    Exit Sub
+                End If
             End If
-        End If
-        If Not Fun.CheckPrinter Then Exit Sub
-        If SetupThePrinting(False) Then
-            MyPrintDocument.Print()
-        End If
-
+            If Not Fun.CheckPrinter Then Exit Sub
+            If SetupThePrinting(False) Then
+                MyPrintDocument.Print()
+            End If
+        Catch ex As Exception
+            CommonClass.ModCommon.WriteErrorLogs(ex.ToString)
+            CommonClass.ModCommon.MsgShow(ex, "CN00120", "", "")
+        End Try
     End Sub
 
     Private Sub tsExeclOut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsExeclOut.Click
