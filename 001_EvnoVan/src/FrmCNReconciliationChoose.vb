@@ -43,6 +43,8 @@ Public Class FrmCNReconciliationChoose
             If IsNothing(dtResult) = True Then Exit Sub
             If dtResult.Tables(0).Rows.Count > 0 Then
                 txtCuy.Text = Fun.Nes(dtResult.Tables(0).Rows(0).Item("FCurrency"))
+            Else
+                txtCuy.Text = ""
             End If
 
         Catch ex As Exception
