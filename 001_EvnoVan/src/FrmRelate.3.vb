@@ -450,6 +450,7 @@ Partial Public Class FrmRelate
             frmView.PrintDoc = mPrintDoc
             frmView.PreViewDoc = mPreViewDoc
             frmView.ShowDialog(Me)
+            frmView.Dispose()
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "45003", "打印预览出错。", "")
