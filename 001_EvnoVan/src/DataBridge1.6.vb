@@ -409,6 +409,7 @@ Partial Public Class DataBridge1
             frmView.PreViewDoc = mPreViewDoc
             frmView.sDataBridge = Me
             frmView.ShowDialog(Me)
+            frmView.Dispose()
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "89007", "打印预览出错。", "")
