@@ -187,10 +187,14 @@ Partial Public Class frmDemand
                         If text.Trim = "" Then Continue For
                         Dim qr As New MultiFormatWriter()
                         Dim bmp As Bitmap = qr.toBitmap(qr.encode(text, BarcodeFormat.QR_CODE, w + text.Length, h + text.Length))
-                        If bmp IsNot Nothing Then g.DrawImage(bmp, x, y, w, h)
+                        If bmp IsNot Nothing Then g.DrawImage(bmp, x, y, w, h) : bmp.Dispose()
                     Case "Image"
                         Dim img As Image = getBackImage(vNes(dr("FImg")))
-                        If img IsNot Nothing Then g.DrawImage(New Bitmap(img), x, y, w, h)
+                        If img IsNot Nothing Then
+                            Using copy As New Bitmap(img)
+                                g.DrawImage(copy, x, y, w, h)
+                            End Using
+                        End If
                     Case "Line"
                         ' For lines, FWidth and FHeight are the end point, not a size.
                         g.DrawLine(PartPen(vNes(dr("FLineColor")), vNes(dr("FLineWidth")), vNes(dr("FLineType"))), x, y, w - mx, h - my)
