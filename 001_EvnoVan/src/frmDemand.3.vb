@@ -430,7 +430,14 @@ Partial Public Class frmDemand
     End Sub
 
     Private Sub tsInverse_Click(sender As Object, e As EventArgs) Handles tsInverse.Click '反选
-        dgHeadSelectAll(False)
+        Try
+            dgHead.EndEdit()
+            For i As Integer = 0 To Me.dgHead.Rows.Count - 1
+                Me.dgHead.Rows(i).Cells(0).Value = Not (Me.dgHead.Rows(i).Cells(0).EditedFormattedValue.ToString.Trim = "True")
+            Next
+        Catch ex As Exception
+            WriteErrorLogs(ex.ToString)
+        End Try
     End Sub
 
     Private Sub dgHeadSelectAll(ByVal bool As Boolean)
@@ -440,7 +447,6 @@ Partial Public Class frmDemand
             dgHead.EndEdit()
             If Me.dgHead.Rows.Count <= 0 Then Exit Sub
             Dim i As Integer
-            ' False clears every checkbox rather than inverting each one.
             Dim b As Boolean = bool
             For i = 0 To Me.dgHead.Rows.Count - 1
                 Me.dgHead.Rows(i).Cells(0).Value = b
