@@ -82,7 +82,7 @@ Public Class FrmNewBillRule
 
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
         Dim _dt As DataTable
-        Dim _num As Integer = 0, _Type As Integer
+        Dim _num As Double = 0, _Type As Integer
         Dim _FilePath As String
         Dim _nguid As String, _fguid As String, _nname As String, _FieldName As String
         Dim _BillName As String
@@ -113,8 +113,8 @@ Public Class FrmNewBillRule
 
 
             If txtNum.Text.Trim <> "" Then
-                ' Val reads only the leading numeric part of the text, and the result is rounded
-                ' when stored in the Integer. An empty box keeps the limit at 0.
+                ' Val reads only the leading numeric part of the text, and the Double keeps its
+                ' decimal digits. An empty box keeps the limit at 0.
                 _num = Val(txtNum.Text.Trim)
             End If
 
