@@ -54,7 +54,7 @@ Public Class FrmNewConsignee
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "76004", "", "")
-            Fun.Save_Logs(Fun.LogMsgType.BaseAddConsignee, Fun.eStatusType.Failure)
+            Fun.Save_Logs(If(ptype = "update", Fun.LogMsgType.BaseModConsignee, Fun.LogMsgType.BaseAddConsignee), Fun.eStatusType.Failure)
         End Try
     End Sub
 
