@@ -609,6 +609,7 @@ Partial Public Class FrmEdit
                 _frmSearch.ShowDialog()
                 _frmSearch.Dispose()
             End If
+            fltBill.Dispose()
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
         End Try
