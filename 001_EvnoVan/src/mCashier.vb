@@ -335,6 +335,7 @@ Public Class mCashier
             ' The call is modal and blocks until the form closes. Because each click makes a new
             ' instance, no state carries over between openings.
             _Frm.ShowDialog()
+            _Frm.Dispose()
             _Frm = Nothing
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
