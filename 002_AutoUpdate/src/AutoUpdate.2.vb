@@ -375,12 +375,13 @@ Public Class AutoUpdate
 
                         If OpenConnections(MainPath & "ini\DATA.db", ConnType.DATA) Then
 
-                            Dim fs() As String = _sql.Split(";"c)
+                            Dim fs() As String = If(_sql, "").Split(";"c)
                             For f As Integer = 0 To fs.Length - 1
                                 ExecuteQuerys(fs(f), ConnType.DATA, False)
                             Next
                             If Not ExecuteQuerys("update S_Version set Version='" & _Version.Replace("'", "''") & "'", ConnType.DATA, True) Then
                                 MessageBox.Show("更新失败！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                                CloseDataConnections()
                                 Exit Sub
                             End If
                             CloseDataConnections()
