@@ -6,7 +6,8 @@ Imports EvnoVan.Tests.CashierTests
 <Collection("DataSet")>
 Public Class CashierReportTests
 
-    ' Opening 1000; January debits 600, credits 200; closing 1400.
+    ' Opening 1000; January debits 600, credits 200; closing 1400 on the debit side. A further
+    ' credit of 1600 leaves 200 on the credit side.
     <Fact>
     Public Sub DailyReportEndsWithGrandTotal()
         Dim id As Integer = CashAcctWithEntries()
@@ -23,6 +24,13 @@ Public Class CashierReportTests
             Assert.Equal(600D, CDec(last("借方金额(原币)")))
             Assert.Equal(200D, CDec(last("贷方金额(原币)")))
             Assert.Equal(1400D, CDec(last("余额(原币)")))
+            Assert.Equal("借", last("方向"))
+            Entry(id, 0, "2026-01-20", 0, 1600)
+            f.loadInfo()
+            t = CType(C(f, "dgvInfo").DataSource, DataTable)
+            last = t.Rows(t.Rows.Count - 1)
+            Assert.Equal("贷", last("方向"))
+            Assert.Equal(200D, CDec(last("余额(原币)")))
         End Using
     End Sub
 
@@ -41,8 +49,28 @@ Public Class CashierReportTests
         End Using
     End Sub
 
+    ' February opening of 1000 at rate 1 and 100 at rate 6.5: the total opens at 1000 + 650.
+    <Fact>
+    Public Sub FundsReportTotalConvertsEachAccountAtItsRate()
+        OpenBlankDataSet()
+        Dim a As Integer = NewAcct(0, 1000)
+        Dim b As Integer = NewAcct(0, 100)
+        Sql("Insert into S_CNCurrency(FCurrency,FChSign,FEnSign,FExchange,FBaseCurrency) values ('美元','$','USD',6.5,0)")
+        Sql("Update S_CNAcct set FCurrencyID=" & Scalar("Select max(FID) from S_CNCurrency") & " where FID=" & b)
+        Using flt As New FrmCNAcctCashReportChoose, f As New FrmCNAcctCashReport(flt)
+            flt.mAllFilter = "Define;2026-02-01;2026-02-28"
+            flt.mCollect.Add(a)
+            flt.mCollect.Add(b)
+            f.loadInfo()
+            Dim t As DataTable = CType(C(f, "dgvInfo").DataSource, DataTable)
+            Assert.Equal("总计", t.Rows(t.Rows.Count - 1)("账户"))
+            Assert.Equal(1650D, CDec(t.Rows(t.Rows.Count - 1)("上月余额(本币)")))
+        End Using
+    End Sub
+
     ' Journal balance 1000 with an unticked 300 receipt; the bank's unrecorded receipt of 200 on
-    ' the statement adjusts the journal side to 1000 + 300 + 200.
+    ' the statement adjusts the journal side to 1000 + 300 + 200. The statement side opens at
+    ' 1000 - 200 and adds the journal's 300.
     <Fact>
     Public Sub ReconciliationAdjustsTheJournalBalance()
         OpenBlankDataSet()
@@ -60,6 +88,9 @@ Public Class CashierReportTests
             Assert.Equal(200.0, CDbl(t.Rows(1)("BankMoney")))
             Assert.Equal("调整后（银行存款日记账）余额", t.Rows(t.Rows.Count - 1)("Bank"))
             Assert.Equal(1500.0, CDbl(t.Rows(t.Rows.Count - 1)("BankMoney")))
+            Assert.Equal(800.0, CDbl(t.Rows(0)("DayMoney")))
+            Assert.Equal("调整后（银行对账单）余额", t.Rows(t.Rows.Count - 1)("Day"))
+            Assert.Equal(1100.0, CDbl(t.Rows(t.Rows.Count - 1)("DayMoney")))
         End Using
     End Sub
 
