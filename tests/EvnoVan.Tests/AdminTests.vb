@@ -94,6 +94,25 @@ Public Class AdminTests
         Assert.False(EvnoVan.Fun.cNewBill())
     End Sub
 
+    ' The super administrator's row (Admin, IsManager -1) opened from the user manager and saved
+    ' with OK stays a super administrator (-1), not an ordinary administrator (1).
+    <Fact>
+    Public Sub SavingTheSuperAdministratorKeepsIsManagerMinusOne()
+        NewDataSet()
+        EvnoVan.Fun.mIsManager = -1
+        EvnoVan.Fun.mUserID = 0
+        Using m As New EvnoVan.FrmUserManager, f As New EvnoVan.FrmNewUser(m, "update")
+            m.Show()
+            m.loadInfo(0)
+            f.Show()
+            Assert.Equal("Admin", Ctl(Of TextBox)(f, "txtUserName").Text)
+            Ctl(Of TextBox)(f, "txtUserPwd").Text = "pw"
+            Ctl(Of TextBox)(f, "txtSencondPwd").Text = "pw"
+            Click(f, "btnOK_Click")
+        End Using
+        Assert.Equal(-1, CInt(Scalar("select IsManager from S_Users where UserName='Admin'")))
+    End Sub
+
     ' "Before this year": the clean-up first backs the data up, then removes last year's bill
     ' (from S_BillManager, S_Info and S_Data) and keeps this year's ones, also a bill of another
     ' template whose InfoID is the removed one's. The backup still holds the removed bill.

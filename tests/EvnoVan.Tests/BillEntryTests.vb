@@ -218,6 +218,16 @@ Public Class BillEntryTests
         End Using
     End Sub
 
+    ' Rounding r4 (FRounds 4) with no decimals (FFormats 0) commits -2.6 as -3, as 2.6 gives 3.
+    <Fact>
+    Public Sub NegativeValueRoundsAwayFromZero()
+        Using m As New mEdits With {.FRounds = 4, .FFormats = 0}
+            C(m, "rbMyTextBox").Text = "-2.6"
+            m.ReturnRoundValue()
+            Assert.Equal("-3", C(m, "rbMyTextBox").Text)
+        End Using
+    End Sub
+
     Private Shared Function Ink(ByVal b As Bitmap, ByVal x As Integer, ByVal y As Integer, ByVal w As Integer, ByVal h As Integer) As Boolean
         For i As Integer = x To x + w - 1
             For j As Integer = y To y + h - 1
