@@ -70,7 +70,7 @@ Public Class CashierReportTests
 
     ' Journal balance 1000 with an unticked 300 receipt; the bank's unrecorded receipt of 200 on
     ' the statement adjusts the journal side to 1000 + 300 + 200. The statement side opens at
-    ' 1000 - 200 and adds the journal's 300.
+    ' 1000 + 200 and adds the journal's 300, so both sides agree.
     <Fact>
     Public Sub ReconciliationAdjustsTheJournalBalance()
         OpenBlankDataSet()
@@ -88,9 +88,9 @@ Public Class CashierReportTests
             Assert.Equal(200.0, CDbl(t.Rows(1)("BankMoney")))
             Assert.Equal("调整后（银行存款日记账）余额", t.Rows(t.Rows.Count - 1)("Bank"))
             Assert.Equal(1500.0, CDbl(t.Rows(t.Rows.Count - 1)("BankMoney")))
-            Assert.Equal(800.0, CDbl(t.Rows(0)("DayMoney")))
+            Assert.Equal(1200.0, CDbl(t.Rows(0)("DayMoney")))
             Assert.Equal("调整后（银行对账单）余额", t.Rows(t.Rows.Count - 1)("Day"))
-            Assert.Equal(1100.0, CDbl(t.Rows(t.Rows.Count - 1)("DayMoney")))
+            Assert.Equal(1500.0, CDbl(t.Rows(t.Rows.Count - 1)("DayMoney")))
         End Using
     End Sub
 
