@@ -716,18 +716,13 @@ Public Module ModCommon
             oproUnzip.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
 
             oproUnzip.Start()
-            Dim IsS As Boolean = False
             If Not oproUnzip Is Nothing Then
                 ' Blocks until the extractor exits, then the exit code is examined.
-                While Not oproUnzip.HasExited
-                    IsS = True
-                End While
-                If oproUnzip.HasExited Then
-                    Dim _a As Integer = oproUnzip.ExitCode
-                    ' Any nonzero exit code counts as failure.
-                    If _a <> 0 Then
-                        Return False
-                    End If
+                oproUnzip.WaitForExit()
+                Dim _a As Integer = oproUnzip.ExitCode
+                ' Any nonzero exit code counts as failure.
+                If _a <> 0 Then
+                    Return False
                 End If
             End If
             Return True
