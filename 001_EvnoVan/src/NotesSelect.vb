@@ -134,11 +134,6 @@ Public Class NotesSelect : Inherits UserControl
     End Sub
 
     Sub Clear()
-        If mNotes IsNot Nothing Then
-            For Each n As aNote In mNotes
-                RemoveHandler n.SelectNote, AddressOf Note_Select
-            Next
-        End If
         Dim oldControls(Me.Controls.Count - 1) As Control
         Me.Controls.CopyTo(oldControls, 0)
         mNotes = New Collection
