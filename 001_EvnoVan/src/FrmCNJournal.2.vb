@@ -367,7 +367,6 @@ _End:
             SaveColumLoc()
         Catch ex As Exception
             Call WriteErrorLogs(ex.ToString)
-            Cursor = Cursors.Default
         Finally
             Cursor = Cursors.Default
         End Try

@@ -402,7 +402,6 @@ Partial Public Class FrmCNJournal
         Catch ex As Exception
             ' On failure the error is logged and the grid keeps whatever it showed before.
             WriteErrorLogs(ex.ToString)
-            Me.Cursor = Cursors.Default
         Finally
             Me.Cursor = Cursors.Default
         End Try
