@@ -32,7 +32,7 @@ Public Module BaseClassFun
     ''' <summary>自定义资料类 _Type 的字段：键 FieldID，值 FieldShowName(数据库 S_BaseFiled)。</summary>
     Public Sub getDtBaseField(ByVal _Type As BaseClassType, ByVal _hash As Hashtable)
         Try
-            Dim ds As DataSet = ModCommon.SelectRecord("Select FieldID,FieldShowName From S_BaseFiled Where ClassID=" & CInt(_Type) & " And iif(FieldShowName, FieldShowName,'')<>'' Order By FieldID", ModCommon.ConnType.DATA, False)
+            Dim ds As DataSet = ModCommon.SelectRecord("Select FieldID,FieldShowName From S_BaseFiled Where ClassID=" & CInt(_Type) & " And iif(isnull(FieldShowName),'',FieldShowName)<>'' Order By FieldID", ModCommon.ConnType.DATA, False)
             If ds Is Nothing Then Exit Sub
             For Each dr As DataRow In ds.Tables(0).Rows
                 If Not _hash.ContainsKey(CInt(dr("FieldID"))) Then _hash.Add(CInt(dr("FieldID")), Nes(dr("FieldShowName")))

@@ -26,7 +26,7 @@ Public Class FrmBaseFilter
             Dim _st As DataTable
             ' Only fields with a non-empty display name for this ClassID are listed; if there are
             ' none, the built-in F1 to F11 defaults below are used instead.
-            _st = SelectRecord("Select FieldName as 简称, FieldShowName as 名称 from S_BaseFiled where iif(FieldShowName, FieldShowName,'')<>'' And ClassID=" & ClassID, ConnType.DATA, True).Tables(0)
+            _st = SelectRecord("Select FieldName as 简称, FieldShowName as 名称 from S_BaseFiled where iif(isnull(FieldShowName),'',FieldShowName)<>'' And ClassID=" & ClassID, ConnType.DATA, True).Tables(0)
             If _st.Rows.Count = 0 Then
                 Dim st As New DataTable
                 st.Columns.Add("简称")

@@ -35,7 +35,7 @@ Public Class FrmBasicDef
             tvType.Nodes.Add(root)
             root.Nodes.Add(New TreeNode("客户") With {.Tag = "S_Payee"})
             root.Nodes.Add(New TreeNode("供应商") With {.Tag = "S_BillDrawer"})
-            Dim ds As DataSet = SelectRecord("select ClassName,TableName from S_LevelClass Where iif(ClassName, ClassName,'')<>'' And IsDef=1 Order By ClassID")
+            Dim ds As DataSet = SelectRecord("select ClassName,TableName from S_LevelClass Where iif(isnull(ClassName),'',ClassName)<>'' And IsDef=1 Order By ClassID")
             If ds IsNot Nothing Then
                 For Each r As DataRow In ds.Tables(0).Rows
                     root.Nodes.Add(New TreeNode(Fun.Nes(r("ClassName"))) With {.Tag = Fun.Nes(r("TableName"))})
@@ -77,7 +77,7 @@ Public Class FrmBasicDef
             If IsFixed Then
                 sSql = "Select ID,FNumber as 代码,UserName as 名称,UserAccount as 账号,UserBank as 开户银行,LinkMan as 联系人,FTel as 电话,Province as 省,City as 市,District as 区,UserAddress as 地址,FDec as 备注 From " & _table
             Else
-                Dim fds As DataSet = SelectRecord("Select FieldName,FieldShowName from S_BaseFiled where ClassID=" & Fun.getLevelClassID(_table) & " And iif(FieldShowName, FieldShowName,'')<>'' Order By FieldID")
+                Dim fds As DataSet = SelectRecord("Select FieldName,FieldShowName from S_BaseFiled where ClassID=" & Fun.getLevelClassID(_table) & " And iif(isnull(FieldShowName),'',FieldShowName)<>'' Order By FieldID")
                 If fds Is Nothing Then Exit Sub
                 sSql = "Select ID"
                 For Each r As DataRow In fds.Tables(0).Rows

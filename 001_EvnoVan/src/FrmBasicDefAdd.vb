@@ -81,7 +81,7 @@ Public Class FrmBasicDefAdd
                 Dim rs As DataSet
                 ' A field counts as free when its show name is empty; the first free field of this
                 ' class receives the new name.
-                rs = SelectRecord("Select top 1 FieldName from S_BaseFiled where iif(FieldShowName, FieldShowName,'')='' And ClassID=" & lclassid, ConnType.DATA, True)
+                rs = SelectRecord("Select top 1 FieldName from S_BaseFiled where iif(isnull(FieldShowName),'',FieldShowName)='' And ClassID=" & lclassid, ConnType.DATA, True)
                 If rs Is Nothing Then Exit Sub
                 ' With no free field left, the add stops silently and the dialog stays open.
                 If rs.Tables(0).Rows.Count <= 0 Then Exit Sub

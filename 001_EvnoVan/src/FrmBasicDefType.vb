@@ -35,7 +35,7 @@ Public Class FrmBasicDefType
             tvType.Nodes.Add(tvNote)
             ' Only named slots with IsDef=1 are listed; a row whose ClassName is empty is a free
             ' slot the add step can claim.
-            Dim SQLDatable As DataTable = CommonClass.ModCommon.SelectRecord("select ClassID,ClassName,TableName from S_LevelClass Where iif(ClassName, ClassName,'')<>'' And IsDef=1 Order By ClassID DESC").Tables(0)
+            Dim SQLDatable As DataTable = CommonClass.ModCommon.SelectRecord("select ClassID,ClassName,TableName from S_LevelClass Where iif(isnull(ClassName),'',ClassName)<>'' And IsDef=1 Order By ClassID DESC").Tables(0)
             If SQLDatable Is Nothing = True Then Exit Sub
             For j As Integer = 0 To SQLDatable.Rows.Count - 1
                 Dim FrmNode As New TreeNode
@@ -71,7 +71,7 @@ Public Class FrmBasicDefType
             ' Zero means no class ID was found for the table; the grid stays empty and the title
             ' is left unchanged.
             If _mClsID = 0 Then Exit Sub
-            SQLDatable = CommonClass.ModCommon.SelectRecord("Select * from S_BaseFiled where ClassID=" & _mClsID & " And iif(FieldShowName, FieldShowName,'')<>'' Order By FieldID").Tables(0)
+            SQLDatable = CommonClass.ModCommon.SelectRecord("Select * from S_BaseFiled where ClassID=" & _mClsID & " And iif(isnull(FieldShowName),'',FieldShowName)<>'' Order By FieldID").Tables(0)
             If SQLDatable Is Nothing Then Exit Sub
             If SQLDatable.Rows.Count = 0 Then Exit Sub
             For j As Integer = 0 To SQLDatable.Rows.Count - 1
@@ -154,7 +154,7 @@ Public Class FrmBasicDefType
     End Sub
     Private Function getMaxClassID() As Integer
         Try
-            Dim SQLDatable As DataTable = CommonClass.ModCommon.SelectRecord("select top 1 ClassID from S_LevelClass Where iif(ClassName, ClassName,'')='' Order By ClassID").Tables(0)
+            Dim SQLDatable As DataTable = CommonClass.ModCommon.SelectRecord("select top 1 ClassID from S_LevelClass Where iif(isnull(ClassName),'',ClassName)='' Order By ClassID").Tables(0)
             If SQLDatable Is Nothing = True Then Return 0
             If SQLDatable.Rows.Count > 0 Then
                 Return Fun.vNes(SQLDatable.Rows(0).Item("ClassID"))

@@ -56,7 +56,7 @@ Public Class FrmNewData
     Private Sub LoadInfo()
 
         Try
-            _nddt = CommonClass.ModCommon.SelectRecord("Select * from S_BaseFiled where ClassID=" & mClsID & " And iif(FieldShowName, FieldShowName,'')<>'' Order By FieldID", CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
+            _nddt = CommonClass.ModCommon.SelectRecord("Select * from S_BaseFiled where ClassID=" & mClsID & " And iif(isnull(FieldShowName),'',FieldShowName)<>'' Order By FieldID", CommonClass.ModCommon.ConnType.DATA, True).Tables(0)
             If _nddt Is Nothing Then Exit Sub
             _Count = _nddt.Rows.Count
 

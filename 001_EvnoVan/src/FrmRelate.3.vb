@@ -29,11 +29,11 @@ Partial Public Class FrmRelate
 
 #Region "载入"
     Private Sub LoadmfileDt()
-        _mdr = SelectRecord("Select Fieldname,TableName from S_LevelClass l left join S_BaseFiled b on l.ClassID=b.ClassID where iif(FieldShowName, FieldShowName,'')<>''").Tables(0)
+        _mdr = SelectRecord("Select Fieldname,TableName from S_LevelClass l left join S_BaseFiled b on l.ClassID=b.ClassID where iif(isnull(FieldShowName),'',FieldShowName)<>''").Tables(0)
     End Sub
 
     Private Sub getMainKeyDt()
-        _MainKeyDt = SelectRecord("Select b.ClassID,FieldID,TableName,IsKey,FieldName from S_LevelClass l left join S_BaseFiled b on l.ClassID=b.ClassID Where iif(FieldShowName, FieldShowName,'')<>''").Tables(0)
+        _MainKeyDt = SelectRecord("Select b.ClassID,FieldID,TableName,IsKey,FieldName from S_LevelClass l left join S_BaseFiled b on l.ClassID=b.ClassID Where iif(isnull(FieldShowName),'',FieldShowName)<>''").Tables(0)
     End Sub
 
     Private Function getTables(ByVal _BaseClass As String) As String
@@ -65,7 +65,7 @@ Partial Public Class FrmRelate
             drawDesigner.InEdit = True
             _drawDt = SelectParams("Select * From S_PartProperty Where FIsDel=0 And FNoteID=?", ConnType.Template, False, RelateNoteID)
             List_ds = New DataSet
-            List_ds.Tables.Add(SelectParams("Select Distinct FName,FContext From S_Data Where TypeName='DropDown' And iif(FContext, FContext,'')<>'' And FNoteID=?", ConnType.DATA, False, RelateNoteID))
+            List_ds.Tables.Add(SelectParams("Select Distinct FName,FContext From S_Data Where TypeName='DropDown' And iif(isnull(FContext),'',FContext)<>'' And FNoteID=?", ConnType.DATA, False, RelateNoteID))
             If _drawDt Is Nothing Then Exit Sub
             For Each r As DataRow In _drawDt.Rows
                 AddField(r)

@@ -86,7 +86,7 @@ Partial Public Class FrmEdit
         End Select
     End Function
     Private Sub getMainKeyDt()
-        _MainKeyDt = SelectRecord("Select b.ClassID,FieldID,TableName,IsKey,FieldName from S_LevelClass l left join S_BaseFiled b on l.ClassID=b.ClassID Where iif(FieldShowName, FieldShowName,'')<>''").Tables(0)
+        _MainKeyDt = SelectRecord("Select b.ClassID,FieldID,TableName,IsKey,FieldName from S_LevelClass l left join S_BaseFiled b on l.ClassID=b.ClassID Where iif(isnull(FieldShowName),'',FieldShowName)<>''").Tables(0)
     End Sub
     Private Sub getMainKeyAndValue()
         Try
@@ -126,7 +126,7 @@ err:
         End Try
     End Sub
     Private Sub LoadmfileDt()
-        _mdr = SelectRecord("Select Fieldname,TableName from S_LevelClass l left join S_BaseFiled b on l.ClassID=b.ClassID where iif(FieldShowName, FieldShowName,'')<>''").Tables(0)
+        _mdr = SelectRecord("Select Fieldname,TableName from S_LevelClass l left join S_BaseFiled b on l.ClassID=b.ClassID where iif(isnull(FieldShowName),'',FieldShowName)<>''").Tables(0)
     End Sub
     Private Sub AddListBoxs(ByVal mListBox As UListBox, ByVal _BaseClass As Integer, ByVal _BaseItem As Integer, Optional ByVal V As String = "")
         Try
@@ -157,11 +157,11 @@ err:
             strSQL = ""
             If key = "" Then
                 ' For example, with _Fileds = Context, _Tables = S_BillUse and V = "ab", the query
-                ' is: Select Distinct Context as FFileds From S_BillUse Where iif(Context,
-                ' Context,'')<> '' And ( Context Like '%ab%').
-                strSQL = "Select Distinct " & _Fileds & " as FFileds From " & _Tables & " Where iif(" & _Fileds & ", " & _Fileds & ",'')<> '' And ( " & _Fileds & " Like '%" & EscapeLikeValue(V.Trim) & "%')"
+                ' is: Select Distinct Context as FFileds From S_BillUse Where
+                ' iif(isnull(Context),'',Context)<> '' And ( Context Like '%ab%').
+                strSQL = "Select Distinct " & _Fileds & " as FFileds From " & _Tables & " Where iif(isnull(" & _Fileds & "),''," & _Fileds & ")<> '' And ( " & _Fileds & " Like '%" & EscapeLikeValue(V.Trim) & "%')"
             Else
-                strSQL = "Select Distinct " & _Fileds & " as FFileds From " & _Tables & " Where iif(" & _Fileds & ", " & _Fileds & ",'')<> '' And (" & key & " Like '%" & EscapeLikeValue(V.Trim) & "%' Or " & _Fileds & " Like '%" & EscapeLikeValue(V.Trim) & "%')"
+                strSQL = "Select Distinct " & _Fileds & " as FFileds From " & _Tables & " Where iif(isnull(" & _Fileds & "),''," & _Fileds & ")<> '' And (" & key & " Like '%" & EscapeLikeValue(V.Trim) & "%' Or " & _Fileds & " Like '%" & EscapeLikeValue(V.Trim) & "%')"
             End If
             tmadt = Fun.getDrReturnDt(_mdr.Select("TableName='" & _Tables & "'"), _mdr)
             If tmadt Is Nothing Then Exit Sub

@@ -200,7 +200,7 @@ Partial Public Class FrmEdit
             Dim aHeight As Double
 
             '需要到数据库中查询出字典的内容，否则点设计模板时又弹出来的表头的数值是没有的
-            idss = SelectRecord("select distinct FName,FContext from S_Data where TypeName='DropDown' And iif(FContext, FContext,'')<> '' And FNoteID ='" & SqlQuote(NoteID) & "'")
+            idss = SelectRecord("select distinct FName,FContext from S_Data where TypeName='DropDown' And iif(isnull(FContext),'',FContext)<> '' And FNoteID ='" & SqlQuote(NoteID) & "'")
 
             ' A Nothing result here stops loading before any field is built, including fields that
             ' are not drop-downs.
