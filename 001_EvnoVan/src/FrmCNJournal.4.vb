@@ -187,7 +187,9 @@ Partial Public Class FrmCNJournal
                 End If
                 ' The integer mType is passed as eDataBaseType, so 0 selects the OleDb path and
                 ' any other value selects SqlClient.
-                Insert_tb = CommonRecords(Me.mType).Tables(0)
+                Dim _rds As DataSet = CommonRecords(Me.mType)
+                If _rds Is Nothing Then GoTo out
+                Insert_tb = _rds.Tables(0)
                 If Not Insert_tb Is Nothing Then
                     mSql = "Select * from S_CNJournal"
                     tb = SelectRecord(mSql, ConnType.DATA, True).Tables(0)
