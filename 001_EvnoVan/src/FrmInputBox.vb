@@ -56,9 +56,12 @@ Public Class FrmInputBox
     End Sub
 
     ''' <summary>
-    ''' DefaultValue must be set before showing; it is copied in once here.
+    ''' DefaultValue, ShowTitle and ShowMessageText must be set before showing; they are copied in
+    ''' once here. An empty title or prompt leaves the caption or label the caller set directly.
     ''' </summary>
     Private Sub FrmInputBox_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         txtInput.Text = Me.DefaultValue
+        If Me.ShowTitle <> "" Then Me.Text = Me.ShowTitle
+        If Me.ShowMessageText <> "" Then lblShowText.Text = Me.ShowMessageText
     End Sub
 End Class
