@@ -394,6 +394,16 @@ errNote:
         If Not myWebclient Is Nothing Then
             myWebclient.CancelAsync()
         End If
+        '每个下载的模板生成自己的Guid
+        _NewFGuid = dyGuid.NewGuid
+        ' A failed download is reported and ends the run as a stop does: nothing is copied.
+        If e.Error IsNot Nothing AndAlso Not e.Cancelled Then
+            ModCommon.WriteErrorLogs(e.Error.ToString)
+            ModCommon.MsgShow(e.Error, "87013", "", "")
+            StopDownload = False
+            Me.btnCancel.Text = "关闭"
+            Me.ToolStrip1.Enabled = True
+        End If
         haveDone = True
     End Sub
 
