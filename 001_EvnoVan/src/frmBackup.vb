@@ -137,6 +137,20 @@ Public Class frmBackup
                     Exit Sub
                 Else
                     ProgressBar1.Visible = True
+                    ' The templates folder is copied on one thread and counted on another.
+                    Dim cpyClass As New CopyClass(Me)
+                    Dim cntClass As New CopyClass(Me)
+                    If mType = CopyClass.eType.eBackUp Then
+                        cpyClass.FromPath = MainPath & "files" : cpyClass.ToPath = Trim(txtPath.Text)
+                    Else
+                        cpyClass.FromPath = Trim(txtPath.Text) : cpyClass.ToPath = MainPath & "files"
+                    End If
+                    cntClass.FromPath = cpyClass.FromPath
+                    CopyThread = New Threading.Thread(AddressOf cpyClass.CopyFiles)
+                    CopyThread.Name = "Copy"
+                    CopyThread.IsBackground = True
+                    CopyThread.Start()
+                    CountThread = New Threading.Thread(AddressOf cntClass.GetCountData)
                     CountThread.Name = "Count"
                     CountThread.IsBackground = True
                     CountThread.Start()
