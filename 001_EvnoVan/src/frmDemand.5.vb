@@ -247,6 +247,8 @@ Partial Public Class frmDemand
             Cursor = Cursors.WaitCursor
             Dim mRowPosition As Integer = -1
             Dim intIsPage As Integer = 0
+            ' Each print run starts without the offset of an earlier run.
+            _offSet = 0
             '获取还段
             Dim drINI As DataRow()
             ' Offset settings are looked up per document type by FNoteID.
