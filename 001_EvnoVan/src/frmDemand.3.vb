@@ -308,12 +308,12 @@ Partial Public Class frmDemand
                 ' EditedFormattedValue counts a checkbox that is still being edited, which Value
                 ' would not yet reflect.
                 If Me.dgHead.Rows(i).Cells(0).EditedFormattedValue.ToString.Trim = "True" Then
-                    Me.dgHead.Rows(i).Cells(5).Value = BillCancel
                     ' Each document is updated on its own. A failed update stops the loop, and
                     ' documents already processed stay voided.
                     If ExecuteQuerys("update " & CurSysDBHead & "BillManager set BillState=2 where InfoID=" & CType(Me.dgHead.Rows(i).Cells(1).Value, Integer) & " and FNoteID='" & Replace(BillID, "'", "''") & "'") = False Then
                         Throw New Exception
                     End If
+                    Me.dgHead.Rows(i).Cells(5).Value = BillCancel
                     ' One log entry is written per voided document.
                     Save_Logs(LogMsgType.CancelNote, eStatusType.Success)
                 End If
@@ -385,9 +385,11 @@ Partial Public Class frmDemand
             For i = 0 To Me.dgHead.Rows.Count - 1
                 If Me.dgHead.Rows(i).Cells(0).EditedFormattedValue.ToString.Trim = "True" Then
                     ' Restored documents always become 已打印, whatever state they had before
-                    ' voiding.
+                    ' voiding. A failed update stops the loop before the grid changes.
+                    If ExecuteQuerys("update " & CurSysDBHead & "BillManager set BillState=1 where InfoID=" & CType(Me.dgHead.Rows(i).Cells(1).Value, Integer) & " and FNoteID='" & Replace(BillID, "'", "''") & "'") = False Then
+                        Throw New Exception
+                    End If
                     Me.dgHead.Rows(i).Cells(5).Value = BillPrint
-                    ExecuteQuerys("update " & CurSysDBHead & "BillManager set BillState=1 where InfoID=" & CType(Me.dgHead.Rows(i).Cells(1).Value, Integer) & " and FNoteID='" & Replace(BillID, "'", "''") & "'")
                     Save_Logs(LogMsgType.cCancelNote, eStatusType.Success)
                 End If
             Next
