@@ -10,12 +10,13 @@ Public Class Access
     ''' </summary>
     Function CompactDatabase(ByVal strFile As String) As Boolean
         Try
-            Dim ControlItem As String() = strFile.Split(".")
+            Dim ControlItem As String() = IO.Path.GetFileName(strFile).Split(".")
             If ControlItem.Length = 0 Then
                 Return False
             End If
-            ' The part after the first dot picks the connection set. "db" means the main
-            ' connections; anything else means the temp ones. For example, "notes.db" gives "db".
+            ' The part after the first dot of the file name picks the connection set. "db" means
+            ' the main connections; anything else means the temp ones. For example, "notes.db"
+            ' gives "db".
             If ControlItem(1) = "db" Then
                 ' Jet needs exclusive access to compact, so this file's connections are closed
                 ' before compacting.
