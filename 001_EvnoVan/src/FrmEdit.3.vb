@@ -225,6 +225,9 @@ Partial Public Class FrmEdit
                         vlabel = selectControls
                         vstr = PayPasswordValue()
                         If vstr = "-1" Then
+                            ' A cancelled prompt takes back the rows this save has added so far.
+                            ExecuteParams("Delete from S_Data where InfoID=? And FNoteID=?", ConnType.DATA, True, vInfoID, NoteID)
+                            ExecuteParams("Delete from S_Info where InfoID=?", ConnType.DATA, True, vInfoID)
                             Return False
                         End If
 
