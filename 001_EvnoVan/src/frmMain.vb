@@ -571,6 +571,8 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub getDataRestore()
+        ' The open data file, reopened when the restore is cancelled or fails.
+        Dim _liveFile As String = ""
         Try
             Dim DbRestore As New OpenFileDialog
             ' ReadIni reads from the shared Section, so Section is set first. This reads the
@@ -598,6 +600,7 @@ Partial Public Class frmMain
             End If
             ' Data connections must be closed before the live file can be overwritten. If
             ' closing fails, nothing is restored.
+            If oOlecon IsNot Nothing Then _liveFile = oOlecon.DataSource
             If CloseDataConnections() Then
                 Dim Databasesave As New SaveFileDialog
                 With Databasesave
@@ -606,7 +609,10 @@ Partial Public Class frmMain
                     .DefaultExt = "DB"
                     .FileName = _dbPath() & "ini\DATA" & Now.ToString("yyyy-MM-dd") & ".DB"
                 End With
-                If Not Databasesave.ShowDialog = DialogResult.OK Then Exit Sub
+                If Not Databasesave.ShowDialog = DialogResult.OK Then
+                    OpenConnections(_liveFile, ConnType.DATA)
+                    Exit Sub
+                End If
                 ' Copying a file onto itself throws, so picking the source as the target only
                 ' reopens it.
                 If DbRestore.FileName <> Databasesave.FileName Then
@@ -617,6 +623,7 @@ Partial Public Class frmMain
             End If
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
+            If _liveFile <> "" AndAlso oOlecon.State = ConnectionState.Closed Then OpenConnections(_liveFile, ConnType.DATA)
         End Try
     End Sub
 
