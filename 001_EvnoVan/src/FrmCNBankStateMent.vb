@@ -138,6 +138,9 @@ Public Class FrmCNBankStateMent
                     ' Example: opening 1000 debit-side, prior debits 300, prior credits 100, gives
                     ' a carried-forward balance of 1200.
                     cumulativeTotal = cumulativeTotal + (allDbMoney - allCdMoney)
+                    ' The lines in the range run on from the carried-forward balance, debit-side
+                    ' positive, even when it comes to zero.
+                    mFBalance = cumulativeTotal
 
                     nowRow = dtBankStateMent.NewRow
                     nowRow("摘要") = "上期结转"
@@ -163,11 +166,7 @@ Public Class FrmCNBankStateMent
             If dt Is Nothing Then Exit Sub
             Dim tBalance As Double = 0
             '计算期初金额
-            If cumulativeTotal = 0 Then
-                tBalance = mFBalance
-            Else
-                tBalance = cumulativeTotal
-            End If
+            tBalance = mFBalance
             Dim debitMoney As Double
             Dim creditMoney As Double
             For index As Integer = 0 To dt.Rows.Count - 1
