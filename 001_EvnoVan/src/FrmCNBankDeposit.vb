@@ -90,11 +90,9 @@ Public Class FrmCNBankDeposit
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Try
-            ' Each update catches and reports its own errors, so the form still closes if one of
-            ' them fails. Bank statement rows are written before journal rows.
-            UpdateBankDeposit()
-            UpdateDayInfo()
-            Me.Close()
+            ' Each update catches and reports its own errors. The form closes only when both have
+            ' saved every row. Bank statement rows are written before journal rows.
+            If UpdateBankDeposit() AndAlso UpdateDayInfo() Then Me.Close()
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "CN00120", "", "")
@@ -239,41 +237,45 @@ Public Class FrmCNBankDeposit
     ''' is saved too. Rows that were not loaded, such as ticked rows left out when only unticked
     ''' ones are listed, keep their stored state.
     ''' </summary>
-    Private Sub UpdateDayInfo()
+    Private Function UpdateDayInfo() As Boolean
         Try
             Dim _fsetid As Integer = 0
             For _ii As Integer = 0 To Me.dgvDayInfo.Rows.Count - 1
                 _fsetid = CInt(Me.dgvDayInfo.Rows(_ii).Cells("FID").Value)
                 If Nes(Me.dgvDayInfo.Rows(_ii).Cells("勾对").Value).Contains(ChrW(8730)) Then
-                    setListState("DayInfo", _fsetid, 1)
+                    If Not setListState("DayInfo", _fsetid, 1) Then Return False
                 Else
-                    setListState("DayInfo", _fsetid, 0)
+                    If Not setListState("DayInfo", _fsetid, 0) Then Return False
                 End If
             Next
+            Return True
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "CN00120", "", "")
+            Return False
         End Try
-    End Sub
+    End Function
     ''' <summary>
     ''' Same rule as UpdateDayInfo, applied to S_CNBankStateMent.
     ''' </summary>
-    Private Sub UpdateBankDeposit()
+    Private Function UpdateBankDeposit() As Boolean
         Try
             Dim _fsetid As Integer = 0
             For _ii As Integer = 0 To Me.dgvBankDeposit.Rows.Count - 1
                 _fsetid = CInt(Me.dgvBankDeposit.Rows(_ii).Cells("FID").Value)
                 If Nes(Me.dgvBankDeposit.Rows(_ii).Cells("勾对").Value).Contains(ChrW(8730)) Then
-                    setListState("BankDeposit", _fsetid, 1)
+                    If Not setListState("BankDeposit", _fsetid, 1) Then Return False
                 Else
-                    setListState("BankDeposit", _fsetid, 0)
+                    If Not setListState("BankDeposit", _fsetid, 0) Then Return False
                 End If
             Next
+            Return True
         Catch ex As Exception
             WriteErrorLogs(ex.ToString)
             MsgShow(ex, "CN00120", "", "")
+            Return False
         End Try
-    End Sub
+    End Function
 
     ''' <summary>
     ''' Only the grids change; nothing is stored until OK.
