@@ -81,6 +81,20 @@ Public Class CashierTests
             Assert.Equal(200D, CDec(t.Rows(3)("贷方金额(原币)")))
             Assert.Equal(600D, CDec(t.Rows(6)("借方金额(原币)")))
             Assert.Equal("借", t.Rows(6)("方向"))
+            ' A download from a linked data file that is missing ends in message boxes, not in the
+            ' program's error box.
+            Sql("Insert into S_CNConnectSys(FType,FSysAddress) values (0,'" & Path.Combine(Path.GetTempPath(), "none.mdb") & "')")
+            Dim shown As New List(Of String)
+            Dim tm As New Timer With {.Interval = 100}
+            AddHandler tm.Tick, Sub()
+                                    For Each b As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
+                                        If b.GetType().Name = "MessageBoxForm" Or b.GetType().Name = "frmMsg" Then shown.Add(b.GetType().Name) : b.Close()
+                                    Next
+                                End Sub
+            tm.Start()
+            Invoke(j, "DownLoadData")
+            tm.Stop()
+            Assert.Equal({"MessageBoxForm", "MessageBoxForm"}, shown.ToArray)
         End Using
     End Sub
 
