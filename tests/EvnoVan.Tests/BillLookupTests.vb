@@ -107,7 +107,8 @@ Public Class BillLookupTests
     End Sub
 
     ' The ticked bills are printed; the opened one becomes printed (BillState 1), the voided one stays
-    ' voided and the unticked one stays opened. Without a printer nothing is printed or marked.
+    ' voided and the unticked one stays opened. Without a printer nothing is printed or marked. With a
+    ' feed correction every page, a run without row 0 ticked starts again at offset 0 (no drift).
     <Fact>
     Public Sub BatchPrintMarksTheTickedBillsPrinted()
         Dim b() As Integer = ThreeBills()
@@ -124,6 +125,14 @@ Public Class BillLookupTests
                                End Sub
             t.Start()
             Invoke(d, "tsPrint_Click", d, EventArgs.Empty)
+            Assert.True(Fun.WritePrintCofig(Note & ",1,50", "OffSet"))
+            Dim offsets As New List(Of Object)
+            For run As Integer = 1 To 2
+                g.Rows(2).Cells(0).Value = True
+                Invoke(d, "tsPrint_Click", d, EventArgs.Empty)
+                offsets.Add(GetType(frmDemand).GetField("_offSet", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(d))
+            Next
+            Assert.Equal(offsets(0), offsets(1))
         End Using
         Dim printed As Integer = If(PrinterSettings.InstalledPrinters.Count > 0, 1, 0)
         Assert.Equal({printed, 0, 2}, (From id In b Select CInt(Scalar("Select BillState from S_BillManager where InfoID=" & id))).ToArray)
