@@ -78,7 +78,8 @@ Public Class BillEntryTests
 
     ' One bill: its S_Info id, one S_Data row per field with the typed values, the bill manager row
     ' with the amount and date, and the template's name; a second editor reads it back, the date at
-    ' its saved widths.
+    ' its saved widths. With a 支付密码 field (a label 附言 saved before it) and no pay-password
+    ' elements set, the save stops at the warning and leaves no S_Info or S_Data rows behind.
     <Fact>
     Public Sub SavedBillHasItsRowsAndReadsBack()
         OpenBlankDataSet()
@@ -113,6 +114,16 @@ Public Class BillEntryTests
             Assert.Equal("张三", C(Ctl(Of myDropDown)(e2, "收款人"), "lblHideShow").Text)
             Assert.True(Ctl(Of myCheck)(e2, "加急").signStyle)
         End Using
+        Field("PassWord", "支付密码", 40, 190, 200, 20)
+        Field("Label", "附言", 40, 220, 60, 20, ",FLabText", ",'附言'")
+        Dim counts As Func(Of String) = Function() Scalar("Select Count(*) From S_Info") & "," & Scalar("Select Count(*) From S_Data")
+        Dim before As String = counts()
+        Using e3 As FrmEdit = OpenEditor(f)
+            Fill(e3)
+            e3.CheckIsSaveClick = True
+            Click(e3, "saveClick", False)
+        End Using
+        Assert.Equal(before, counts())
     End Sub
 
     ' The repeat rule (FrmRepeatBill's S_Repeat row, whose amount field is an amount grid): the same
