@@ -94,6 +94,29 @@ Public Class CashierReportTests
         End Using
     End Sub
 
+    ' Bank statement for February: opening 100 and a January credit of 100 carry forward 0, so the
+    ' 3 Feb debit of 50 shows 50. Set to credit side, the same carry 200 贷 and the 50 leaves 150 贷.
+    <Fact>
+    Public Sub BankStatementRunsOnFromTheCarriedForwardBalance()
+        OpenBlankDataSet()
+        Dim id As Integer = NewAcct(1, 0, 100)
+        Sql("Insert into S_CNBankStateMent(FAcctID,FDate,FSummary,FDebitMoney,FCreditMoney) values (" & id & ",'2026-01-05','付款',0,100)")
+        Sql("Insert into S_CNBankStateMent(FAcctID,FDate,FSummary,FDebitMoney,FCreditMoney) values (" & id & ",'2026-02-03','存入',50,0)")
+        Using flt As New FrmCNBankStateMentChoose, f As New FrmCNBankStateMent(flt)
+            flt.Show()
+            C(flt, "cbAcct").SelectedIndex = 0
+            C(flt, "dtpBeginDate").Value = New Date(2026, 2, 1)
+            C(flt, "dtpEndDate").Value = New Date(2026, 2, 28)
+            f.loadInfo()
+            Dim t As DataTable = CType(C(f, "dgvInfo").DataSource, DataTable)
+            Assert.Equal({"上期结转", "0.00", "存入", "50.00", "借"}, {t.Rows(0)("摘要"), t.Rows(0)("余额"), t.Rows(1)("摘要"), t.Rows(1)("余额"), t.Rows(1)("方向")})
+            Sql("Insert into S_CNDBSet(Fyhdzd) values (1)")
+            f.loadInfo()
+            t = CType(C(f, "dgvInfo").DataSource, DataTable)
+            Assert.Equal({"200.00", "贷", "-150.00", "贷"}, {t.Rows(0)("余额"), t.Rows(0)("方向"), t.Rows(1)("余额"), t.Rows(1)("方向")})
+        End Using
+    End Sub
+
     ' Outstanding items older than 30 days before 10 Mar: the 1 Jan statement line, not the 1 Mar entry.
     <Fact>
     Public Sub LongOutstandingItemsUseTheChosenDateAndDays()
