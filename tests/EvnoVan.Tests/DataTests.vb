@@ -82,12 +82,19 @@ Public Class DataTests
         Assert.Equal({"2024-03-05", "O'Brien 付款", "1,234.50"}, r.Rows(0).ItemArray.Select(Function(v) CStr(v)).ToArray())
     End Sub
 
-    ' Repair data compacts the file (JRO.JetEngine stand-in) and opens it again with its data.
+    ' Repair data compacts the file (JRO.JetEngine stand-in) and opens it again with its data; also
+    ' in a folder with a dot in its name, where the DATA connection must be reopened to write.
     <Fact>
     Public Sub CompactKeepsTheData()
         Assert.True(ModCommon.ExecuteQuerys("Delete from S_BaseFiled where ClassID>1"))
         Assert.True(New EvnoVan.Access().CompactDatabase(_db))
         Assert.Equal(10, Rows("select * from S_BaseFiled").Count)
+        Dim dotted As String = Path.Combine(_dir, "v1.2", "DATA.db")
+        Directory.CreateDirectory(Path.GetDirectoryName(dotted))
+        File.Copy(_db, dotted)
+        Assert.True(ModCommon.OpenConnections(dotted))
+        Assert.True(New EvnoVan.Access().CompactDatabase(dotted))
+        Assert.True(ModCommon.ExecuteQuerys("Delete from S_BaseFiled where ClassID=1", ModCommon.ConnType.DATA, False))
     End Sub
 
     ' A data file that is not there: OpenConnections warns (the message box is closed here as
