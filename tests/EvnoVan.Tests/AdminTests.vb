@@ -144,7 +144,8 @@ Public Class AdminTests
         Assert.Equal(1, CInt(Scalar("select count(*) from S_Info where FNoteID='A' and InfoID=1")))
     End Sub
 
-    ' The template backup copies the whole folder tree.
+    ' The template backup copies the whole folder tree, also when started from the backup screen
+    ' ("all templates": MainPath\files into the chosen folder).
     <Fact>
     Public Sub CopyClassCopiesFolderTree()
         Dim src As String = Path.Combine(Path.GetTempPath(), "evnovan_" & Guid.NewGuid().ToString("N"))
@@ -158,6 +159,21 @@ Public Class AdminTests
         c.CopyFiles()
         Assert.Equal("a", File.ReadAllText(Path.Combine(dest, "a.EvnoVan")))
         Assert.Equal("b", File.ReadAllText(Path.Combine(dest, "常用票据", "b.EvnoVan")))
+        Dim root As String = NewDataSet()
+        Directory.CreateDirectory(Path.Combine(root, "files"))
+        File.WriteAllText(Path.Combine(root, "files", "c.EvnoVan"), "c")
+        Directory.CreateDirectory(Path.Combine(root, "bak"))
+        Using f As New EvnoVan.frmBackup With {.mType = EvnoVan.CopyClass.eType.eBackUp}
+            f.Show()
+            Ctl(Of RadioButton)(f, "rbnNote").Checked = True
+            Ctl(Of TextBox)(f, "txtPath").Text = Path.Combine(root, "bak")
+            Click(f, "StartCopy_Click")
+            Dim until As Date = Now.AddSeconds(10)
+            Do Until File.Exists(Path.Combine(root, "bak", "c.EvnoVan")) Or Now > until
+                Application.DoEvents()
+            Loop
+        End Using
+        Assert.True(File.Exists(Path.Combine(root, "bak", "c.EvnoVan")), "the backup screen copied no template")
     End Sub
 
 End Class
