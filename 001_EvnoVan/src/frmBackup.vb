@@ -114,10 +114,12 @@ Public Class frmBackup
                 MessageBox.Show("指定的文件不存在！", "信息提示", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Function
             End If
-            If IO.File.Exists(DName) Then
-                IO.File.Delete(DName)
-            End If
-            If filename <> DName Then
+            ' Both names may lead to one file (the live database as its own backup or source):
+            ' then nothing is deleted or copied, and the file stays as it is.
+            If String.Compare(IO.Path.GetFullPath(filename), IO.Path.GetFullPath(DName), True) <> 0 Then
+                If IO.File.Exists(DName) Then
+                    IO.File.Delete(DName)
+                End If
                 IO.File.Copy(filename, DName, True)
             End If
             Return True

@@ -145,7 +145,8 @@ Public Class AdminTests
     End Sub
 
     ' The template backup copies the whole folder tree, also when started from the backup screen
-    ' ("all templates": MainPath\files into the chosen folder).
+    ' ("all templates": MainPath\files into the chosen folder); a data backup into the data's own
+    ' folder keeps the data.
     <Fact>
     Public Sub CopyClassCopiesFolderTree()
         Dim src As String = Path.Combine(Path.GetTempPath(), "evnovan_" & Guid.NewGuid().ToString("N"))
@@ -174,6 +175,14 @@ Public Class AdminTests
             Loop
         End Using
         Assert.True(File.Exists(Path.Combine(root, "bak", "c.EvnoVan")), "the backup screen copied no template")
+        ' A data backup into the data's own folder leaves the data file where it is.
+        Using f As New EvnoVan.frmBackup With {.mType = EvnoVan.CopyClass.eType.eBackUp}
+            f.Show()
+            Ctl(Of RadioButton)(f, "rbnData").Checked = True
+            Ctl(Of TextBox)(f, "txtPath").Text = root & "\ini"
+            Click(f, "StartCopy_Click")
+        End Using
+        Assert.True(File.Exists(Path.Combine(root, "ini", "DATA.db")), "the backup deleted the data file")
     End Sub
 
 End Class
