@@ -24,7 +24,7 @@ Public Class FrmFilter
         Try
             DateFrom.Value = Now()
             DateTo.Value = Now()
-            Dim dt As DataTable = SelectRecord("select distinct DataType,FName from S_Data where FIsShow=0 And FNoteID='" & bill & "'", ConnType.DATA, True).Tables(0)
+            Dim dt As DataTable = SelectRecord("select distinct DataType,FName from S_Data where FIsShow=0 And FNoteID='" & IIf(billID = "", NoteID, billID) & "'", ConnType.DATA, True).Tables(0)
             If dt Is Nothing Then Exit Sub
             Dim drText() As DataRow = dt.Select("DataType=0")
             Dim sTemp As String = ""
@@ -395,6 +395,8 @@ Public Class FrmFilter
                 Return infoids
             End If
         Catch ex As Exception
+            WriteErrorLogs(ex.ToString)
+            MsgShow(ex, "58004", "", "")
             Return ""
         End Try
     End Function

@@ -64,15 +64,31 @@ Public Class BillLookupTests
         Using d As frmDemand = Query(#11/1/2026#, #12/31/2026#)
             Assert.Equal(b, Ids(d))
         End Using
+        ' Opened without a bill ID, the dialog offers the fields of the current template (NoteID).
+        Fun.NoteID = Note
+        Using flt As New FrmFilter(Nothing)
+            Assert.NotEqual(-1, C(flt, "cbText1").FindStringExact("收款人"))
+        End Using
     End Sub
 
-    ' No bill in the dates gives an empty list, not every bill.
+    ' No bill in the dates gives an empty list, not every bill. A money value that is no number
+    ' ("-") is reported in the program's error box (shown by the filter's own thread).
     <Fact>
     Public Sub FilterWithNoMatchListsNoBill()
         ThreeBills()
         Using d As frmDemand = Query(#1/1/2020#, #1/2/2020#)
             Assert.Empty(Ids(d))
         End Using
+        Dim reported As Boolean = False
+        Using w As New System.Threading.Timer(Sub()
+                                                  For Each fm As Form In Application.OpenForms.Cast(Of Form).ToList
+                                                      If fm.GetType().Name = "frmMsg" Then reported = True : fm.BeginInvoke(New MethodInvoker(AddressOf fm.Close))
+                                                  Next
+                                              End Sub, Nothing, 200, 200), flt As New FrmFilter(Nothing, Note, True, "测试票据")
+            C(flt, "txtMoney1Value1").Text = "-"
+            Invoke(flt, "btnOK_Click", flt, EventArgs.Empty)
+        End Using
+        Assert.True(reported, "the invalid money value was not reported")
     End Sub
 
     ' Four bills bought under a rule (NO0001..NO0004); one issued, one printed, one voided: the rule's
