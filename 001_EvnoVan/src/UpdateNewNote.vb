@@ -453,10 +453,10 @@ errNote:
             Me.ToolStrip1.Enabled = True
             If Me.txtName.Text.Trim = "" Then
                 dv.RowFilter = ""
-                dgvInfo.DataSource = dv.ToTable
+                Me.loadInfo(dv.ToTable)
             Else
                 dv.RowFilter = dgvInfo.Columns(4).Name & " Like '%" & ModCommon.EscapeLikeValue(Me.txtName.Text.Trim) & "%'"
-                dgvInfo.DataSource = dv.ToTable
+                Me.loadInfo(dv.ToTable)
             End If
             If dv.ToTable.Rows.Count <= 0 Then
                 Me.ToolStrip1.Enabled = False

@@ -57,4 +57,25 @@ Public Class UpdateTests
         Assert.Equal("", AutoUpdate.AutoUpdate.GetHashByFilePath(p & ".missing"))
     End Sub
 
+    ' The template download's search keeps the list's layout: the link columns stay hidden and
+    ' the name column keeps its header.
+    <Fact>
+    Public Sub TemplateSearchKeepsTheListLayout()
+        Using u As New EvnoVan.UpdateNewNote
+            Dim t As New DataTable("T_NewBillLink")
+            For Each c As String In {"FGuid", "FUrl", "FName"}
+                t.Columns.Add(c)
+            Next
+            t.Rows.Add("a", "http://127.0.0.1/a.rar", "收款收据")
+            t.Rows.Add("b", "http://127.0.0.1/b.rar", "送货单")
+            CallPrivate(u, "loadInfo", t)
+            u.GetType().GetField("dk", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(u, t)
+            u.Controls.Find("txtName", True)(0).Text = "送货"
+            CallPrivate(u, "btnSearch_Click", u, EventArgs.Empty)
+            Dim g As System.Windows.Forms.DataGridView = u.Controls.Find("dgvInfo", True)(0)
+            Assert.Equal(1, g.Rows.Count)
+            Assert.Equal({False, False, "模板名称"}, {g.Columns(2).Visible, g.Columns(3).Visible, g.Columns(4).HeaderText})
+        End Using
+    End Sub
+
 End Class
